@@ -3,7 +3,7 @@ Imports System.Net
 Imports System.Windows
 Imports System.Windows.Data
 
-Public Class CommonHelper
+Public Class UtilityFunctions
 
     ''' <summary>
     ''' Checks if the CollectionViewSource is a valid object
@@ -184,4 +184,43 @@ Public Class CommonHelper
 
         Return True
     End Function
+
+    ''' <summary>
+    ''' The one row that the filter selects, or Nothing (see UserDataImporter.SafeGetRow).
+    ''' </summary>
+    Public Shared Function SafeGetRow(ByVal dt As DataTable, ByVal sFilter As String) As DataRow
+        Return UserDataImporter.SafeGetRow(dt, sFilter)
+    End Function
+
+    ''' <summary>
+    ''' Every row that the filter selects; none when the table is Nothing or the filter cannot be
+    ''' evaluated.
+    ''' </summary>
+    Public Shared Function SafeGetRows(ByVal dt As DataTable, ByVal sFilter As String) As DataRow()
+        If dt IsNot Nothing Then
+            Try
+                Return dt.Select(sFilter)
+            Catch ex As Exception
+            End Try
+        End If
+        Return New DataRow() {}
+    End Function
+
+    ''' <summary>
+    ''' Runs the query over an OLE DB connection and returns its result as a new DataSet.
+    ''' </summary>
+    Public Shared Function FillDataSet(ByVal sQuery As String, ByVal sConnection As String) As DataSet
+        Dim ds As New DataSet()
+        Using da As New System.Data.OleDb.OleDbDataAdapter(sQuery, sConnection)
+            da.Fill(ds)
+        End Using
+        Return ds
+    End Function
+
+    ''' <summary>
+    ''' Deletes the file when it exists.
+    ''' </summary>
+    Public Shared Sub DeleteFile(ByVal sPath As String)
+        If Not String.IsNullOrEmpty(sPath) AndAlso IO.File.Exists(sPath) Then IO.File.Delete(sPath)
+    End Sub
 End Class

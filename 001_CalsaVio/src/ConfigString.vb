@@ -221,4 +221,13 @@ Public Class ConfigString
 
 #End Region
 
+    ''' <summary>
+    ''' The first of the rows whose column holds the value, or Nothing.
+    ''' </summary>
+    Private Shared Function FindRow(ByVal drs As DataRow(), ByVal sColumn As String, ByVal value As Object) As DataRow
+        For Each dr As DataRow In drs
+            If SafeGet(dr(sColumn), "") = CStr(value) Then Return dr
+        Next
+        Return Nothing
+    End Function
 End Class

@@ -389,7 +389,7 @@ Public Class ExcelAndCSVExporter
         rowTitles.Add("Date:")
         rowTitles.Add("Rev:")
 
-        Dim projVM = CType(Globals.ProjectsUC.Resources("ProjectsViewModel"), ProjectsViewModel)
+        Dim projVM = CType(SharedViews.ProjectsUC.Resources("ProjectsViewModel"), ProjectsViewModel)
         rowValues.Add(proj.Name)
         rowValues.Add(projVM.ExtractContactInfo("CONTRACTOR"))
         rowValues.Add(projVM.ExtractContactInfo("ENGINEER"))

@@ -10,8 +10,6 @@ Module Globals
 
     Public bAppJustStarted As Boolean = False
     Public bScheduleMenuSelected As Boolean = False
-    Public WithEvents ScheduleUC As ucSchedule
-    Public WithEvents ProjectsUC As ucProjects
 
     Public Const dcCPA As Decimal = 0.24D
     Public SupportEmailAddress As String = "techsupport@vendor.example"

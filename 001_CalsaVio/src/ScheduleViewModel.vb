@@ -424,17 +424,17 @@ Public Class ScheduleViewModel
         Dim iNewTab As Integer = msg.TabPage
         Dim iCurrentTab As Integer = -1
 
-        If Globals.ScheduleUC IsNot Nothing Then
-            iCurrentTab = Globals.ScheduleUC.ScheduleTabControl.SelectedIndex
+        If SharedViews.ScheduleUC IsNot Nothing Then
+            iCurrentTab = SharedViews.ScheduleUC.ScheduleTabControl.SelectedIndex
 
             If iNewTab = 0 AndAlso iCurrentTab <> 0 Then
-                Globals.ScheduleUC.SetSelectedTabTU()
+                SharedViews.ScheduleUC.SetSelectedTabTU()
             ElseIf iNewTab = 1 AndAlso iCurrentTab <> 1 Then
-                Globals.ScheduleUC.SetSelectedTabGRD()
+                SharedViews.ScheduleUC.SetSelectedTabGRD()
             ElseIf iNewTab = 2 AndAlso iCurrentTab <> 2 Then
-                Globals.ScheduleUC.SetSelectedTabSL()
+                SharedViews.ScheduleUC.SetSelectedTabSL()
             ElseIf iNewTab = 3 AndAlso iCurrentTab <> 3 Then
-                Globals.ScheduleUC.SetSelectedTabResults()
+                SharedViews.ScheduleUC.SetSelectedTabResults()
             End If
         End If
 

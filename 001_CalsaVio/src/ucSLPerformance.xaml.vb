@@ -26,29 +26,29 @@ Partial Public Class ucSLPerformance
         'performance and schedule controls.
 
         'remove the schedule user control from the konva content control (since it was getting loaded in the konva user control)
-        If Globals.ScheduleUC.Parent IsNot Nothing Then
+        If SharedViews.ScheduleUC.Parent IsNot Nothing Then
             ' A WPF element can have only one parent, so the shared schedule control must be
             ' detached before it is assigned below. This cast assumes its current parent is a
             ' ContentControl.
-            CType(Globals.ScheduleUC.Parent, ContentControl).Content = Nothing
+            CType(SharedViews.ScheduleUC.Parent, ContentControl).Content = Nothing
         End If
 
         'add the schedule user control to this user controls content control
-        ScheduleContentControl.Content = Globals.ScheduleUC
+        ScheduleContentControl.Content = SharedViews.ScheduleUC
 
         'set the selected tab in the schedule user control to the SL tab
-        Globals.ScheduleUC.SetSelectedTabSL()
+        SharedViews.ScheduleUC.SetSelectedTabSL()
 
         'set the enable resize flag so that the performance data grid resizes with the window
-        Globals.ScheduleUC.EnableResizeGrid = True
+        SharedViews.ScheduleUC.EnableResizeGrid = True
 
 
         'set datagrid height
-        Globals.ScheduleUC.SetDataGridsHeight(250)
+        SharedViews.ScheduleUC.SetDataGridsHeight(250)
 
 
         'set the loaded flag in the selected schedule user control
-        Globals.ScheduleUC.LoadedInSelectionScreen = True
+        SharedViews.ScheduleUC.LoadedInSelectionScreen = True
 
         'set the performance calculation method (Used to display the add to schedule button in the performance data grid context menu)
         CType(Me.DataContext, SLPerformanceViewModel).PerfCalculationMethod = "Selection"
