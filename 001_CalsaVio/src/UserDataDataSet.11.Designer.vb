@@ -6,10 +6,7 @@ Option Explicit On
 '''</summary>
 <Global.System.Serializable(),  _
  Global.System.ComponentModel.DesignerCategoryAttribute("code"),  _
- Global.System.ComponentModel.ToolboxItem(true),  _
- Global.System.Xml.Serialization.XmlSchemaProviderAttribute("GetTypedDataSetSchema"),  _
- Global.System.Xml.Serialization.XmlRootAttribute("UserDataDataSet"),  _
- Global.System.ComponentModel.Design.HelpKeywordAttribute("vs.data.DataSet")>  _
+ Global.System.Xml.Serialization.XmlRootAttribute("UserDataDataSet")>  _
 Partial Public Class UserDataDataSet
     Inherits Global.System.Data.DataSet
     

@@ -49,9 +49,6 @@ Namespace UserDataDataSetTableAdapters
                 If (Not (Me.Adapter.UpdateCommand) Is Nothing) Then
                     Me.Adapter.UpdateCommand.Connection = value
                 End If
-                If (Not (Me.Adapter.DeleteCommand) Is Nothing) Then
-                    Me.Adapter.DeleteCommand.Connection = value
-                End If
                 Dim i As Integer = 0
                 Do While (i < Me.CommandCollection.Length)
                     If (Not (Me.CommandCollection(i)) Is Nothing) Then
@@ -111,11 +108,6 @@ Namespace UserDataDataSetTableAdapters
             tableMapping.ColumnMappings.Add("MinCFM", "MinCFM")
             tableMapping.ColumnMappings.Add("MaxCFM", "MaxCFM")
             Me._adapter.TableMappings.Add(tableMapping)
-            Me._adapter.DeleteCommand = New Global.System.Data.OleDb.OleDbCommand()
-            Me._adapter.DeleteCommand.Connection = Me.Connection
-            Me._adapter.DeleteCommand.CommandText = "DELETE FROM [AttenuationProfileDetail] WHERE ([ID] = ?)"
-            Me._adapter.DeleteCommand.CommandType = Global.System.Data.CommandType.Text
-            Me._adapter.DeleteCommand.Parameters.Add(New Global.System.Data.OleDb.OleDbParameter("Original_ID", Global.System.Data.OleDb.OleDbType.[Integer], 0, Global.System.Data.ParameterDirection.Input, CType(0,Byte), CType(0,Byte), "ID", Global.System.Data.DataRowVersion.Original, false, Nothing))
             Me._adapter.InsertCommand = New Global.System.Data.OleDb.OleDbCommand()
             Me._adapter.InsertCommand.Connection = Me.Connection
             Me._adapter.InsertCommand.CommandText = "INSERT INTO [AttenuationProfileDetail] ([AttenuationProfileID], [Sequence], [DischargeElementType], " & _
