@@ -147,7 +147,7 @@ Public Class ContactViewModel
         If ContactViewSource.Source.GetChanges(DataRowState.Deleted) Is Nothing Then
             nTotal = ContactViewSource.Source.Rows.Count
         Else
-            nTotal = ContactViewSource.Source.Rows.Count - ContactViewSource.Source.GetChanges(DataRowState.Deleted).Count
+            nTotal = ContactViewSource.Source.Rows.Count - ContactViewSource.Source.GetChanges(DataRowState.Deleted).Rows.Count
         End If
 
         If nTotal = 0 Then
