@@ -57,7 +57,7 @@ Public Class HelpViewModel
         DispProductVersion = ProductVersion
         DispBuildDate = BuildDate
 
-        ReleaseNotesVisibility = False
+        ReleaseNotesVisibility = True
         ReleaseNotesText = ""
         UpdateReleaseNotes()
     End Sub
@@ -135,9 +135,14 @@ Public Class HelpViewModel
 
         End Try
     End Sub
+    ''' <summary>
+    ''' Imports the user data of an older UserData.mdb that the user picks into this installation's.
+    ''' </summary>
     Public Sub StartToMigrateUserData()
+        Dim dlg As New Microsoft.Win32.OpenFileDialog With {.Title = "Older user data to migrate", .Filter = "User data (*.mdb)|*.mdb"}
+        If dlg.ShowDialog() <> True Then Return
         Dim userdata = New UserDataImporter(True)
-        userdata.ImportMDBFile_Test(True)
+        userdata.StartImportMDB(dlg.FileName, Globals.GetDataPath("UserData.mdb"))
     End Sub
 
 End Class

@@ -163,6 +163,12 @@ Public Class XREFViewModel
         If Me.CompaniesViewSource.View.CurrentItem Is Nothing = False Then
             ModelsViewSource = New System.Windows.Data.CollectionViewSource
             SelectedCompany = CompaniesViewSource.View.CurrentItem("mfg_name")
+            ' A manufacturer without models has no list to show.
+            If Not hashValidMfg.ContainsKey(SelectedCompany) Then
+                _ModelsDV = Nothing
+                DravatraModelsViewSource = Nothing
+                Return
+            End If
             _ModelsDV = New DataView(hashValidMfg.Item(SelectedCompany))
             ' Resets the filter typed for the previous manufacturer. The RowFilter line below
             ' repeats it because the setter does nothing when the filter was already empty.
