@@ -82,7 +82,7 @@ Public Class Application
             ' "." names the local machine.
             For Each OtherInstance As Process In Process.GetProcessesByName(ThisInstance.ProcessName, ".")
                 If OtherInstance.Id <> ThisInstance.Id AndAlso
-                    System.Reflection.Assembly.GetExecutingAssembly().Location.Replace("/", "\") = ThisInstance.MainModule.FileName Then
+                    System.Reflection.Assembly.GetExecutingAssembly().Location.Replace("/", "\") = OtherInstance.MainModule.FileName Then
                     Instances += 1
                     ' get hWnd from instance you wish to focus
                     Dim hWnd As IntPtr = OtherInstance.MainWindowHandle
@@ -90,7 +90,7 @@ Public Class Application
                     ' not focused.
                     If Not IntPtr.Zero.Equals(hWnd) Then
                         ' restore instance and focus
-                        Win32Helper.ShowWindow(hWnd, SW_SHOW)
+                        Win32Helper.ShowWindow(hWnd, SW_RESTORE)
                         Win32Helper.SetForegroundWindow(hWnd)
                     End If
                     Return (Instances)
@@ -103,7 +103,7 @@ Public Class Application
         Return (0)
     End Function
 
-    Private Const SW_SHOW As Integer = 8
+    Private Const SW_RESTORE As Integer = 9
 
 
     Private Sub LoadUserPreferencesAndProject()
@@ -168,6 +168,8 @@ Public Class Application
         MetricLabelDictionary.Add("ColdAirTemp", "°C")
         ImperialLabelDictionary.Add("HotAirTemp", "°F")
         MetricLabelDictionary.Add("HotAirTemp", "°C")
+        ImperialLabelDictionary.Add("ReturnAirTemp", "°F")
+        MetricLabelDictionary.Add("ReturnAirTemp", "°C")
         ImperialLabelDictionary.Add("SSPS", "°F")
         MetricLabelDictionary.Add("SSPS", "°C")
         ImperialLabelDictionary.Add("SSPW", "°F")
@@ -206,7 +208,7 @@ Public Class Application
         UnitConversionDictionary.Add("FeetToMetric", "Round(x / 3.28084, 0)")
         UnitConversionDictionary.Add("MetersToImperial", "Round(x * 3.28084, 0)")
         ImperialLabelDictionary.Add("Feet", "ft.")
-        MetricLabelDictionary.Add("Meters", "m")
+        MetricLabelDictionary.Add("Feet", "m")
         UnitConversionDictionary.Add("CubicFeetToMetric", "Round(x / 35.3147, 0)")
         UnitConversionDictionary.Add("CubicMToImperial", "Round(x * 35.3147, 0)")
         ImperialLabelDictionary.Add("CubicFeet", "ft³")
@@ -218,9 +220,9 @@ Public Class Application
         UnitConversionDictionary.Add("FluidVelToMetric", "Round(x / 3.28084, 2)")
         UnitConversionDictionary.Add("FluidVelToImperial", "Round(x * 3.28084, 2)")
         ImperialLabelDictionary.Add("AirFaceVelocity", "fpm")
-        MetricLabelDictionary.Add("AirFaceVelocity", "ms")
+        MetricLabelDictionary.Add("AirFaceVelocity", "m/s")
         ImperialLabelDictionary.Add("FluidTubeVelocity", "fps")
-        MetricLabelDictionary.Add("FluidTubeVelocity", "ms")
+        MetricLabelDictionary.Add("FluidTubeVelocity", "m/s")
         ' 100 CFM gives 47.2 L/s. The metric side keeps one decimal, while the reverse rounds to
         ' whole CFM.
         UnitConversionDictionary.Add("AirflowToMetric", "Round(x / 2.11887, 1)")

@@ -74,6 +74,17 @@ Public Class MainWindow
 #End Region
 
 
+    ''' <summary>
+    ''' The schedule workspace shows the one shared schedule, taken back from the selection screen
+    ''' that held it last.
+    ''' </summary>
+    Private Sub WorkspaceTabControl_SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
+        If e.OriginalSource IsNot WorkspaceTabControl OrElse WorkspaceTabControl.SelectedItem IsNot ScheduleWorkspace OrElse ScheduleUC Is Nothing Then Return
+        If ScheduleUC.Parent IsNot Nothing Then CType(ScheduleUC.Parent, ContentControl).Content = Nothing
+        ScheduleUC.LoadedInSelectionScreen = False
+        ScheduleWorkspace.Content = ScheduleUC
+    End Sub
+
 #Region "Menu Cleanup"
 
     ''' <summary>
@@ -199,7 +210,7 @@ Public Class MainWindow
                     If fMetricOK = True Then
                         ' A non-metric model row is dropped together with its whole subtree,
                         ' because the recursion below is skipped too.
-                        If rowItem("IsMetric") = False Then SubRowOK = False
+                        If Not SafeGetBln(rowItem("IsMetric"), False) Then SubRowOK = False
                     End If
 
 

@@ -83,11 +83,20 @@ Public Class MainWindowViewModel
         Messenger.Default.Unregister(Of ShowScreenSLMessage)(Me, AddressOf LoadSilencerItem)
         Messenger.Default.Unregister(Of GRDClassChangedMessage)(Me, AddressOf GRDProductClassChanged)
         Messenger.Default.Unregister(Of ShowSelectionScreenMessage)(Me, AddressOf HandleShowSelectionScreen)
+        Messenger.Default.Unregister(Of ToggleProductType)(Me, AddressOf ProjectStateChanged)
         Messenger.Default.Register(Of ShowScreenTUMessage)(Me, AddressOf LoadTUItem)
         Messenger.Default.Register(Of ShowScreenGRDMessage)(Me, AddressOf LoadGRDItem)
         Messenger.Default.Register(Of ShowScreenSLMessage)(Me, AddressOf LoadSilencerItem)
         Messenger.Default.Register(Of GRDClassChangedMessage)(Me, AddressOf GRDProductClassChanged)
         Messenger.Default.Register(Of ShowSelectionScreenMessage)(Me, AddressOf HandleShowSelectionScreen)
+        Messenger.Default.Register(Of ToggleProductType)(Me, AddressOf ProjectStateChanged)
+    End Sub
+
+    ''' <summary>
+    ''' The workspace buttons' gates read the project's state, so they are asked again.
+    ''' </summary>
+    Private Sub ProjectStateChanged(ByVal o As ToggleProductType)
+        System.Windows.Input.CommandManager.InvalidateRequerySuggested()
     End Sub
 
     Public Sub LoadGRDItem(ByVal o As ShowScreenGRDMessage)
