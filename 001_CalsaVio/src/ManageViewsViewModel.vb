@@ -717,9 +717,7 @@ Public Class ManageViewsViewModel
                 Next
             End If
 
-            If (lstChosenFields.Count > 0) Then
-                PopulateChosenFields(lstChosenFields)
-            End If
+            PopulateChosenFields(lstChosenFields)
             ' Leaves each field in only one of the two listboxes.
             RemoveDuplicateFields(AllowableFields, ChosenFields)
 
@@ -1155,8 +1153,8 @@ Public Class ManageViewsViewModel
     ''' <remarks></remarks>
     Public Sub MoveDown()
         Dim iIndexOf As Int16 = ChosenFields.IndexOf(ChosenSelected)
-        ' The last item stays where it is.
-        If iIndexOf < ChosenFields.Count - 1 And ChosenSelected <> "" Then
+        ' The last item stays where it is; an item not in the list (-1) does not move.
+        If iIndexOf >= 0 And iIndexOf < ChosenFields.Count - 1 And ChosenSelected <> "" Then
             ChosenFields.Move(iIndexOf, iIndexOf + 1)
         End If
     End Sub
@@ -1271,7 +1269,7 @@ Public Class ManageViewsViewModel
         If String.IsNullOrEmpty(ScheduleDescription) Then
             Return "Enter schedule description"
         ElseIf ScheduleDescription.Length > maxCharError Then
-            Return "Length of schedule name must be less than maximum allowed characters (" + CStr(maxCharError) + ")"
+            Return "Length of schedule description must be less than maximum allowed characters (" + CStr(maxCharError) + ")"
         Else
             Return String.Empty
         End If

@@ -158,7 +158,7 @@ Public Class ScheduleViewModel
         ' The logo visibility is only refreshed for Excel output. With CSV it keeps its previous
         ' value.
         If Me.IsExcel = True Then
-            _IncludeLogoVisible = CType(Globals.SafeGetBln(sFileLocation, False), Visibility)
+            _IncludeLogoVisible = If(Globals.SafeGetBln(sFileLocation, False), Visibility.Visible, Visibility.Collapsed)
             RaisePropertyChanged("IncludeLogoVisible")
         End If
 
@@ -293,24 +293,6 @@ Public Class ScheduleViewModel
         UpdateSchedulesInManageWindow(False)
 
     End Sub
-
-    ''' <summary>
-    ''' Upper-cases the names so the case-sensitive Contains in IsValidScheduleFormat matches the
-    ''' upper-cased FieldList. A table with no columns gives an empty array, which makes the view
-    ''' invalid.
-    ''' </summary>
-    Private Function GetTableColumnsUpperCase(dt As DataTable) As String()
-        Dim arrColNames As String() = New String() {}
-
-        If dt.Columns.Count > 0 Then
-            ReDim arrColNames(dt.Columns.Count - 1)
-            For i = 0 To dt.Columns.Count - 1
-                arrColNames(i) = dt.Columns(i).ColumnName.ToUpper
-            Next
-
-        End If
-        Return arrColNames
-    End Function
 
 
 #Region "Managed Views.  These are all the methods for handling tabs and grids via views throughout the lifetime of Managed Schedules "
@@ -665,73 +647,6 @@ Public Class ScheduleViewModel
         Return True
     End Function
 
-    ''' <summary>
-    ''' Does the data table(view) contained all the fields from the DB fieldlist
-    ''' Verrifies the schedule type is valid
-    ''' </summary>
-    ''' <param name="sScheduleType"></param>
-    ''' <param name="dr">Row for the view to validity check</param>
-    ''' <returns></returns>
-    ''' <remarks></remarks>
-    Private Function IsValidScheduleFormat(sScheduleType As String, dr As DataRow) As Boolean
-        Dim bValid As Boolean = True
-        If dr IsNot Nothing Then
-
-            Dim dtSchedule As DataTable = Nothing
-            Dim sFieldList As String
-            Dim arrFieldsToTest As String()
-            Dim arrColumns As String() = New String() {}
-            Dim lstInvalidFields As New List(Of String)
-            Dim sField As String
-            Dim strName As String
-            Dim oRegex As New System.Text.RegularExpressions.Regex("\s+")
-
-            sScheduleType = Globals.SafeGet(dr("ScheduleType"), "").ToUpper()
-            strName = Globals.SafeGet(dr("ScheduleName"), "")
-            ' All whitespace is removed and the list is upper-cased. Example: "ID, Tag ,Model"
-            ' becomes "ID,TAG,MODEL". Each name must be a column of the master table for that
-            ' type. AUTO is checked against the TU master table.
-            sFieldList = oRegex.Replace(Globals.SafeGet(dr("FieldList"), ""), "").ToUpper()
-            ' An empty FieldList splits into one empty name, which never matches a column, so the
-            ' view is invalid. Bracketed names or aliases fail in the same way. LoadTUSchedule and
-            ' its siblings put FieldList into SELECT as written.
-            arrFieldsToTest = sFieldList.Split(",")
-
-            If arrColumns.Length = 0 Then
-
-                Select Case sScheduleType
-                    Case "TU"
-                        dtSchedule = New UserDataDataSet.TUMasterScheduleDataTable
-                        arrColumns = GetTableColumnsUpperCase(dtSchedule)
-
-                    Case "GRD"
-                        dtSchedule = New UserDataDataSet.GRDMasterScheduleDataTable
-                        arrColumns = GetTableColumnsUpperCase(dtSchedule)
-
-                    Case "SL"
-                        dtSchedule = New UserDataDataSet.SLMasterScheduleDataTable
-                        arrColumns = GetTableColumnsUpperCase(dtSchedule)
-
-                    Case "AUTO"
-                        dtSchedule = New UserDataDataSet.TUMasterScheduleDataTable
-                        arrColumns = GetTableColumnsUpperCase(dtSchedule)
-
-                End Select
-            End If
-
-            If arrFieldsToTest.Length = 0 OrElse arrColumns.Length = 0 Then
-                Return False
-            Else
-                For Each sField In arrFieldsToTest
-                    If arrColumns.Contains(sField) = False Then
-                        Return False
-                    End If
-                Next
-            End If
-        End If
-        Return bValid
-
-    End Function
 
 
     ''' <summary>
@@ -865,118 +780,6 @@ Public Class ScheduleViewModel
 
     End Sub
 
-    ''' <summary>
-    ''' Drops string columns that are null or empty in every row of each table. Columns of other
-    ''' types are always kept. A table with no rows keeps all columns, because there is nothing to
-    ''' judge.
-    ''' </summary>
-    Public Shared Sub RemoveColumnsWithoutData(ds As DataSet)
-        If ds Is Nothing = False Then
-            For Each dt As DataTable In ds.Tables
-                If dt.Rows.Count > 0 Then
-                    Dim dr As DataRow
-                    ' The loop runs backwards because removing a column shifts the indexes of the
-                    ' later ones.
-                    For i = dt.Columns.Count - 1 To 0 Step -1
-                        Dim dc As DataColumn
-                        dc = dt.Columns(i)
-                        'Only remove strings
-                        If dc.DataType Is GetType(String) Then
-                            Dim bRemove As Boolean = True
-                            For Each dr In dt.Rows
-                                If bRemove = True Then
-                                    If ColumnHasValue(dr.Item(dc)) = True Then
-                                        bRemove = False
-                                        Exit For
-                                    End If
-                                End If
-                            Next
-                            If bRemove = True Then
-                                dt.Columns.Remove(dc.ColumnName)
-                            End If
-                        End If
-                    Next
-                End If
-            Next
-            ds.AcceptChanges()
-        End If
-    End Sub
-
-    Public Shared Sub RemoveColumnsWithoutData(dt As DataTable)
-        If dt IsNot Nothing Then
-            If dt.Rows.Count > 0 Then
-                Dim dr As DataRow
-                For i = dt.Columns.Count - 1 To 0 Step -1
-                    Dim dc As DataColumn
-                    dc = dt.Columns(i)
-                    'Only remove strings
-                    If dc.DataType Is GetType(String) Then
-                        Dim bRemove As Boolean = True
-                        For Each dr In dt.Rows
-                            If bRemove = True Then
-                                If ColumnHasValue(dr.Item(dc)) = True Then
-                                    bRemove = False
-                                    Exit For
-                                End If
-                            End If
-                        Next
-                        If bRemove = True Then
-                            dt.Columns.Remove(dc.ColumnName)
-                        End If
-                    End If
-                Next
-            End If
-            dt.AcceptChanges()
-        End If
-
-    End Sub
-
-    ''' <summary>
-    ''' Whitespace counts as a value, because only the empty string is treated as empty.
-    ''' </summary>
-    Public Shared Function ColumnHasValue(cell As Object) As Boolean
-        If Globals.SafeGet(cell, String.Empty) <> String.Empty Then
-            Return True
-        End If
-        Return False
-    End Function
-
-    ''' <summary>
-    ''' Uses the same rule as RemoveColumnsWithoutData, but only collects the names without changing
-    ''' the table. Names come out last column first.
-    ''' </summary>
-    Public Shared Function GetEmptyColumnsToRemove(dt As DataTable) As List(Of String)
-        Dim lstNames As New List(Of String)
-        If dt Is Nothing Then
-            Return lstNames
-        End If
-
-        If dt.Rows.Count > 0 Then
-            Dim dr As DataRow
-            For i = dt.Columns.Count - 1 To 0 Step -1
-                Dim dc As DataColumn
-                dc = dt.Columns(i)
-                'Only remove strings
-                If dc.DataType Is GetType(String) Then
-                    Dim bRemove As Boolean = True
-                    For Each dr In dt.Rows
-                        If bRemove = True Then
-                            If ColumnHasValue(dr.Item(dc)) = True Then
-                                bRemove = False
-                                Exit For
-                            End If
-                        End If
-                    Next
-                    If bRemove = True Then
-                        lstNames.Add(dc.ColumnName)
-                    End If
-                End If
-            Next
-        End If
-
-        Return lstNames
-
-    End Function
 
 
 #End Region
@@ -1147,7 +950,13 @@ Public Class ScheduleViewModel
         End If
         Globals.gCurrentProject.UpdateCurrentLineNumber(Globals.gCurrentProject.SLFamily)
 
-        Globals.gCurrentProject.UpdateProjectEmpty(m_TUScheduleDataset, m_GRDScheduleDataset)
+        ' Silencers count as well: with SL rows the SL set stands in for the GRD one, so a
+        ' silencer-only project is not reported empty.
+        If m_SLScheduleDataset.Tables(0).Rows.Count > 0 Then
+            Globals.gCurrentProject.UpdateProjectEmpty(m_TUScheduleDataset, m_SLScheduleDataset)
+        Else
+            Globals.gCurrentProject.UpdateProjectEmpty(m_TUScheduleDataset, m_GRDScheduleDataset)
+        End If
 
         'Set the currently active tab.
         Dim iSavedActiveScheduleTab As Integer = Globals.gSelectedScheduleTab
@@ -1454,7 +1263,7 @@ Public Class ScheduleViewModel
         End Get
         Set(value As DataTable)
             m_IEOutputTable = value
-            RaisePropertyChanged("ExportOutputTable")
+            RaisePropertyChanged("ExportOutputsTable")
             RaisePropertyChanged("ImportInputsTable")
         End Set
     End Property
@@ -1523,44 +1332,6 @@ Public Class ScheduleViewModel
         Return dt
     End Function
 
-    ''' <summary>
-    ''' Moves each listed column that exists to the next ordinal and skips missing names. Example:
-    ''' columns A,B,C,D with list {C,X,A} gives C,A,B,D.
-    ''' </summary>
-    Public Shared Sub SetColumnsOrder(table As DataTable, columnNames() As String)
-        Dim colIndex As Integer = 0
-        For Each columnName As String In columnNames
-            If table.Columns.Contains(columnName) Then
-                table.Columns(columnName).SetOrdinal(colIndex)
-                colIndex += 1
-            End If
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' Missing names are dropped first, because Columns(name) returns Nothing for them and
-    ''' SetOrdinal would fail. Example: A,B,C,D with {C,X,A} gives C,A,B,D.
-    ''' </summary>
-    Public Shared Sub SetColumnsOrder_Improved(table As DataTable, arrColumnNames() As String)
-        Dim colIndex As Integer = 0
-
-        Dim lstColNames As List(Of String)
-        ''Remove non-existant columns from the current dataset, and be sure ONLY to set the order of the existing columns.
-        '' any mismatch between the two throw an error.
-
-        lstColNames = arrColumnNames.ToList
-        For intColName As Integer = arrColumnNames.Length - 1 To 0 Step -1
-            If table.Columns.Contains(arrColumnNames(intColName)) = False Then
-                lstColNames.Remove(arrColumnNames(intColName))
-            End If
-        Next
-
-        For Each columnName As String In lstColNames
-            table.Columns(columnName).SetOrdinal(colIndex)
-            colIndex += 1
-        Next
-
-    End Sub
 
     ''' <summary>
     ''' Empty schedules are left out, so Tables(0) may be GRD or SL, and the dataset can have no
@@ -1605,8 +1376,339 @@ Public Class ScheduleViewModel
         Return ar
     End Function
 
-    Private Function GetOrderedScheduleDataSet(TableName As String, arrColumns As String()) As DataTable_Set_Placeholder
+    ''' <summary>
+    ''' The shown schedule of TableName (TU, GRD or SL) as one table named after it, its columns in
+    ''' the grid's display order. The column list is kept in GridColumnsDict for the ordering.
+    ''' </summary>
+    Private Function GetOrderedScheduleDataSet(TableName As String, arrColumns As String()) As DataSet
+        Dim ds As New DataSet
+        Dim coll As CollectionViewSource = GetScheduleViewSource(TableName)
+
+        If coll IsNot Nothing AndAlso coll.Source IsNot Nothing Then
+            GridColumnsDict(TableName) = arrColumns
+            ds.Tables.Add(GetOrderedScheduleTable(coll, TableName, arrColumns IsNot Nothing))
+        End If
+        Return ds
     End Function
+
+    ''' <summary>
+    ''' The line-item view source of a schedule type; Nothing for any other name.
+    ''' </summary>
+    Private Function GetScheduleViewSource(sScheduleType As String) As CollectionViewSource
+        Select Case sScheduleType
+            Case "TU"
+                Return TUScheduleViewSource
+            Case "GRD"
+                Return GRDScheduleViewSource
+            Case "SL"
+                Return SLScheduleViewSource
+        End Select
+        Return Nothing
+    End Function
+#End Region
+
+#Region "Order File Export/Import"
+    ''' <summary>
+    ''' Exports the line items of the shown schedule in the chosen export format: all of them, or
+    ''' only those whose check box is set when ExportAllItems is False.
+    ''' </summary>
+    Public Sub ExportToZenrodor()
+        Dim sFamily As String = ConvertViewIndexToName(Globals.gSelectedScheduleTab)
+        Dim coll As CollectionViewSource = GetScheduleViewSource(sFamily)
+        If coll Is Nothing OrElse coll.Source Is Nothing OrElse String.IsNullOrEmpty(SelectedExportType) Then Exit Sub
+
+        Dim dt As DataTable = CType(coll.Source, DataTable).Copy
+        If Not ExportAllItems Then
+            Dim lstIDs As List(Of Integer) = GetFlaggedLineItemIDs(dt)
+            For i As Integer = dt.Rows.Count - 1 To 0 Step -1
+                If Not lstIDs.Contains(Globals.SafeGetInt(dt.Rows(i)("ID"), 0)) Then dt.Rows(i).Delete()
+            Next
+            dt.AcceptChanges()
+        End If
+        If dt.Rows.Count = 0 Then Exit Sub
+
+        ' The exporter reads the rows again from the database table of the same name.
+        dt.TableName = sFamily & "MasterSchedule"
+        Dim dsItems As New DataSet
+        dsItems.Tables.Add(dt)
+
+        Dim oExporter As New FloZenrodorExporter
+        oExporter.StartBasedOnFormat(SelectedExportType, dsItems)
+    End Sub
+
+    Public Sub ImportFromZenrodor()
+        If String.IsNullOrEmpty(SelectedImportType) Then Exit Sub
+
+        Dim oImporter As New FloZenrodorImporter
+        oImporter.StartBasedOnFormat(SelectedImportType)
+    End Sub
+#End Region
+
+#Region "Line Item Operations"
+    Public Sub CalculateLineItem()
+        SendLineItemOperation("CALCULATE")
+    End Sub
+
+    Public Sub SaveLineItem()
+        SendLineItemOperation("SAVE")
+    End Sub
+
+    Public Sub CalcSaveLineItem()
+        SendLineItemOperation("CALCULATESAVE")
+    End Sub
+
+    ''' <summary>
+    ''' Asks the selection screen of the shown schedule to run sOperation on its line item: the
+    ''' selected one, or every checked one when ProcessMultipleLI is set.
+    ''' </summary>
+    Private Sub SendLineItemOperation(sOperation As String)
+        Dim sFamily As String = ConvertViewIndexToName(Globals.gSelectedScheduleTab)
+        Dim coll As CollectionViewSource = GetScheduleViewSource(sFamily)
+        If coll Is Nothing OrElse coll.Source Is Nothing Then Exit Sub
+
+        Dim lstIDs As New List(Of Integer)
+        If ProcessMultipleLI Then
+            lstIDs = GetFlaggedLineItemIDs(CType(coll.Source, DataTable))
+        ElseIf UtilityFunctions.IsValidViewSource(coll, True) Then
+            lstIDs.Add(Globals.SafeGetInt(coll.View.CurrentItem("ID"), 0))
+        End If
+        If lstIDs.Count = 0 Then Exit Sub
+
+        ' The processor only takes a request that its sender has announced.
+        Globals.MyLIProcessor.HandleRequest = True
+        Messenger.Default.Send(New LineItemOperationMessage(sOperation, sFamily, lstIDs, CType(coll.Source, DataTable)))
+    End Sub
+
+    ''' <summary>
+    ''' Saves the checked auto-calculation results as line items of the terminal schedule.
+    ''' </summary>
+    Public Sub SaveSelectedAutoResults()
+        If CalcResultsDatatable Is Nothing Then Exit Sub
+
+        Dim lstIDs As List(Of Integer) = GetFlaggedLineItemIDs(CalcResultsDatatable)
+        If lstIDs.Count = 0 Then Exit Sub
+
+        Dim dtSelected As DataTable = CalcResultsDatatable.Clone
+        For Each dr As DataRow In CalcResultsDatatable.Rows
+            If lstIDs.Contains(Globals.SafeGetInt(dr("ID"), 0)) Then dtSelected.ImportRow(dr)
+        Next
+
+        Globals.MyLIProcessor.HandleRequest = True
+        Messenger.Default.Send(New LineItemOperationMessage("SAVE_AUTO_RESULTS_TO_SCHEDULE", "TU", lstIDs, dtSelected))
+    End Sub
+
+    ''' <summary>
+    ''' Shows the fan curve chart of the result selected in the results grid.
+    ''' </summary>
+    Public Sub HandleShowAutoChart()
+        If UtilityFunctions.IsValidViewSource(CalcResultsViewSource, True) Then
+            Dim resultID As Integer = Globals.SafeGetInt(CalcResultsViewSource.View.CurrentItem("ID"), 0)
+            Messenger.Default.Send(Of ShowChartPopup)(New ShowChartPopup(resultID, True))
+        End If
+    End Sub
+#End Region
+
+#Region "Properties"
+    Protected m_TUScheduleFormatsDataset As DataSet
+    Protected m_GRDScheduleFormatsDataset As DataSet
+    Protected m_SLScheduleFormatsDataset As DataSet
+    Protected m_CalcResultsFormatsDataset As DataSet
+    Protected m_TUScheduleDataset As DataSet
+    Protected m_GRDScheduleDataset As DataSet
+    Protected m_SLScheduleDataset As DataSet
+
+    Private _TUScheduleFormatsViewSource As CollectionViewSource
+    Public Property TUScheduleFormatsViewSource As CollectionViewSource
+        Get
+            Return _TUScheduleFormatsViewSource
+        End Get
+        Set(value As CollectionViewSource)
+            _TUScheduleFormatsViewSource = value
+            RaisePropertyChanged("TUScheduleFormatsViewSource")
+        End Set
+    End Property
+    Private _GRDScheduleFormatsViewSource As CollectionViewSource
+    Public Property GRDScheduleFormatsViewSource As CollectionViewSource
+        Get
+            Return _GRDScheduleFormatsViewSource
+        End Get
+        Set(value As CollectionViewSource)
+            _GRDScheduleFormatsViewSource = value
+            RaisePropertyChanged("GRDScheduleFormatsViewSource")
+        End Set
+    End Property
+    Private _SLScheduleFormatsViewSource As CollectionViewSource
+    Public Property SLScheduleFormatsViewSource As CollectionViewSource
+        Get
+            Return _SLScheduleFormatsViewSource
+        End Get
+        Set(value As CollectionViewSource)
+            _SLScheduleFormatsViewSource = value
+            RaisePropertyChanged("SLScheduleFormatsViewSource")
+        End Set
+    End Property
+    Private _CalcResultsFormatsViewSource As CollectionViewSource
+    Public Property CalcResultsFormatsViewSource As CollectionViewSource
+        Get
+            Return _CalcResultsFormatsViewSource
+        End Get
+        Set(value As CollectionViewSource)
+            _CalcResultsFormatsViewSource = value
+            RaisePropertyChanged("CalcResultsFormatsViewSource")
+        End Set
+    End Property
+    Private _TUScheduleViewSource As CollectionViewSource
+    Public Property TUScheduleViewSource As CollectionViewSource
+        Get
+            Return _TUScheduleViewSource
+        End Get
+        Set(value As CollectionViewSource)
+            _TUScheduleViewSource = value
+            RaisePropertyChanged("TUScheduleViewSource")
+        End Set
+    End Property
+    Private _GRDScheduleViewSource As CollectionViewSource
+    Public Property GRDScheduleViewSource As CollectionViewSource
+        Get
+            Return _GRDScheduleViewSource
+        End Get
+        Set(value As CollectionViewSource)
+            _GRDScheduleViewSource = value
+            RaisePropertyChanged("GRDScheduleViewSource")
+        End Set
+    End Property
+    Private _SLScheduleViewSource As CollectionViewSource
+    Public Property SLScheduleViewSource As CollectionViewSource
+        Get
+            Return _SLScheduleViewSource
+        End Get
+        Set(value As CollectionViewSource)
+            _SLScheduleViewSource = value
+            RaisePropertyChanged("SLScheduleViewSource")
+        End Set
+    End Property
+    Private _CalcResultsViewSource As CollectionViewSource
+    Public Property CalcResultsViewSource As CollectionViewSource
+        Get
+            Return _CalcResultsViewSource
+        End Get
+        Set(value As CollectionViewSource)
+            _CalcResultsViewSource = value
+            RaisePropertyChanged("CalcResultsViewSource")
+        End Set
+    End Property
+    Private _ProcessMultipleLI As Boolean
+    Public Property ProcessMultipleLI As Boolean
+        Get
+            Return _ProcessMultipleLI
+        End Get
+        Set(value As Boolean)
+            _ProcessMultipleLI = value
+            RaisePropertyChanged("ProcessMultipleLI")
+        End Set
+    End Property
+    Private _IsCSV As Boolean
+    Public Property IsCSV As Boolean
+        Get
+            Return _IsCSV
+        End Get
+        Set(value As Boolean)
+            _IsCSV = value
+            RaisePropertyChanged("IsCSV")
+        End Set
+    End Property
+    Private _IsExcel As Boolean
+    Public Property IsExcel As Boolean
+        Get
+            Return _IsExcel
+        End Get
+        Set(value As Boolean)
+            _IsExcel = value
+            RaisePropertyChanged("IsExcel")
+        End Set
+    End Property
+    Private _SaveFileLocation As String = ""
+    Public Property SaveFileLocation As String
+        Get
+            Return _SaveFileLocation
+        End Get
+        Set(value As String)
+            _SaveFileLocation = value
+            RaisePropertyChanged("SaveFileLocation")
+        End Set
+    End Property
+    Private _LogoLocation As String = ""
+    Public Property LogoLocation As String
+        Get
+            Return _LogoLocation
+        End Get
+        Set(value As String)
+            _LogoLocation = value
+            RaisePropertyChanged("LogoLocation")
+        End Set
+    End Property
+    Private _IncludeLogo As Boolean
+    Public Property IncludeLogo As Boolean
+        Get
+            Return _IncludeLogo
+        End Get
+        Set(value As Boolean)
+            _IncludeLogo = value
+            RaisePropertyChanged("IncludeLogo")
+        End Set
+    End Property
+    Private _AutoOpenFile As Boolean
+    Public Property AutoOpenFile As Boolean
+        Get
+            Return _AutoOpenFile
+        End Get
+        Set(value As Boolean)
+            _AutoOpenFile = value
+            RaisePropertyChanged("AutoOpenFile")
+        End Set
+    End Property
+
+    Private _IncludeLogoVisible As Visibility = Visibility.Collapsed
+    Public ReadOnly Property IncludeLogoVisible As Visibility
+        Get
+            Return _IncludeLogoVisible
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Labels, units and conversions of the schedule fields; the grids' column handlers read it.
+    ''' </summary>
+    Public Property ScheduleMetaData As ScheduleFieldMetaData
+
+    ''' <summary>
+    ''' The last auto-calculation results received with ResultsGridUpdateMessage.
+    ''' </summary>
+    Public Property CalcResultsDatatable As DataTable
+
+    ''' <summary>
+    ''' True while the schedule is placed in a selection screen; only then does choosing a line
+    ''' item open it there.
+    ''' </summary>
+    Public Property LoadedInSelectionScreen As Boolean
+
+    ''' <summary>
+    ''' Set by the export button of this instance's view just before it sends ExportToExcelMessage.
+    ''' </summary>
+    Public Property CanExportSchedule As Boolean
+
+    Public Property ExportAllItems As Boolean
+
+    Public Property ManageViewsCommand As RelayCommand
+    Public Property DeleteSelectedCommand As RelayCommand
+    Public Property BrowseLogoCommand As RelayCommand
+    Public Property BrowseSaveLocationCommand As RelayCommand
+    Public Property ExportToZenrodorCommand As RelayCommand
+    Public Property ImportFromZenrodorCommand As RelayCommand
+    Public Property CalculateLineItemCommand As RelayCommand
+    Public Property SaveLineItemCommand As RelayCommand
+    Public Property CalcSaveLICommand As RelayCommand
+    Public Property SaveAutoResultsCommand As RelayCommand
+    Public Property ShowAutoChartCommand As RelayCommand
 #End Region
 
 End Class

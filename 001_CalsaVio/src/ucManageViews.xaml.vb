@@ -4,15 +4,24 @@ Imports GalaSoft.MvvmLight
 Public Class ucManageViews
     Protected vm As ManageViewsViewModel
 
+    Public Sub New()
+        InitializeComponent()
+
+        ' The view model is made here, before ScheduleViewModel.ManageViews sends the
+        ' ManageViewsUpdateMessage it must receive. Close shuts the window holding this control.
+        vm = New ManageViewsViewModel
+        vm.CloseMyView = Sub()
+                             Dim win As Window = Window.GetWindow(Me)
+                             If win IsNot Nothing Then win.Close()
+                         End Sub
+        Me.DataContext = vm
+    End Sub
+
     Private Sub UserControl_Loaded(sender As Object, e As System.Windows.RoutedEventArgs) Handles Me.Loaded
-        ' The added handler brings the selected item of each of the three lists into view on
-        ' Loaded.
-        AddHandler Me.Loaded,
-            Sub(o, ee)
-                If (lbAvailableColumns.SelectedItems.Count > 0) Then lbAvailableColumns.ScrollIntoView(lbAvailableColumns.SelectedItem)
-                If (lbScheduleTypes.SelectedItems.Count > 0) Then lbScheduleTypes.ScrollIntoView(lbScheduleTypes.SelectedItem)
-                If (lbViews.SelectedItems.Count > 0) Then lbViews.ScrollIntoView(lbViews.SelectedItem)
-            End Sub
+        ' Brings the selected item of each of the three lists into view.
+        If (lbAvailableColumns.SelectedItems.Count > 0) Then lbAvailableColumns.ScrollIntoView(lbAvailableColumns.SelectedItem)
+        If (lbScheduleTypes.SelectedItems.Count > 0) Then lbScheduleTypes.ScrollIntoView(lbScheduleTypes.SelectedItem)
+        If (lbViews.SelectedItems.Count > 0) Then lbViews.ScrollIntoView(lbViews.SelectedItem)
     End Sub
 
     ''' <summary>

@@ -381,10 +381,7 @@ Public Class ucSchedule
                 If row IsNot Nothing Then
                     'Prevent Getting Sentinals
                     If Not TypeComparison.IsSentinelObject(row.Item) Then
-                        ' The flag is read here by column index 1, while the write above goes by
-                        ' name. The header box stays right only while DeleteFlag sits at index 1
-                        ' of the row.
-                        If row.Item(1) = True Then
+                        If SafeGetBln(row.Item(DeleteFlagColumn), False) Then
                             nSelectCount += 1
                         Else
                             nDeselect += 1
@@ -424,7 +421,7 @@ Public Class ucSchedule
                 If row IsNot Nothing Then
                     'Prevent Getting Sentinals
                     If Not TypeComparison.IsSentinelObject(row.Item) Then
-                        If row.Item(1) = True Then
+                        If SafeGetBln(row.Item(DeleteFlagColumn), False) Then
                             nSelectCount += 1
                         Else
                             nDeselect += 1
@@ -460,7 +457,7 @@ Public Class ucSchedule
                 If row IsNot Nothing Then
                     'Prevent Getting Sentinals
                     If Not TypeComparison.IsSentinelObject(row.Item) Then
-                        If row.Item(1) = True Then
+                        If SafeGetBln(row.Item(DeleteFlagColumn), False) Then
                             nSelectCount += 1
                         Else
                             nDeselect += 1
@@ -498,7 +495,7 @@ Public Class ucSchedule
                     'Prevent Getting Sentinals
                     If Not TypeComparison.IsSentinelObject(row.Item) Then
                         ' SafeGetBln counts a null flag as not selected.
-                        If SafeGetBln(row.Item(1), False) Then
+                        If SafeGetBln(row.Item(DeleteFlagColumn), False) Then
                             nSelectCount += 1
                         Else
                             nDeselect += 1
@@ -531,7 +528,7 @@ Public Class ucSchedule
                 If row IsNot Nothing Then
                     'Prevent Getting Sentinals
                     If Not TypeComparison.IsSentinelObject(row.Item) Then
-                        If SafeGetBln(row.Item(1), False) Then
+                        If SafeGetBln(row.Item(DeleteFlagColumn), False) Then
                             nSelectCount += 1
                         Else
                             nDeselect += 1
@@ -708,6 +705,9 @@ Public Class ucSchedule
         ElseIf gSelectedScheduleTab = 2 Then
             DeletedSelectedRows(SLMasterScheduleDataGrid, "SLMasterSchedule")
         End If
+        ' Reloads the schedules and tells the selection screens of the delete.
+        If Me.MyScheduleViewModel Is Nothing Then SetResourceVariables()
+        Me.MyScheduleViewModel.DeleteSelected()
     End Sub
 
     Private Sub ScheduleTabControl_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles ScheduleTabControl.SelectionChanged
@@ -852,11 +852,6 @@ Public Class ucSchedule
             ' notify listeners that the user asked to show the chart for a specific result
             Messenger.Default.Send(Of ShowChartPopup)(New ShowChartPopup(resultID, bToggle))
         End If
-    End Sub
-
-    Private Sub ShowAutoChart_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles ShowAutoChart.Click
-        ' always show the chart if the button is pressed
-        HandleShowAutoChart(True)
     End Sub
 
     Private Sub CalcResultsDataGrid_SelectionChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles CalcResultsDataGrid.SelectionChanged
