@@ -63,7 +63,7 @@ Public Class ADPICalculator
             CharLength1 = inputs.dCharLen1
             CharLength2 = inputs.dCharLen2
             CeilingHeight = inputs.dCeilHeight
-            CoolingLoad = inputs.dCeilHeight
+            CoolingLoad = inputs.dCoolLoad
             HeatingLoad = inputs.dHeatLoad
             Initialized = True
         Else

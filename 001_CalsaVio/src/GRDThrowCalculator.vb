@@ -385,9 +385,8 @@ Public Class GRDThrowCalculator
                                         ByVal dHeight As Double, _
                                         Optional ByVal dExtraThrowMx As Double = 1)
         Dim dFinalThrowMx As Double = (dExtraThrowMx * ThrowMx1)
-        ' A non-zero table AK is used as is, with the full dCFM. The else branch overwrites AK1
-        ' with the computed value, so calling this again without ReInitialize_Regular takes this
-        ' branch with that AK1 and the undivided dCFM.
+        ' A non-zero table AK is used as is, with the full dCFM. The else branch computes its AK1
+        ' in dAK1 and leaves the table value as it is, so every airflow takes the same branch.
         If (AK1 <> 0) Then
             Throw1H = FormatThrow(CalcThrowGRD(Globals.gCurrentProject.Defaults.ThrowHigh, dCFM, AK1, K2(0), K3(0), K4(0), dFinalThrowMx))
             Throw1M = FormatThrow(CalcThrowGRD(Globals.gCurrentProject.Defaults.ThrowMed, dCFM, AK1, K2(0), K3(0), K4(0), dFinalThrowMx))
@@ -408,7 +407,7 @@ Public Class GRDThrowCalculator
                 ' gives AK1 = 1.6. A CFM formula of "x" then gives a ratio of 0.8, so CFM1 = 0.8 *
                 ' dCFM.
                 dRgr = e.Evaluate()
-                AK1 = dRgr * dCoreArea
+                Dim dAK1 As Double = dRgr * dCoreArea
                 If (RatioCFM1 <> "") Then
                     Dim e2 As New Expression(RatioCFM1, EvaluateOptions.IgnoreCase)
                     e2.Parameters.Add("x", dRgr) '----RgrRatio
@@ -421,13 +420,13 @@ Public Class GRDThrowCalculator
                        & " Height(y)=" & dHeight _
                        & " RatioAKCore=" & dRgr _
                        & " CoreArea=" & dCoreArea _
-                       & " AK1=" & AK1 _
+                       & " AK1=" & dAK1 _
                         & " CFMRatio Formula=" & RatioCFM1 _
                        & " CFM1=" & CFM1)
-                Throw1H = FormatThrow(CalcThrowGRD(Globals.gCurrentProject.Defaults.ThrowHigh, CFM1, AK1, K2(0), K3(0), K4(0), dFinalThrowMx))
-                Throw1M = FormatThrow(CalcThrowGRD(Globals.gCurrentProject.Defaults.ThrowMed, CFM1, AK1, K2(0), K3(0), K4(0), dFinalThrowMx))
-                Throw1L = FormatThrow(CalcThrowGRD(Globals.gCurrentProject.Defaults.ThrowLow, CFM1, AK1, K2(0), K3(0), K4(0), dFinalThrowMx))
-                Throw1_50 = FormatThrow(CalcThrowGRD(50, CFM1, AK1, K2(0), K3(0), K4(0), dFinalThrowMx))
+                Throw1H = FormatThrow(CalcThrowGRD(Globals.gCurrentProject.Defaults.ThrowHigh, CFM1, dAK1, K2(0), K3(0), K4(0), dFinalThrowMx))
+                Throw1M = FormatThrow(CalcThrowGRD(Globals.gCurrentProject.Defaults.ThrowMed, CFM1, dAK1, K2(0), K3(0), K4(0), dFinalThrowMx))
+                Throw1L = FormatThrow(CalcThrowGRD(Globals.gCurrentProject.Defaults.ThrowLow, CFM1, dAK1, K2(0), K3(0), K4(0), dFinalThrowMx))
+                Throw1_50 = FormatThrow(CalcThrowGRD(50, CFM1, dAK1, K2(0), K3(0), K4(0), dFinalThrowMx))
                 Throw1All = String.Format("{0}-{1}-{2}", Throw1H, Throw1M, Throw1L)
             End If
             ' dCfmRatio is not reset here. When RatioCFM2 is empty, CFM2 uses the ratio from the

@@ -138,7 +138,7 @@ Public Class HWCalculations
         iPctGlyVol = inputs.PctGlycol
         strModel = inputs.ModelName
         strCSZ = inputs.CaseSize
-        iCoilHeatingFlow = inputs.CoilHeatAirflow
+        iCoilHeatingFlow = inputs.CoilAirflow
 
         dblMaxGPM = gCurrentProject.Defaults.MaxFluidFlow
         dblMaxCFPD = gCurrentProject.Defaults.MaxFluidPD

@@ -67,7 +67,7 @@ Partial Public Class TUCalculatorEx
    ''' <remarks>If there is any problem, it should return 0.  A value of 0 
    ''' indicates no value was found, and no filter is applied.
    ''' </remarks>
-   Private Shared Function ConvertInletSizeToInletSizeCode(dt As DataTable, strSize As String, IsMetric As Boolean) As Integer
+   Public Shared Function ConvertInletSizeToInletSizeCode(dt As DataTable, strSize As String, IsMetric As Boolean) As Integer
       ' An empty table or no matching description returns 0.
       If dt.Rows.Count > 0 Then
          Dim strFilter As String
@@ -254,7 +254,6 @@ Partial Public Class TUCalculatorEx
             dr("MBHWater") = calcResult.MBH.ToString()
          Else
             Dim kw As Decimal = Convert.ToDecimal(calcResult.MBH)
-            kw = Calculators.Convert_KWtoMBH(kw)
             dr("MBHWater") = kw.ToString()
          End If
 

@@ -30,7 +30,7 @@ Partial Public Class TUCalculatorEx
         strFilter.Append(" AND [UnitSize] = '" & iteration.UnitSize & "'")
         strSort = "Horsepower ASC"
 
-        dData = New Data.DataTable
+        dData = New DataTable
         dData = Globals.FilterAndCopyToTable(Settings.TUDataSet.TUMotorFLA, "", strFilter.ToString, strSort, False)
 
         'If the user has selected a non-default HP, then check to see if it matches one of the rows in the motor FLA
@@ -490,7 +490,7 @@ Partial Public Class TUCalculatorEx
             If kFactor <> 0 AndAlso Globals.SafeGetInt(iMaxPrimaryCFM, 0) <> 0 Then
                 'dPStot = (CFM / Kfactor)^2
                 'Square the flow then divide by the square of k
-                structMinDPS_Cold = CType(-1 * Math.Round(((iMaxPrimaryCFM / kFactor) ^ 2), 2), Double)
+                structMinDPS_Cold = CType(Math.Round(((iMaxPrimaryCFM / kFactor) ^ 2), 2), Double)
             Else
                 structMinDPS_Cold = calcMinDPS_cold_Neg
             End If
@@ -604,8 +604,8 @@ Partial Public Class TUCalculatorEx
         Dim decAirPD As Decimal = AirPD
         Dim sMsg As String
 
-        ' An unparsable MinDPS leaves 0. Any negative value, including the -0.01 default and the
-        ' negative tool result for XEZTS/XEZTA, is replaced by 0.01 below.
+        ' An unparsable MinDPS leaves 0. Any negative value, such as the -0.01 default, is
+        ' replaced by 0.01 below.
         Decimal.TryParse(MinDPS, decTerminalMinDPS)
         ' ERROR -Info from Terminal min DPS unset so prevent crash
         If decTerminalMinDPS < 0 Then

@@ -169,7 +169,7 @@ Partial Public Class TUCalculatorEx
         Try
             Dim hwRows As Integer = 0
 
-            If Settings.HWPanelVisibility = ptrHWPanelVisibility.Visible Then
+            If Settings.HWPanelVisibility = Visibility.Visible Then
                 hwRows = CurrentIteration.HWC_Rows
             End If
             'single Duct are stored in the same radiated tables as single duct reheat
@@ -371,7 +371,7 @@ Partial Public Class TUCalculatorEx
 
             Dim hwRows As Integer = 0
 
-            If Settings.HWPanelVisibility = ptrHWPanelVisibility.Visible Then
+            If Settings.HWPanelVisibility = Visibility.Visible Then
                 hwRows = CurrentIteration.HWC_Rows
             End If
 
@@ -461,11 +461,11 @@ Partial Public Class TUCalculatorEx
                     ' subtracted.
                     soundData.RadiatedFanSoundLevels = Calculators.SubtractArrays(soundData.RadiatedFanSoundLevels, soundData.SoundElbowAttenuation, 0)
                 End If
-                ' There is no zero fallback here as in the single duct path. With an empty profile
-                ' the property keeps whatever value it already held.
+                ' As in the single duct path, zeros stand in for an empty profile.
                 If RadiatedAttenuation IsNot Nothing AndAlso RadiatedAttenuation.Count > 0 Then
                     soundData.RadiatedFanAttenuation = RadiatedAttenuation
-
+                Else
+                    soundData.RadiatedFanAttenuation = New ArrayList({0, 0, 0, 0, 0, 0})
                 End If
 
                 'Subtract attenuation to get attenuated sound power levels
@@ -497,7 +497,8 @@ Partial Public Class TUCalculatorEx
                 soundData.DischargeFanSoundLevels = DischargeSoundLevels
                 If DischargeFanAttenuation IsNot Nothing AndAlso DischargeFanAttenuation.Count > 0 Then
                     soundData.DischargeFanAttenuation = DischargeFanAttenuation
-
+                Else
+                    soundData.DischargeFanAttenuation = New ArrayList({0, 0, 0, 0, 0, 0})
                 End If
 
 
@@ -532,7 +533,8 @@ Partial Public Class TUCalculatorEx
                 End If
                 If RadiatedAttenuation IsNot Nothing AndAlso RadiatedAttenuation.Count > 0 Then
                     soundData.RadiatedFanPRIAttenuation = RadiatedAttenuation
-
+                Else
+                    soundData.RadiatedFanPRIAttenuation = New ArrayList({0, 0, 0, 0, 0, 0})
                 End If
 
                 'Subtract attenuation to get attenuated sound power levels

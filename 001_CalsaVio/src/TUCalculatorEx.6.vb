@@ -380,7 +380,7 @@ Partial Public Class TUCalculatorEx
 
         If cntEqualToMax = 0 Then
             'No equal maxima so find the max, set scMaxNC to that binding, and quit!
-            scMaxNC = listSoundCriteria.OrderByDescending(Function(m) m.CriteriaValue).OrderByDescending(Function(m) m.ReturnMessage).FirstOrDefault
+            scMaxNC = listSoundCriteria.OrderByDescending(Function(m) m.CriteriaValue).ThenByDescending(Function(m) m.ReturnMessage).FirstOrDefault
             scMaxNC.OctaveBand = Regex.Replace(scMaxNC.OctaveBand, "\D", "")
         End If
 
@@ -473,7 +473,7 @@ Partial Public Class TUCalculatorEx
     ''' <param name="aInput"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function IsValidSoundArray(ByVal aInput As ArrayList) As Boolean
+    Public Shared Function IsValidSoundArray(ByVal aInput As ArrayList) As Boolean
         If aInput Is Nothing Then Return False
         ' Fewer than six entries, or a single entry that does not parse as an integer, makes the
         ' array invalid.

@@ -81,7 +81,7 @@ Partial Public Class TUCalculatorEx
         'Attenuation Profiles (used to get ceiling effect data)
         NewSettings.AttenuationProfileRow = Nothing
         If UtilityFunctions.IsValidViewSource(vm.AttenuationProfilesViewSource, True) Then
-            NewSettings.AttenuationProfileRow = CType(vm.AttenuationProfilesViewSource.View.CurrentItem, DataRow)
+            NewSettings.AttenuationProfileRow = CType(vm.AttenuationProfilesViewSource.View.CurrentItem, DataRowView).Row
         End If
         NewSettings.AttenuationProfiles = vm.AttenuationProfiles
 
@@ -111,6 +111,7 @@ Partial Public Class TUCalculatorEx
         'when SoundElbowAttached is set to NO and the model has a sound elbow that the customer CAN add to the default
         ' then for sound calculations we must adjust (* by 0.9). The calculator uses the select elbow true/false for this
         NewSettings.SoundElbowAttached = vm.SoundElbowAttached
+        NewSettings.BellmouthAttached = vm.BellmouthAttached
 
         'model(s)
         NewSettings.FloModel = vm.FloModel
@@ -140,6 +141,7 @@ Partial Public Class TUCalculatorEx
         NewSettings.PrimaryMaxAirflow = SafeGetInt(vm.SelectedMaxAirFlow, 0)
         NewSettings.PrimaryMinAirflow = SafeGetInt(vm.SelectedMinAirFlow, 0)
         NewSettings.PriMaxAirflowHot = SafeGetInt(vm.PriMaxAirflowHot, 0)
+        NewSettings.PriMinAirflowHot = SafeGetInt(vm.PriMinAirflowHot, 0)
         NewSettings.ReheatAirflow = SafeGetInt(vm.SelectedReheatAirFlow, 0)
         ' PrimaryCFM is recomputed for each iteration in DoCalculations.
         NewSettings.PrimaryCFM = 0 'set this later
@@ -251,7 +253,8 @@ Partial Public Class TUCalculatorEx
         Me.UserCriteria.CasingSize = Me.Settings.CasingSize
         Me.UserCriteria.PrimaryMaxAirflow = Me.Settings.PrimaryMaxAirflow
         Me.UserCriteria.PrimaryMinAirflow = Me.Settings.PrimaryMinAirflow
-        Me.UserCriteria.PrimaryMinAirflowHot = Me.Settings.PriMaxAirflowHot
+        Me.UserCriteria.PrimaryMaxAirflowHot = Me.Settings.PriMaxAirflowHot
+        Me.UserCriteria.PrimaryMinAirflowHot = Me.Settings.PriMinAirflowHot
 
         Me.UserCriteria.DischargeNC = CDec(Me.Settings.DischargeNC)
         Me.UserCriteria.RadiatedNC = CDec(Me.Settings.RadiatedNC)

@@ -31,7 +31,7 @@ Public Class TULineItemSettings
     ''' </summary>
     Public ControlType As String, ControlSide As String, Sensors() As String, SoundProfile As String
     Public PrimaryMaxAirflow As Integer, PrimaryMinAirflow As Integer
-    Public PriMaxAirflowHot As Integer, ReheatAirflow As Integer
+    Public PriMaxAirflowHot As Integer, PriMinAirflowHot As Integer, ReheatAirflow As Integer
     Public PrimaryCFM As Integer, MaxPrimaryCFM As Integer
     Public PrimaryAirTemp As Double, PrimaryAirTempHot As Double, ReturnAirTemp As Double
     Public InletSP As Double, DownstreamSP As Double, MinOperPS As Double, MinOperPS_Cold As Double
