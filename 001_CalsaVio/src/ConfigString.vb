@@ -58,12 +58,11 @@ Public Class ConfigString
                         End If
                     End If
 
-                    'Get code for position
-                    If sCode <> String.Empty Then
-                        FieldNames(lPos) = sCode.Substring(0)
-                    End If
-
                     If lPos > -1 AndAlso lPos < Codes.Count Then
+                        'Get code for position
+                        If sCode <> String.Empty Then
+                            FieldNames(lPos) = sCode.Substring(0)
+                        End If
                         ' A changed OPTIONALFEATURES entry stays empty, and an empty default
                         ' here is not replaced by "-". Either way the position is dropped from
                         ' the string.

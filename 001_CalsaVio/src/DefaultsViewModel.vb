@@ -134,6 +134,10 @@ Public Class DefaultsViewModel
     ''' </summary>
     Public Sub CreateDefaultsForNewProject(ByVal nProjectID As Integer)
         ProjectsDefaults = New UserDataDataSet
+        ' The unit switch at the end of SetDefaultsRowToDefaultsDefaults reads IsMetric through the
+        ' view source, so it must exist (over the new table) before the row is built.
+        ProjectsDefaultViewSource = New System.Windows.Data.CollectionViewSource
+        ProjectsDefaultViewSource.Source = ProjectsDefaults.ProjectsDefault
         Dim drDest As UserDataDataSet.ProjectsDefaultRow = ProjectsDefaults.ProjectsDefault.NewProjectsDefaultRow
         SetDefaultsRowToDefaultsDefaults(drDest, nProjectID)
         ProjectsDefaults.ProjectsDefault.AddProjectsDefaultRow(drDest)
@@ -945,7 +949,7 @@ Public Class DefaultsViewModel
         Const MaxPercent = 100
 
         If iValue < MinPercent Or iValue > MaxPercent Then
-            sPercentErrMsg = "Value must be between 0 - 100)"
+            sPercentErrMsg = "Value must be between 0 - 100"
         Else
             sPercentErrMsg = ""
         End If
@@ -1010,7 +1014,7 @@ Public Class DefaultsViewModel
         ElseIf CC_MaxFluidPD < CDbl(dMinCC_MaxFluidPD) Then
             sCC_MaxFluidPDErrMsg = "Max Fluid Pressure Drop (Cool Coil) is less than minimum allowed (" & CStr(Calculators.ConvertIfNeeded(CDbl(dMinCC_MaxFluidPD), "FtH2OToMetric")) & ")"
         ElseIf CC_MaxFluidPD > CDbl(dMaxCC_MaxFluidPD) Then
-            sCC_MaxFluidPDErrMsg = "Max Fluid Pressure Drop (Cool Coil) is greater than minimum allowed (" & CStr(Calculators.ConvertIfNeeded(CDbl(dMaxCC_MaxFluidPD), "FtH2OToMetric")) & ")"
+            sCC_MaxFluidPDErrMsg = "Max Fluid Pressure Drop (Cool Coil) is greater than maximum allowed (" & CStr(Calculators.ConvertIfNeeded(CDbl(dMaxCC_MaxFluidPD), "FtH2OToMetric")) & ")"
         Else
             sCC_MaxFluidPDErrMsg = String.Empty
         End If
@@ -1229,8 +1233,9 @@ Public Class DefaultsViewModel
         Set(ByVal value As String)
             ' The typed value is rounded down before conversion, so 55.9 becomes 55.
             Dim nValue As Integer = CInt(Math.Floor(SafeGetDbl(value, 0)))
+            nValue = Calculators.ConvertIfNeeded(nValue, "CelsiusToFarenheit")
             If nValue <> ColdAirTemp Then
-                ColdAirTemp = Calculators.ConvertIfNeeded(nValue, "CelsiusToFarenheit")
+                ColdAirTemp = nValue
                 RaisePropertyChanged("ColdAirTempDisplay")
                 RaisePropertyChanged("ColdAirTemp")  'This fires update to Model
             End If
@@ -1268,8 +1273,9 @@ Public Class DefaultsViewModel
         End Get
         Set(ByVal value As String)
             Dim nValue As Integer = CInt(Math.Floor(SafeGetDbl(value, 0)))
+            nValue = Calculators.ConvertIfNeeded(nValue, "CelsiusToFarenheit")
             If nValue <> HotAirTemp Then
-                HotAirTemp = Calculators.ConvertIfNeeded(nValue, "CelsiusToFarenheit")
+                HotAirTemp = nValue
                 RaisePropertyChanged("HotAirTempDisplay")
                 RaisePropertyChanged("HotAirTemp")  'This fires update to Model
             End If
@@ -1307,8 +1313,9 @@ Public Class DefaultsViewModel
         End Get
         Set(ByVal value As String)
             Dim nValue As Integer = CInt(Math.Floor(SafeGetDbl(value, 0)))
+            nValue = Calculators.ConvertIfNeeded(nValue, "CelsiusToFarenheit")
             If nValue <> ReturnAirTemp Then
-                ReturnAirTemp = Calculators.ConvertIfNeeded(nValue, "CelsiusToFarenheit")
+                ReturnAirTemp = nValue
                 RaisePropertyChanged("ReturnAirTempDisplay")
                 RaisePropertyChanged("ReturnAirTemp")  'This fires update to Model
             End If

@@ -96,10 +96,10 @@ Public Class FormatterAndConverter
         Dim str = value.ToString("F2")
 
         If value <> 0.0 Then
-            If value.ToString.StartsWith("0.") Then
+            If str.StartsWith("0.") Then
                 str = str.Substring(1)
-            ElseIf value.ToString.StartsWith("-0.") Then
-                str = "-." & str.Substring(2)
+            ElseIf str.StartsWith("-0.") Then
+                str = "-." & str.Substring(3)
             End If
         ElseIf (bReturnEmptyIfZero) Then
             Return String.Empty

@@ -95,6 +95,7 @@ Partial Public Class ProgramDataDataSet
 
         Public Sub New()
             TableName = "ProductTypes"
+            ProductDataTables.AddColumns(Me, GetType(Integer), "ID")
             ProductDataTables.AddColumns(Me, GetType(String), "Description", "ZenrodorDescription")
         End Sub
 
@@ -132,6 +133,14 @@ Namespace ProgramDataDataSetTableAdapters
 
         Public Overloads Function Fill(table As ProgramDataDataSet.FieldFormatsDataTable) As Integer
             Return FillBySql(table, "SELECT * FROM FieldFormats")
+        End Function
+    End Class
+
+    Partial Public Class ProductTypesTableAdapter
+        Inherits TableAdapterBase
+
+        Public Overloads Function Fill(table As ProgramDataDataSet.ProductTypesDataTable) As Integer
+            Return FillBySql(table, "SELECT * FROM ProductTypes")
         End Function
     End Class
 

@@ -22,7 +22,10 @@ Public Class Project
             Return _Defaults
         End Get
         Set(ByVal value As DefaultsViewModel)
+            ' The replaced view model stops hearing messages meant for the current project.
+            If _Defaults IsNot Nothing AndAlso _Defaults IsNot value Then Messenger.Default.Unregister(_Defaults)
             _Defaults = value
+            RaisePropertyChanged("Defaults")
         End Set
     End Property
 
@@ -143,7 +146,7 @@ Public Class Project
         End Set
     End Property
 
-    Protected _ProductTypeDescription As String
+    Protected _ProductTypeDescription As String = ""
     Public Property ProductTypeDescription() As String
         Get
             Return _ProductTypeDescription
@@ -282,19 +285,51 @@ Public Class Project
             If UBound(rows) >= 0 Then
                 Name = Globals.SafeGet(rows(0)("ProjectName"), "")
                 ProjectNumber = Globals.SafeGet(rows(0)("ProjectNumber"), "")
+                Location = Globals.SafeGet(rows(0)("ProjectLocation"), "")
                 CreatedDate = Globals.SafeGetDate(rows(0)("CreatedDate"), Date.MinValue)
+                SetProductType(Globals.SafeGetInt(rows(0)("ProductTypeID"), 0))
 
                 Defaults = New DefaultsViewModel(nProjectID)
                 LoadedScheduleViews = Globals.SafeGet(rows(0)("ScheduleViews"), "")
             Else
                 Name = ""
                 ProjectNumber = ""
+                Location = ""
+                SetProductType(0)
                 Defaults = New DefaultsViewModel(0)
             End If
         Else
             Name = ""
             ProjectNumber = ""
+            Location = ""
+            SetProductType(0)
             Defaults = New DefaultsViewModel(0)
+        End If
+        If ScheduleTypes Is Nothing Then
+            ScheduleTypes = New ScheduleFieldsDataset.ScheduleTypesDataTable
+            Dim typesAdapter As New ScheduleFieldsDatasetTableAdapters.ScheduleTypesTableAdapter
+            typesAdapter.FillSorted(ScheduleTypes)
+        End If
+        ' The opened project's units reach its defaults screen, the menus and the selection screens.
+        Messenger.Default.Send(New UnitsOfMeasureChanged())
+    End Sub
+
+    ''' <summary>
+    ''' Sets the project's product type and its description from ProductTypes, which is read from
+    ''' the program database the first time. An ID without a row leaves the description empty.
+    ''' </summary>
+    Public Sub SetProductType(ByVal nProductTypeID As Integer)
+        If ProductTypes Is Nothing Then
+            ProductTypes = New ProgramDataDataSet.ProductTypesDataTable
+            Dim typesAdapter As New ProgramDataDataSetTableAdapters.ProductTypesTableAdapter
+            typesAdapter.Fill(ProductTypes)
+        End If
+        ProductTypeID = nProductTypeID
+        Dim typeRow As DataRow = UtilityFunctions.SafeGetRow(ProductTypes, "[ID] = " & nProductTypeID)
+        If typeRow Is Nothing Then
+            ProductTypeDescription = ""
+        Else
+            ProductTypeDescription = Globals.SafeGet(typeRow("Description"), "")
         End If
     End Sub
 
@@ -592,7 +627,7 @@ Public Class Project
 
     ''' <summary>
     ''' Family "AS" requires a SECURITY project and every other family requires STANDARD.
-    ''' ProductTypeDescription must be set before calling, and the match is case-sensitive.
+    ''' ProductTypeDescription is set with the project (SetProductType); the match is case-sensitive.
     ''' </summary>
     Public Function ModelMatchesProjectProductType(ByVal familyCode As String) As Boolean
         Dim bln As Boolean = False

@@ -23,7 +23,7 @@ Public Class UnitConverter
             Return Me.MyMetaData.DashOutput
         ElseIf parameter IsNot Nothing AndAlso Not IsDBNull(parameter) AndAlso parameter.GetType Is GetType(String) Then
             If CStr(parameter) <> "" AndAlso IsNumeric(value) Then
-                Dim expr As Expression = New Expression(CStr(parameter), EvaluateOptions.IgnoreCase)
+                Dim expr As NCalc.Expression = New NCalc.Expression(CStr(parameter), EvaluateOptions.IgnoreCase)
                 ' The formula refers to the value as x, so "x*1000" turns 0.5 into 500.
                 expr.Parameters.Add("x", CDbl(value))
                 Return CDbl(expr.Evaluate())

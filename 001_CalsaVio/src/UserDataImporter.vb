@@ -248,7 +248,7 @@ Public Class UserDataImporter
                   If (bCopyOK AndAlso aDestTableRows.Length > 0) OrElse bHasChange Then
                     If Not hashExcludedTables.Contains(UCase(sTableName)) Then 'do not copy updatelog or updatetypes tables
 
-                      Threading.Thread.Sleep(iDelay)
+                      Global.System.Threading.Thread.Sleep(iDelay)
                       ' The first argument is the source-side table name. It differs from
                       ' sTableName only when the table was renamed.
                       bSuccess = CreateAndRunFullAppendQuery(sDestTablename, sTableName, connOleSource, connOleDest, destTmpFilePath, dtUpdated)
@@ -518,7 +518,7 @@ Public Class UserDataImporter
         ucProgress.MyDialogResult = MessageBoxResult.OK
         ' Completion runs on the UI thread, so this pause keeps the final message visible for 2
         ' seconds before closing.
-        Threading.Thread.Sleep(2000)
+        Global.System.Threading.Thread.Sleep(2000)
         ucProgress.Close()
       Else
         ucProgress.ShowButtons(True, False)
