@@ -183,7 +183,7 @@ Public Class ConfigStringMaker
                 ' The keyword column follows bImported, so imported configs match on
                 ' ImportedKeyword. Only rows with Change set are returned, so fixed positions keep
                 ' their defaults.
-                sSelect += String.Format(" AND ([{0}] <> '' AND [{0}] IS NOT NULL) AND [Change]", sKeywordCol)
+                sSelect += String.Format(" AND ([{0}] <> '' OR [{0}] IS NOT NULL) AND [Change]", sKeywordCol)
                 rowsOptions = Me.ConfigDataSet.FloConfigOptions.Select(sSelect)
             Catch ex As Exception
 
