@@ -146,8 +146,20 @@ Public Class DaldavanEmail
 
     End Sub
 
+    ''' <summary>
+    ''' A client of the relay that the settings name, or of the program's own when they name none.
+    ''' </summary>
+    Private Shared Function CreateClient() As System.Net.Mail.SmtpClient
+        Dim sHost As String = If(String.IsNullOrEmpty(My.Settings.SupportSmtpHost), HOST_NAME, My.Settings.SupportSmtpHost)
+        Dim nPort As Integer = If(My.Settings.SupportSmtpPort > 0, My.Settings.SupportSmtpPort, PORT_NUMBER)
+        Return New System.Net.Mail.SmtpClient(sHost, nPort)
+    End Function
+
+    ''' <summary>
+    ''' Sends the mail and disposes it; a send error reaches the caller.
+    ''' </summary>
     Public Sub Send(ByVal mail As System.Net.Mail.MailMessage, ByVal bSendToDevTeam As Boolean)
-        Dim client As New System.Net.Mail.SmtpClient(HOST_NAME, PORT_NUMBER)
+        Dim client As System.Net.Mail.SmtpClient = CreateClient()
         Dim basicAuthenticationInfo As New System.Net.NetworkCredential(SMTP_USER_NAME, SMTP_PASSWORD)
         client.UseDefaultCredentials = False
         client.Credentials = basicAuthenticationInfo
@@ -159,13 +171,8 @@ Public Class DaldavanEmail
                 mail.To.Add("developer3@mailer.example")
             End If
             client.Send(mail)
-        Catch ex As Exception
-            Err.Clear()
-        End Try
-        Try
+        Finally
             mail.Dispose()
-        Catch ex As Exception
-            Err.Clear()
         End Try
     End Sub
 
@@ -222,7 +229,7 @@ Public Class DaldavanEmail
             mail.IsBodyHtml = False
         End If
         ' Send Mail
-        Dim client As New System.Net.Mail.SmtpClient(HOST_NAME, PORT_NUMBER)
+        Dim client As System.Net.Mail.SmtpClient = CreateClient()
         Dim basicAuthenticationInfo As New System.Net.NetworkCredential(SMTP_USER_NAME, SMTP_PASSWORD)
         client.UseDefaultCredentials = False
         client.Credentials = basicAuthenticationInfo

@@ -36,6 +36,36 @@ Namespace My
                 Return CType(Me("ProgramDataConnectionString"), String)
             End Get
         End Property
+
+        ''' <summary>
+        ''' SMTP relay of the support mail; empty for the program's own relay.
+        ''' </summary>
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property SupportSmtpHost() As String
+            Get
+                Return CType(Me("SupportSmtpHost"), String)
+            End Get
+            Set(value As String)
+                Me("SupportSmtpHost") = value
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' Port of that relay; 0 for the program's own.
+        ''' </summary>
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("0")>
+        Public Property SupportSmtpPort() As Integer
+            Get
+                Return CType(Me("SupportSmtpPort"), Integer)
+            End Get
+            Set(value As Integer)
+                Me("SupportSmtpPort") = value
+            End Set
+        End Property
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),
