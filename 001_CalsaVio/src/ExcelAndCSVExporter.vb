@@ -186,10 +186,10 @@ Public Class ExcelAndCSVExporter
     End Sub
 
     ''' <summary>
-    ''' Case-sensitive substring test, so ".XLSX" fails and ".xlsx" anywhere in the path passes.
+    ''' Substring test ignoring case, so ".xlsx" or ".XLSX" anywhere in the path passes.
     ''' </summary>
     Private Function UserSelectedValidFilePath(path As String) As Boolean
-        If Not String.IsNullOrEmpty(path) AndAlso path.Contains(".xlsx") Then
+        If Not String.IsNullOrEmpty(path) AndAlso path.IndexOf(".xlsx", StringComparison.OrdinalIgnoreCase) >= 0 Then
             Return True
         End If
         Return False
@@ -441,10 +441,12 @@ Public Class ExcelAndCSVExporter
                 ScheduleMetaData.GetMetaData(dt.Columns(iColPtr).ColumnName, sScheduleType)
                 If ScheduleMetaData.FieldLabel <> "" Then
                     Dim sHeading = ""
-                    If ScheduleMetaData.UoMIMperial <> "" Then
+                    ' Metric projects write metric values (below), so their headings name the metric unit.
+                    Dim sUoM As String = If(Globals.gCurrentProject.Defaults.IsMetric, ScheduleMetaData.UoMMetric, ScheduleMetaData.UoMIMperial)
+                    If sUoM <> "" Then
                         ' Label and unit become two lines in the wrapped heading cell, the unit in
                         ' parentheses.
-                        sHeading = ScheduleMetaData.FieldLabel & vbCrLf & "(" & ScheduleMetaData.UoMIMperial & ")"
+                        sHeading = ScheduleMetaData.FieldLabel & vbCrLf & "(" & sUoM & ")"
                     Else
                         sHeading = ScheduleMetaData.FieldLabel
                     End If
@@ -463,13 +465,19 @@ Public Class ExcelAndCSVExporter
                             ' Convert the string to a metric string.
                             Dim oMetricString As New UnitConverter(ScheduleMetaData.DeepCopy)
                             Dim cMetricValue As Decimal
-                            cMetricValue = CDec(oMetricString.Convert(dt.Rows(iRowPtr)(iColPtr), dt.Columns(iColPtr).DataType, ScheduleMetaData.ImperialToMetricFormula, Globals.GlobalizationProvider))
-                            ' Rounds by formatting and parsing back, e.g. 12.345 with "0.0" gives
-                            ' 12.3. Both steps use the current culture.
-                            cMetricValue = CDec(cMetricValue.ToString(ScheduleMetaData.StringFormatMetric))
+                            Dim oConverted As Object = oMetricString.Convert(dt.Rows(iRowPtr)(iColPtr), dt.Columns(iColPtr).DataType, ScheduleMetaData.ImperialToMetricFormula, Globals.GlobalizationProvider)
+                            If IsNumeric(oConverted) Then
+                                cMetricValue = CDec(oConverted)
+                                ' Rounds by formatting and parsing back, e.g. 12.345 with "0.0" gives
+                                ' 12.3. Both steps use the current culture.
+                                cMetricValue = CDec(cMetricValue.ToString(ScheduleMetaData.StringFormatMetric))
 
-                            ' Now save the metric value.
-                            aDat(iRowPtr + 1, iColPtr) = cMetricValue
+                                ' Now save the metric value.
+                                aDat(iRowPtr + 1, iColPtr) = cMetricValue
+                            Else
+                                ' The converter's dash text for values at or below the field's threshold.
+                                aDat(iRowPtr + 1, iColPtr) = oConverted
+                            End If
                         Else
                             ' Non-numeric text in a number field is kept as is.
                             aDat(iRowPtr + 1, iColPtr) = dt.Rows(iRowPtr)(iColPtr)
@@ -533,9 +541,8 @@ Public Class ExcelAndCSVExporter
 
     End Sub
     ''' <summary>
-    ''' Header rows are written unquoted, with a space after each cell. Headings and values are
-    ''' double-quoted, and each line ends with a space and CRLF. GetBytes writes UTF-8 without a
-    ''' byte order mark.
+    ''' Header rows, headings and values are double-quoted (embedded quotes doubled). Heading and
+    ''' value lines end with a space and CRLF. GetBytes writes UTF-8 without a byte order mark.
     ''' </summary>
     Public Function csvBytesWriter(ByRef dTable As DataTable, ScheduleMetaData As ScheduleFieldMetaData, sScheduleType As String, bOutputHeader As Boolean) As Byte()
         ' FLO mod(10/13/13): Change to use excel delimited instead of CSV so it works with row headings.
@@ -556,7 +563,7 @@ Public Class ExcelAndCSVExporter
             For iRowCtr = 0 To headRows - 1
                 For iColCtr = 0 To headColumns - 1
                     Dim headCell As String = Convert.ToString(headerData(iRowCtr, iColCtr))
-                    buffer.Append(headCell & " ")
+                    buffer.Append("""" & headCell.Replace("""", """""") & """")
                     If iColCtr < headColumns - 1 Then
                         buffer.Append(",")
                     Else

@@ -151,7 +151,7 @@ Public Class FloZenrodorImporter
                dsOrder.Tables.Count > 0 AndAlso _
                dsOrder.Version.Rows.Count > 0 Then
                 decSchemaVersion = _
-                    SafeGetDbl(Order.Version.Rows(0)("SchemaVersion"), 0)
+                    SafeGetDbl(dsOrder.Version.Rows(0)("SchemaVersion"), 0)
             End If
 
         Catch ex As Exception
@@ -410,10 +410,10 @@ Public Class FloZenrodorImporter
                 'loop through attached dgv rows (i.e. columns), inserting 
                 Dim sIMCol, sDataType, sFloField, sFloValue As String
                 Dim lstStringValues As New List(Of String)
-                sFloValue = "" ' jic no rows...
                 sbColumns.Append("INSERT INTO " & sTable & " (")
                 sbValues.Append(" VALUES (")
                 For i As Integer = 0 To rowsSchCols.Count - 1
+                    sFloValue = ""
                     sIMCol = SafeGet(rowsSchCols(i), "ScheduleColumn")
                     sDataType = SafeGet(rowsSchCols(i), "DataType").ToUpper
                     sFloField = SafeGet(rowsSchCols(i), "FloLIField")

@@ -144,10 +144,14 @@ Public Class clsExportToExcel
     End Function
 
     ''' <summary>
-    ''' Returns the given row unchanged, so the logos take no rows in the layout.
+    ''' Places the picture at its own size with its top-left corner at where (left, top in points)
+    ''' and returns the first row below it, counted from iRowIndex. A missing file adds nothing and
+    ''' returns iRowIndex.
     ''' </summary>
     Private Function InsertLogo(ByVal _excel As Microsoft.Office.Interop.Excel.Application, ByVal wSheet As Microsoft.Office.Interop.Excel.Worksheet, ByVal strPath As String, ByVal where() As Integer, ByVal iRowIndex As Integer) As Integer
-        Return iRowIndex
+        If Not IO.File.Exists(strPath) Then Return iRowIndex
+        Dim shpLogo As Microsoft.Office.Interop.Excel.Shape = wSheet.Shapes.AddPicture(strPath, Microsoft.Office.Core.MsoTriState.msoFalse, Microsoft.Office.Core.MsoTriState.msoCTrue, where(0), where(1), -1, -1)
+        Return iRowIndex + CInt(Math.Ceiling(shpLogo.Height / wSheet.StandardHeight))
     End Function
 
     ''' <summary>
