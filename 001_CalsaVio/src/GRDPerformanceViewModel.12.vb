@@ -405,6 +405,9 @@ Partial Public Class GRDPerformanceViewModel
             If _SoundChartVisibility <> value Then
                 _SoundChartVisibility = value
                 Me.RaisePropertyChanged("SoundChartVisibility")
+                ' Row_Selected draws only while the chart is visible, so the current row is drawn
+                ' when it is shown.
+                If value = Visibility.Visible Then GenerateChart()
             End If
 
         End Set

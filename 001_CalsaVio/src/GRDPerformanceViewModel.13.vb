@@ -127,8 +127,8 @@ Partial Public Class GRDPerformanceViewModel
     End Sub
 
     ''' <summary>
-    ''' A selection made while the chart is hidden does not regenerate it. The chart stays on the
-    ''' previous row until a selection happens while it is visible.
+    ''' A selection made while the chart is hidden does not regenerate it; showing the chart
+    ''' (SoundChartVisibility) draws the row that is current then.
     ''' </summary>
     Private Sub Row_Selected(sender As Object, e As EventArgs)
 #If Not SILVERLIGHT Then
@@ -259,7 +259,7 @@ Partial Public Class GRDPerformanceViewModel
         If lineID > 0 Then
             Try
                 Using outerConnection As New OleDbConnection(My.Settings.UserDataConnectionString)
-                    Dim ColValUpdateQuery As String = String.Format("UPDATE [{0}] SET [{1}] = {2}", table, column, newValue)
+                    Dim ColValUpdateQuery As String = String.Format(System.Globalization.CultureInfo.InvariantCulture, "UPDATE [{0}] SET [{1}] = {2}", table, column, newValue)
                     ColValUpdateQuery = ColValUpdateQuery & " WHERE [ID] =" & lineID
                     Dim ColValUpdateCmd As New OleDbCommand(ColValUpdateQuery, outerConnection)
                     ColValUpdateCmd.Connection.Open()

@@ -587,6 +587,7 @@ Partial Public Class GRDPerformanceViewModel
         ' Set our mouse icon to a busy cursor. This will be reset when the save
         ' is complete.
         Mouse.OverrideCursor = Cursors.Wait
+        Dim sSavedLineNumber As String = ""
 
         ' Each selected result becomes its own row with its own connection. A failure shows a
         ' message for that row and the loop goes on, so a save can be partial.
@@ -634,6 +635,7 @@ Partial Public Class GRDPerformanceViewModel
                 myCommand.Connection.Open()
                 myCommand.ExecuteNonQuery()
                 myConnection.Close()
+                sSavedLineNumber = Convert.ToString(myCommand.Parameters("LineNumber").Value)
 
                 ' This is sent once per saved row, so listeners may refresh several times in one
                 ' save.
@@ -643,6 +645,9 @@ Partial Public Class GRDPerformanceViewModel
                 Globals.ShowTimedMsgBox("Failed to save item to schedule!", 1)
             End Try
         Next
+        ' A single saved row is now that line, so the next Save updates it instead of inserting it
+        ' again.
+        If SelectedResults.Count = 1 AndAlso sSavedLineNumber <> "" Then LineNumber = sSavedLineNumber
 
         Mouse.OverrideCursor = Nothing
 

@@ -224,7 +224,7 @@ Partial Public Class GRDPerformanceViewModel
                 sInstall = "SIDEWALL"
             End If
             If sInstall <> String.Empty Then
-                Dim iPos As Integer = GetCollPositionFromColumnValue(Me.InstallationViewSource, "Installation", sInstall, False)
+                Dim iPos As Integer = GetCollPositionFromColumnValue(Me.InstallationViewSource, "InstallDesc", sInstall, False)
                 If iPos >= 0 AndAlso Me.InstallationViewSource.View.CurrentPosition <> iPos Then
                     Me.InstallationViewSource.View.MoveCurrentToPosition(iPos)
                 End If

@@ -125,7 +125,7 @@ Partial Public Class GRDPerformanceViewModel
             ' added for lower versions of FloConfig
             If dSavedConfig = 1.0 And dCurrentConfig = 1.1 Then
                 Select Case saFLOConfig(0)
-                    Case "AL", "Al-C", "AL-S"
+                    Case "AL", "AL-C", "AL-S"
                         ' change Models
                         saFLOConfig(0) = Globals.MyModelManager.GetFloModelFromZenrodorModel(saFLOConfig(0), Globals.SafeGet(dr.Item("UnitApplication"), ""))
                         bChanged = True

@@ -376,7 +376,7 @@ Partial Public Class GRDPerformanceViewModel
     Private _Mesh As String
     Protected _MaxCFM As String
     Protected _MinCFM As String
-    Protected _CFMIncrement As String 'Not used
+    Protected _CFMIncrement As String = "None"
 
     Protected _InstallationViewSource As CollectionViewSource
     Protected _InstallationType As String = ""

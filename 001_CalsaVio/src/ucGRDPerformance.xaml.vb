@@ -45,10 +45,13 @@ Public Class ucGRDPerformance
 #Region "Chart events"
     Private Sub btnChartPopup_Click(sender As Object, e As RoutedEventArgs)
         ChartPopup.IsOpen = True
+        ' The view model draws the chart only while it is visible.
+        DataContext.SoundChartVisibility = Visibility.Visible
     End Sub
 
     Private Sub btnCloseChart(sender As Object, e As RoutedEventArgs)
         ChartPopup.IsOpen = False
+        DataContext.SoundChartVisibility = Visibility.Collapsed
     End Sub
 #End Region
 
