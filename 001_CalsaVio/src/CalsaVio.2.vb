@@ -11,7 +11,7 @@ Public Enum ComparisonOperators
     LTE
 End Enum
 Public Enum ChartSources
-    TerminalScreen
+    SelectionScreen
     AutoResultsGrid
 End Enum
 Public Enum ViewAction

@@ -302,14 +302,14 @@ Partial Public Class TUPerformanceViewModel
                     Case "OPERATING_POINT"
                         FanCurveChart.Series(sn).IsVisibleInLegend = True
                         FanCurveChart.Series(sn).ChartType = SeriesChartType.Point
-                        FanCurveChart.Series(sn).Color = Drawing.Color.Red
+                        FanCurveChart.Series(sn).Color = System.Drawing.Color.Red
                         FanCurveChart.Series(sn).LegendText = "Operating Point"
                         FanCurveChart.Series(sn).ToolTip = "#VALY, #VALX"
                         FanCurveChart.Series(sn).MarkerStyle = MarkerStyle.Cross
                         FanCurveChart.Series(sn).MarkerSize = 15
                     Case "MIN_CURVE"
                         FanCurveChart.Series(sn).IsVisibleInLegend = True
-                        FanCurveChart.Series(sn).Color = Drawing.Color.Red
+                        FanCurveChart.Series(sn).Color = System.Drawing.Color.Red
                         FanCurveChart.Series(sn).LegendText = "Min"
                         FanCurveChart.Series(sn).ToolTip = "#VALY, #VALX"
                         FanCurveChart.Series(sn).ChartType = SeriesChartType.Spline
@@ -317,14 +317,14 @@ Partial Public Class TUPerformanceViewModel
 
                     Case "MAX_CURVE"
                         FanCurveChart.Series(sn).IsVisibleInLegend = True
-                        FanCurveChart.Series(sn).Color = Drawing.Color.Blue
+                        FanCurveChart.Series(sn).Color = System.Drawing.Color.Blue
                         FanCurveChart.Series(sn).LegendText = "Max"
                         FanCurveChart.Series(sn).ToolTip = "#VALY, #VALX"
                         FanCurveChart.Series(sn).ChartType = SeriesChartType.Spline
                         FanCurveChart.Series(sn).BorderWidth = 2
                     Case "WARNING"
                         FanCurveChart.Series(sn).IsVisibleInLegend = True
-                        FanCurveChart.Series(sn).Color = Drawing.Color.Green
+                        FanCurveChart.Series(sn).Color = System.Drawing.Color.Green
                         FanCurveChart.Series(sn).LegendText = "Curves Exclude" & vbCrLf & " Filter"
                         FanCurveChart.Series(sn).ToolTip = "#VALY, #VALX"
                         FanCurveChart.Series(sn).ChartType = SeriesChartType.Spline
@@ -333,7 +333,7 @@ Partial Public Class TUPerformanceViewModel
                     ' This branch covers LOWER_DSP, which is drawn but kept out of the legend.
                     Case Else
                         FanCurveChart.Series(sn).IsVisibleInLegend = False
-                        FanCurveChart.Series(sn).Color = Drawing.Color.Blue
+                        FanCurveChart.Series(sn).Color = System.Drawing.Color.Blue
                         FanCurveChart.Series(sn).ToolTip = "#VALY, #VALX"
                         FanCurveChart.Series(sn).ChartType = SeriesChartType.Spline
                         FanCurveChart.Series(sn).BorderWidth = 2

@@ -328,10 +328,9 @@ Partial Public Class TUPerformanceViewModel
 
             Messenger.Default.Send(Of ShowSelectionScreenMessage)(New ShowSelectionScreenMessage(ProductClass))
         Else
-            ' Reselecting the current model does not rerun Model_Selected.
+            ' Reselecting the current model does not rerun Model_Selected; the FloModel setter runs it.
             If sModelCode <> "" AndAlso sModelCode <> FloModel Then
                 FloModel = sModelCode
-                Model_Selected()
             End If
         End If
         AreAllFieldsValid = CheckRequiredFields()

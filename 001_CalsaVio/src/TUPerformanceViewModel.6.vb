@@ -5,7 +5,7 @@ Imports System.ComponentModel
 
 
 Partial Public Class TUPerformanceViewModel
-    Inherits GalaSoft.MvvmLight.ViewModelBase
+    Inherits ViewModelBase
 
 
 #Region " Declarations "

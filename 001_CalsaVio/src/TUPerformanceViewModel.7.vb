@@ -329,10 +329,9 @@ Partial Public Class TUPerformanceViewModel
             End If
         End If
         If CriteriaCountEqual = 0 Then
-            ' With no "=" entry the second OrderByDescending replaces the first as the main key.
-            ' LINQ ordering is stable, so the pick is the greatest ReturnMessage string, with ties
-            ' broken by the highest CriteriaValue.
-            Criteria2 = CriteriaList.OrderByDescending(Function(m) m.CriteriaValue).OrderByDescending(Function(m) m.ReturnMessage).FirstOrDefault
+            ' With no "=" entry the pick is the highest CriteriaValue, with ties broken by the
+            ' greatest ReturnMessage string.
+            Criteria2 = CriteriaList.OrderByDescending(Function(m) m.CriteriaValue).ThenByDescending(Function(m) m.ReturnMessage).FirstOrDefault
             ' An empty alSoundLevels leaves CriteriaList empty, so FirstOrDefault returns Nothing
             ' and this line throws.
             Criteria2.OctaveBand = Regex.Replace(Criteria2.OctaveBand, "\D", "")

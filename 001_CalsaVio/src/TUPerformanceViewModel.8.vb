@@ -446,6 +446,10 @@ Partial Public Class TUPerformanceViewModel
         dblCapacityMBH = Calculators.Convert_KWtoMBH(dblCapacityKW)
       End If
 
+      ' The space heating load enters the LAT formula in MBH, like the capacity.
+      dblSpaceHeatingLoad = Globals.SafeGetDbl(SpaceHeatingLoad, 0)
+      If IsSpaceHeatingLoadKW Then dblSpaceHeatingLoad = Calculators.Convert_KWtoMBH(dblSpaceHeatingLoad)
+
       ' MinLAT must parse as a decimal. A failure is caught below, which records the error and
       ' leaves calc unsuccessful.
       If Not String.IsNullOrEmpty(MinLAT) Then

@@ -112,7 +112,7 @@ Partial Public Class TUPerformanceViewModel
 
     ''' <summary>
     ''' Same pattern as the heating panel, but the defaults depend on mode. CC_CoilLAT is a string:
-    ''' other methods set it to "0", and LAT treats "0" as a value and keeps it.
+    ''' other methods set it to "0", which LAT replaces by its default like an empty value.
     ''' </summary>
     Public Sub DisableCCPropertiesByMethod()
 
@@ -138,7 +138,7 @@ Partial Public Class TUPerformanceViewModel
                 CC_LFT = 0
                 CCapacity = 0
                 CC_LATEnabled = True
-                If String.IsNullOrEmpty(CC_CoilLAT) Then
+                If String.IsNullOrEmpty(CC_CoilLAT) OrElse SafeGetDbl(CC_CoilLAT, 0) = 0 Then
                     Dim tempLAT As Double
 
                     If Not String.IsNullOrEmpty(CoilEAT) Then
@@ -197,7 +197,7 @@ Partial Public Class TUPerformanceViewModel
                 CC_LFT = 0
                 CCapacity = 0
                 CC_LATEnabled = True
-                If String.IsNullOrEmpty(CC_CoilLAT) Then
+                If String.IsNullOrEmpty(CC_CoilLAT) OrElse SafeGetDbl(CC_CoilLAT, 0) = 0 Then
                     Dim tempLAT As Double
 
                     If Not String.IsNullOrEmpty(CoilEAT) Then

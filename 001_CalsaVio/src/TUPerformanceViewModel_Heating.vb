@@ -44,10 +44,10 @@ Partial Public Class TUPerformanceViewModel
             HW_LFT = 0
             HWCapacity = 0
             MinLATEnabled = True
-            ' A default is set only when the field is empty, so a value the user entered is kept.
-            ' The default is one degree above the coil entering air temperature, e.g. 55.0 gives
-            ' 56. With no coil EAT, the project EFT is used.
-            If (MinLAT Is Nothing OrElse MinLAT = "") Then
+            ' A default is set only when the field is empty or holds the 0 the other methods leave,
+            ' so a value the user entered is kept. The default is one degree above the coil
+            ' entering air temperature, e.g. 55.0 gives 56. With no coil EAT, the project EFT is used.
+            If (MinLAT Is Nothing OrElse MinLAT = "" OrElse SafeGetDbl(MinLAT, 0) = 0) Then
                 If Not String.IsNullOrEmpty(CoilEAT) Then
                     MinLAT = CDbl(CoilEAT) + 1
                 Else

@@ -89,7 +89,7 @@ Partial Public Class ucTUPerformance
         ChartPopup.IsOpen = Not (ChartPopup.IsOpen)
 
         ' Now send a message that the Fan Curve chart is visible
-        Messenger.Default.Send(New ShowFanCurveChart(ChartPopup.IsOpen, ChartSources.TerminalScreen, 0))
+        Messenger.Default.Send(New ShowFanCurveChart(ChartPopup.IsOpen, ChartSources.SelectionScreen, 0))
     End Sub
 
     Private Sub HandleShowChartPopup(ByVal msg As ShowChartPopup)
