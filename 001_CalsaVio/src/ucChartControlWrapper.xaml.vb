@@ -20,7 +20,7 @@ Partial Public Class ucChartControlWrapper
 
     'addition of dependency property formally bound to this control (it's value can be specified in XAML using a binding to a
     'control there)
-    Public Shared Property ChartProperty As DependencyProperty = DependencyProperty.Register("ChartObject", GetType(Forms.DataVisualization.Charting.Chart), GetType(ucChartControlWrapper), New UIPropertyMetadata(Nothing, AddressOf OnChartPropertyChanged))
+    Public Shared ReadOnly ChartObjectProperty As DependencyProperty = DependencyProperty.Register("ChartObject", GetType(Forms.DataVisualization.Charting.Chart), GetType(ucChartControlWrapper), New UIPropertyMetadata(Nothing, AddressOf OnChartPropertyChanged))
 
     ''' <summary>
     ''' Bindings and XAML call SetValue directly and skip this setter. Side effects therefore belong
@@ -28,10 +28,10 @@ Partial Public Class ucChartControlWrapper
     ''' </summary>
     Public Property ChartObject As Forms.DataVisualization.Charting.Chart
         Get
-            Return CType(Me.GetValue(ChartProperty), Forms.DataVisualization.Charting.Chart)
+            Return CType(Me.GetValue(ChartObjectProperty), Forms.DataVisualization.Charting.Chart)
         End Get
         Set(value As Forms.DataVisualization.Charting.Chart)
-            Me.SetValue(ChartProperty, value)
+            Me.SetValue(ChartObjectProperty, value)
         End Set
     End Property
 
