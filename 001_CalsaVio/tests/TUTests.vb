@@ -1,0 +1,84 @@
+Imports GalaSoft.MvvmLight.Messaging
+
+''' <summary>
+''' Logic the terminal-unit jobs rest on (the view model itself holds WPF types and does not load
+''' under Mono).
+''' </summary>
+Public Class TUTests
+
+    ''' <summary>
+    ''' Save auto results: the schedule's request for several TU lines reaches the TU view model as a
+    ''' SaveCalcResultsMessage for the TU tab with the chosen rows.
+    ''' </summary>
+    <Fact>
+    Public Sub SaveAutoResultsRequestReachesTheTUSaver()
+        Dim dt As New DataTable
+        dt.Columns.Add("ID", GetType(Integer))
+        dt.Rows.Add(1)
+        dt.Rows.Add(2)
+        Dim received As SaveCalcResultsMessage = Nothing
+        Dim recipient As New Object
+        Messenger.Default.Register(Of SaveCalcResultsMessage)(recipient, Sub(m) received = m)
+        Try
+            Dim proc As New LineItemProcessor
+            proc.ProcessMultipleLineItems(New LineItemOperationMessage("SAVE_AUTO_RESULTS_TO_SCHEDULE", "TU", New List(Of Integer)({1, 2}), dt))
+        Finally
+            Messenger.Default.Unregister(recipient)
+        End Try
+        Assert.NotNull(received)
+        Assert.Equal(CInt(FamilyTypes.TU), received.ScheduleTab)
+        Assert.Same(dt, received.dtResults)
+    End Sub
+
+    ''' <summary>
+    ''' A line item request is ignored unless the sender armed the processor (HandleRequest).
+    ''' </summary>
+    <Fact>
+    Public Sub LineItemRequestIsIgnoredUntilArmed()
+        Dim dt As New DataTable
+        Dim count As Integer = 0
+        Dim recipient As New Object
+        Messenger.Default.Register(Of SaveCalcResultsMessage)(recipient, Sub(m) count += 1)
+        Try
+            Dim proc As New LineItemProcessor
+            Dim msg As New LineItemOperationMessage("SAVE_AUTO_RESULTS_TO_SCHEDULE", "TU", New List(Of Integer)({5}), dt)
+            proc.Process(msg, New Object)
+            Assert.Equal(0, count)
+        Finally
+            Messenger.Default.Unregister(recipient)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fan curve chart: the screen's request and the schedule's request carry the chart source the
+    ''' view model tests for.
+    ''' </summary>
+    <Fact>
+    Public Sub FanCurveRequestCarriesTheChartSource()
+        Dim fromScreen As New ShowFanCurveChart(True, ChartSources.SelectionScreen, 0)
+        Dim fromSchedule As New ShowFanCurveChart(True, ChartSources.AutoResultsGrid, 7)
+        Assert.Equal(ChartSources.SelectionScreen, CType(fromScreen.ChartSourceID, ChartSources))
+        Assert.Equal(ChartSources.AutoResultsGrid, CType(fromSchedule.ChartSourceID, ChartSources))
+        Assert.Equal(7, fromSchedule.LineItemID)
+    End Sub
+
+    ''' <summary>
+    ''' Fan box range of the auto engine: min and max fan airflow interpolated at the downstream
+    ''' pressure; below the table there is no range.
+    ''' </summary>
+    <Fact>
+    Public Sub FanFlowRangeIsInterpolatedAtTheDownstreamPressure()
+        Dim dt As New DataTable
+        dt.Columns.Add("DownstreamSP", GetType(Double))
+        dt.Columns.Add("MinCFM", GetType(Integer))
+        dt.Columns.Add("MaxCFM", GetType(Integer))
+        dt.Rows.Add(0.5, 400, 1000)
+        dt.Rows.Add(0.1, 200, 1200)
+        Dim interp As New DataInterpolator
+        Dim result As ArrayList = interp.GetCFMsSingleInterp(0.3, dt, "DownstreamSP")
+        Assert.Equal(300D, CDec(result(0)))
+        Assert.Equal(1100D, CDec(result(1)))
+        Assert.Null(interp.GetCFMsSingleInterp(0.05, dt, "DownstreamSP"))
+    End Sub
+
+End Class
