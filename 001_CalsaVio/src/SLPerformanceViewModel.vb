@@ -89,6 +89,7 @@ Public Class SLPerformanceViewModel
         WasModified = True
         ConfigString = ""
         OpenScheduleMenu = True
+        CFMIncrement = "None"
         SoundChartVisibility = Visibility.Collapsed
         ClearCalcFeedback()
         InitializeCalcSettingsPanel()
@@ -1953,13 +1954,13 @@ Public Class SLPerformanceViewModel
         Dim nHeightMax As Integer
         Dim nWidthMax As Integer
 
-        ' Limit rows need a positive height_max and width_max for the division. An empty or zero
-        ' Width or Height gives 0 modules in that direction, for example "0x1".
+        ' A zero or missing height_max or width_max sets no limit in that direction (1 module). An
+        ' empty or zero Width or Height gives 0 modules in that direction, for example "0x1".
         If dr.Length > 0 Then
             nHeightMax = SafeGetInt(dr(0)("height_max"), 0)
             nWidthMax = SafeGetInt(dr(0)("width_max"), 0)
-            UnitsHigh = CInt(Decimal.Ceiling(nHeight / nHeightMax))
-            UnitsWide = CInt(Decimal.Ceiling(nWidth / nWidthMax))
+            UnitsHigh = If(nHeightMax > 0, CInt(Decimal.Ceiling(nHeight / nHeightMax)), 1)
+            UnitsWide = If(nWidthMax > 0, CInt(Decimal.Ceiling(nWidth / nWidthMax)), 1)
         Else
             ' When no limit set defined, then set the defalt to exactly 1
             UnitsHigh = 1
@@ -2560,6 +2561,9 @@ Public Class SLPerformanceViewModel
             ' Add any initializaiton code here when flexCalc first starts
             bAppJustStarted = False
         End If
+
+        ' Show the Capacity column only for Auto results
+        DisplayOutputColumns(Nothing)
 
         ' A single result is selected automatically. With several results the user must choose one
         ' before saving.

@@ -1,6 +1,7 @@
 Imports System.ComponentModel
 Imports System.Windows
 Imports System.Windows.Controls
+Imports GalaSoft.MvvmLight.Messaging
 
 Partial Public Class ucSLPerformance
     Inherits UserControl
@@ -20,6 +21,10 @@ Partial Public Class ucSLPerformance
     Private Sub ucSLPerformance_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
 
         If (DesignerProperties.GetIsInDesignMode(Me)) Then Return
+
+        'show or hide the output columns the view model names (Capacity only in Auto)
+        Messenger.Default.Unregister(Of ShowOutputColumnsMessage)(Me, AddressOf ShowOutputColumns)
+        Messenger.Default.Register(Of ShowOutputColumnsMessage)(Me, AddressOf ShowOutputColumns)
 
         'NOTE: client side MUST use the global schedule user control because for some reason I am causing 2 object of the
         'schedule user control to exist.  Because of this, proper performance data is not getting shared between the
@@ -50,8 +55,8 @@ Partial Public Class ucSLPerformance
         'set the loaded flag in the selected schedule user control
         SharedViews.ScheduleUC.LoadedInSelectionScreen = True
 
-        'set the performance calculation method (Used to display the add to schedule button in the performance data grid context menu)
-        CType(Me.DataContext, SLPerformanceViewModel).PerfCalculationMethod = "Selection"
+        'set the performance calculation method on the first load only, so a later load keeps "Auto" (Used to display the add to schedule button in the performance data grid context menu)
+        If String.IsNullOrEmpty(CType(Me.DataContext, SLPerformanceViewModel).PerfCalculationMethod) Then CType(Me.DataContext, SLPerformanceViewModel).PerfCalculationMethod = "Selection"
 
     End Sub
 
@@ -59,6 +64,10 @@ Partial Public Class ucSLPerformance
 
     End Sub
 
+
+    Private Sub ShowOutputColumns(o As ShowOutputColumnsMessage)
+        CapacityColumn.Visibility = If(o.Columns("CAPACITY"), Visibility.Visible, Visibility.Collapsed)
+    End Sub
 
     Private Sub btnChartPopup_Click(sender As Object, e As RoutedEventArgs)
         ' With StaysOpen set, the popup stays open until the Close button is clicked.
