@@ -24,6 +24,7 @@ Public Class AttenuationCalculatorViewModel
     Public Property DoCopyCommand As RelayCommand
     Public Property SaveAttenuationElements As RelayCommand
     Public Property ResetProfilesCommand As RelayCommand
+    Public Property ProfileChangedCommand As RelayCommand
 
     Protected AttenuationProfileDetailDataset As New UserDataDataSet
 
@@ -38,6 +39,7 @@ Public Class AttenuationCalculatorViewModel
         DoDeleteCommand = New RelayCommand(AddressOf DoDeleteAttenuationProfile)
         DoCopyCommand = New RelayCommand(AddressOf DoCopyAttenuationProfile)
         ResetProfilesCommand = New RelayCommand(AddressOf DoResetAllAttenuationProfiles)
+        ProfileChangedCommand = New RelayCommand(AddressOf SelectCurrentProfile)
         ' Messages from element views reach this instance through these handlers. Both removal and
         ' modified-state changes trigger a recalculation of the totals.
         GalaSoft.MvvmLight.Messaging.Messenger.Default.Register(Of RemoveAttenuationElementMessage)(Me, AddressOf RemoveAttenuationElement)
@@ -285,6 +287,8 @@ Public Class AttenuationCalculatorViewModel
     ''' </summary>
     Public Sub DoNewAttenuationProfile(Optional ByVal bCheckChanged As Boolean = True)
         DoCheckModified(True)
+        ' -1 makes SaveProfileRecord write the new row instead of the previous profile's.
+        SelectedProfile = -1
         ' The blank row exists only in the dataset until SaveProfileRecord runs da.Update. The
         ' DoCheckModified(True) call above saves the previous profile without a prompt when it
         ' qualifies.
@@ -625,6 +629,16 @@ Public Class AttenuationCalculatorViewModel
     End Sub
 
 
+    ''' <summary>
+    ''' Takes the ID of the profile row the view has just moved to; -1 for a row never saved. The
+    ''' ID it replaces stays in PreviousSelectedProfile for the save of the outgoing profile.
+    ''' </summary>
+    Public Sub SelectCurrentProfile()
+        If IsValidViewSource(AttenuationProfilesViewSource, True) Then
+            SelectedProfile = SafeGetInt(AttenuationProfilesViewSource.View.CurrentItem("ID"), -1)
+        End If
+    End Sub
+
     Private _ChangedProfile As Boolean
     Public Property ChangedProfile As Boolean
         Get
@@ -769,14 +783,14 @@ Public Class AttenuationCalculatorViewModel
                     NumAttElements = AttenuationElements.Count
                     tev.GetInsertionLossLevels(tev.TeeTypeID)
                 Case Else
-                    FixedElementsID = SafeGet(dr("FixedElementsID"), "")
+                    FixedElementsID = SafeGetInt(dr("FixedElementsID"), 0)
                     ' EndReflectionElementNum ignores assignment and always returns the element
                     ' count plus one.
-                    EndReflectionElementNum = SafeGet(dr("Sequence"), "")
-                    EndReflectionDiameter = SafeGet(dr("EndReflectionDiameter"), "")
-                    NumberOfZones = SafeGet(dr("NumberOfZones"), "")
-                    SpaceEffectDistance = SafeGet(dr("RoomDistance"), "")
-                    SpaceEffectVolume = SafeGet(dr("RoomVolume"), "")
+                    EndReflectionElementNum = SafeGetInt(dr("Sequence"), 0)
+                    EndReflectionDiameter = SafeGetDbl(dr("EndReflectionDiameter"), 0)
+                    NumberOfZones = SafeGetInt(dr("NumberOfZones"), 1)
+                    SpaceEffectDistance = SafeGetDbl(dr("RoomDistance"), 0)
+                    SpaceEffectVolume = SafeGetDbl(dr("RoomVolume"), 0)
                     MinCFM = SafeGetInt(dr("MinCFM"), 0)
                     MaxCFM = SafeGetInt(dr("MaxCFM"), 0)
                     ' Levels are computed right after the fixed values are set, because the
@@ -872,7 +886,7 @@ Public Class AttenuationCalculatorViewModel
             Dim PowerValue = 2
             Dim CurrentFrequency = 0
             ' frequency loop start
-            For Each dr As Data.DataRow In dtFrequency.Rows
+            For Each dr As DataRow In dtFrequency.Rows
                 CurrentFrequency = dr("Frequency")
                 ' The diameter is divided by 12 before use. Example: a 12 inch diameter at 125 Hz
                 ' gives 0.7*1127/(pi*125*1) = 2.009, squared 4.036, so 10*log10(5.036) = 7.0 dB.
@@ -912,7 +926,7 @@ Public Class AttenuationCalculatorViewModel
         If Not (SpaceEffectDistance = 0 Or SpaceEffectVolume = 0) Then
             Dim CurrentFrequency = 0
             ' frequency loop start
-            For Each dr As Data.DataRow In dtFrequency.Rows
+            For Each dr As DataRow In dtFrequency.Rows
                 CurrentFrequency = dr("Frequency")
                 ' Example: distance 10, volume 1000 and 1000 Hz give 10 + 15 + 9 - 25 = 9 dB. Both
                 ' inputs are the stored imperial values, not the display values.

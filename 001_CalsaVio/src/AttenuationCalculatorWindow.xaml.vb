@@ -53,6 +53,8 @@ Public Class AttenuationCalculatorWindow
         If Me.Visibility = Windows.Visibility.Visible Then
             If Not cboAttElement.SelectedValue Is Nothing Then
                 AddAttenuationElement(cboAttElement.SelectedValue.ToString)
+                ' Cleared so that the same element type can be added again.
+                cboAttElement.SelectedIndex = -1
             End If
 
         End If
@@ -110,8 +112,10 @@ Public Class AttenuationCalculatorWindow
         ' The panel may not exist yet when the combo first changes selection.
         If spAttenuationElements IsNot Nothing Then
             Dim CalcVm As AttenuationCalculatorViewModel = DirectCast(Resources("AttenuationCalculatorViewModel"), AttenuationCalculatorViewModel)
-            ' The ID is read before the load and written back afterwards, so the selection
-            ' survives the reload.
+            ' The new selection's ID is taken first, so the outgoing profile's ID is kept in
+            ' PreviousSelectedProfile for the save below. It is read before the load and written
+            ' back afterwards, so the selection survives the reload.
+            CalcVm.ProfileChangedCommand.Execute(Nothing)
             Dim CurrProfileID As Integer = CalcVm.SelectedProfile
             ' With no current profile, the elements and the panel are both emptied and nothing is
             ' loaded.

@@ -61,7 +61,7 @@ Public Class CurvedSlotViewModel
     ''' defaults present.
     ''' </summary>
     Private Sub SetDefaults()
-        IsImperial = True
+        IsImperial = Not gCurrentProject.Defaults.IsMetric
         InfoMsgText = String.Empty
         InfoMsgTextVisibility = Visibility.Collapsed
 

@@ -105,10 +105,10 @@ Public Class ElbowViewModel : Inherits AttenuationElementBase
             End If
 
             ' Both bounds are inclusive: a width of 12 matches a row with MinValue 12 and MaxValue
-            ' 24. The displayed width is compared, so it is in metric units when the project is
-            ' metric.
-            Filter.Append(" AND " + WidthDisplay.ToString + " >= MinValue")
-            Filter.Append(" AND MaxValue >= " + WidthDisplay.ToString)
+            ' 24. The ranges are in inches, so the stored width is compared, written with a point
+            ' as the filter syntax needs.
+            Filter.Append(" AND " + Width.ToString(Global.System.Globalization.CultureInfo.InvariantCulture) + " >= MinValue")
+            Filter.Append(" AND MaxValue >= " + Width.ToString(Global.System.Globalization.CultureInfo.InvariantCulture))
             ' Select returns an array of rows. Only the first row in the view is read below, so
             ' overlapping ranges resolve to whichever row comes first.
             Elbow_IL_Levels_ViewSource.Source = m_AHRI885DataSet.TeeAndElbowInsertionLoss.Select(Filter.ToString)

@@ -85,7 +85,7 @@ Public Class MotorFuseViewModel
             If Me.Phase3Checked Then
                 Phase = 3
             End If
-            HeaterAmps = CDec(Calculate_ElectricCoil_Amps(Me.SelectedHeaterVoltage, Phase, CDec(SafeGetDbl(Me.HeaterKW, 0))))
+            HeaterAmps = CDec(TUCalculatorEx.Calculate_ElectricCoil_Amps(Me.SelectedHeaterVoltage, Phase, CDec(SafeGetDbl(Me.HeaterKW, 0))))
             ' The computed heater amps are written back so the user can see the value that fed the
             ' result.
             Me.HeaterAmps = HeaterAmps.ToString
@@ -94,7 +94,7 @@ Public Class MotorFuseViewModel
         End If
 
         ' The result holds MCA at index 0 and MOP at index 1.
-        Dim amps() As Double = Calculate_MCA_MOP(Convert.ToDouble(HeaterAmps), Convert.ToDouble(MotorAmps), False)
+        Dim amps() As Double = TUCalculatorEx.Calculate_MCA_MOP(Convert.ToDouble(HeaterAmps), Convert.ToDouble(MotorAmps), False)
         Me.MCA = CDec(amps(0))
         Me.MOP = CDec(amps(1))
     End Sub

@@ -298,8 +298,8 @@ Public Class SoundPlotterViewModel
             ' Compute NC LEvels ( Input ) NC Levels(AttenData) & DBA Levels
             CalculateNCLevels(NCPlotSoundProfile.InputData1Levels, NCPlotSoundProfile.InputData1NCLevels)
             CalculateNCLevels(NCPlotSoundProfile.AttenData1Levels, NCPlotSoundProfile.AttenData1NCLevels)
-            CalculateDBALevels(NCPlotSoundProfile.InputData1NCLevels, NCPlotSoundProfile.InputData1DBALevels)
-            CalculateDBALevels(NCPlotSoundProfile.AttenData1NCLevels, NCPlotSoundProfile.AttenData1DBALevels)
+            CalculateDBALevels(NCPlotSoundProfile.InputData1Levels, NCPlotSoundProfile.InputData1DBALevels)
+            CalculateDBALevels(NCPlotSoundProfile.AttenData1Levels, NCPlotSoundProfile.AttenData1DBALevels)
 
             ' Default to the decibels measuring scale, and compute Noise Criteria
             Dim soundResult1 As SoundResult = CalculateNoiseCriteria(NCPlotSoundProfile.InputData1NCLevels)
@@ -333,10 +333,10 @@ Public Class SoundPlotterViewModel
             CalculateNCLevels(NCCompareSoundProfile.AttenData1Levels, NCCompareSoundProfile.AttenData1NCLevels)
             CalculateNCLevels(NCCompareSoundProfile.InputData2Levels, NCCompareSoundProfile.InputData2NCLevels)
             CalculateNCLevels(NCCompareSoundProfile.AttenData2Levels, NCCompareSoundProfile.AttenData2NCLevels)
-            CalculateDBALevels(NCCompareSoundProfile.InputData1NCLevels, NCCompareSoundProfile.InputData1DBALevels)
-            CalculateDBALevels(NCCompareSoundProfile.AttenData1NCLevels, NCCompareSoundProfile.AttenData1DBALevels)
-            CalculateDBALevels(NCCompareSoundProfile.InputData2NCLevels, NCCompareSoundProfile.InputData2DBALevels)
-            CalculateDBALevels(NCCompareSoundProfile.AttenData2NCLevels, NCCompareSoundProfile.AttenData2DBALevels)
+            CalculateDBALevels(NCCompareSoundProfile.InputData1Levels, NCCompareSoundProfile.InputData1DBALevels)
+            CalculateDBALevels(NCCompareSoundProfile.AttenData1Levels, NCCompareSoundProfile.AttenData1DBALevels)
+            CalculateDBALevels(NCCompareSoundProfile.InputData2Levels, NCCompareSoundProfile.InputData2DBALevels)
+            CalculateDBALevels(NCCompareSoundProfile.AttenData2Levels, NCCompareSoundProfile.AttenData2DBALevels)
 
             ' Default to the decibels measuring scale, and compute Noise Criteria
             Dim soundResult As List(Of SoundResult) = New List(Of SoundResult)
@@ -368,8 +368,8 @@ Public Class SoundPlotterViewModel
             'Compute NC LEvels & DBA Levels
             CalculateNCLevels(RCPlotSoundProfile.InputData1Levels, RCPlotSoundProfile.InputData1NCLevels)
             CalculateNCLevels(RCPlotSoundProfile.AttenData1Levels, RCPlotSoundProfile.AttenData1NCLevels)
-            CalculateDBALevels(RCPlotSoundProfile.InputData1NCLevels, RCPlotSoundProfile.InputData1DBALevels)
-            CalculateDBALevels(RCPlotSoundProfile.AttenData1NCLevels, RCPlotSoundProfile.AttenData1DBALevels)
+            CalculateDBALevels(RCPlotSoundProfile.InputData1Levels, RCPlotSoundProfile.InputData1DBALevels)
+            CalculateDBALevels(RCPlotSoundProfile.AttenData1Levels, RCPlotSoundProfile.AttenData1DBALevels)
 
             ' Default to the decibels measuring scale, and compute Noise Criteria
             CalculateNoiseCriteria(RCPlotSoundProfile.InputData1NCLevels)
@@ -436,9 +436,10 @@ Public Class SoundPlotterViewModel
         Next
     End Sub
 
-    Private Sub CalculateDBALevels(ByVal lstInput As List(Of Double), ByVal lstOutput As List(Of Double))
+    Private Sub CalculateDBALevels(ByVal lstInput As ObservableCollection(Of Integer), ByVal lstOutput As List(Of Double))
         ' These are the standard A-weighting offsets for the 125 Hz to 4 kHz octave bands, one per
-        ' slot in input order, so the input must have no more than six entries. A level of 35 in
+        ' slot in input order, so the input must have no more than six entries. The input is the
+        ' band levels in dB as entered or attenuated, not their NC equivalents. A level of 35 in
         ' slot 0 becomes 18.9.
         Dim dbaLook() As Double = {-16.1, -8.6, -3.2, 0, 1.2, 1.0}
 
@@ -725,8 +726,8 @@ Public Class SoundPlotterViewModel
 
                 Dim anno As New TextAnnotation()
                 anno.Text = SafeGet(series.Name, "").Replace(sSeriesKeyword, "")
-                anno.ForeColor = Drawing.Color.Black
-                anno.Font = New Drawing.Font("Arial", FontSize, Drawing.FontStyle.Regular)
+                anno.ForeColor = Global.System.Drawing.Color.Black
+                anno.Font = New Global.System.Drawing.Font("Arial", FontSize, Global.System.Drawing.FontStyle.Regular)
                 anno.AnchorDataPoint = dataPoint
                 ' i counts over the whole series collection, so FirstOffsetY applies only when the
                 ' first series added (NC15 or RC15) gets a label.
@@ -736,7 +737,7 @@ Public Class SoundPlotterViewModel
                     anno.AnchorOffsetY = NextOffsetY
                 End If
                 anno.AnchorOffsetX = 0
-                anno.Alignment = Drawing.ContentAlignment.BottomRight
+                anno.Alignment = Global.System.Drawing.ContentAlignment.BottomRight
                 SoundPlotterChart.Annotations.Add(anno)
             End If
         Next
@@ -758,7 +759,7 @@ Public Class SoundPlotterViewModel
 
             ' Instantiate a new chart area and add it to the chart
             Dim chartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
-            Dim labelFont = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold)
+            Dim labelFont = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold)
             SoundPlotterChart.ChartAreas.Add(chartArea)
 
             chartArea.Name = "Sound Plot Area"
@@ -767,7 +768,7 @@ Public Class SoundPlotterViewModel
 
             ' Create a new chart title and add it to the chart
             Dim chartTitle As New Title
-            chartTitle.Font = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic)
+            chartTitle.Font = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold Or Global.System.Drawing.FontStyle.Italic)
             chartTitle.Text = GetChartTitle()
             SoundPlotterChart.Titles.Add(chartTitle)
 
@@ -790,7 +791,7 @@ Public Class SoundPlotterViewModel
             SoundPlotterChart.Legends.Add(myLegend)
             myLegend.LegendStyle = LegendStyle.Row
             myLegend.Docking = Docking.Bottom
-            myLegend.Alignment = Drawing.StringAlignment.Center
+            myLegend.Alignment = Global.System.Drawing.StringAlignment.Center
 
             ' NC Points
             nLabels = {"NC15", "NC20", "NC25", "NC30", "NC35", "NC40",
@@ -805,7 +806,7 @@ Public Class SoundPlotterViewModel
             For Each t In nLabels
                 If t = "Input Data" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Red
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Red
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -814,7 +815,7 @@ Public Class SoundPlotterViewModel
                     SoundPlotterChart.Series(t).BorderDashStyle = ChartDashStyle.Dash
                 ElseIf t = "Attenuated Data" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Blue
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Blue
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -874,7 +875,7 @@ Public Class SoundPlotterViewModel
 
             ' Instantiate a new chart area and add it to the chart
             Dim chartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
-            Dim labelFont = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold)
+            Dim labelFont = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold)
             SoundPlotterChart.ChartAreas.Add(chartArea)
 
             chartArea.Name = "Sound Plot Area"
@@ -883,7 +884,7 @@ Public Class SoundPlotterViewModel
 
             ' Create a new chart title and add it to the chart
             Dim chartTitle As New Title
-            chartTitle.Font = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic)
+            chartTitle.Font = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold Or Global.System.Drawing.FontStyle.Italic)
             chartTitle.Text = GetChartTitle()
             SoundPlotterChart.Titles.Add(chartTitle)
 
@@ -904,7 +905,7 @@ Public Class SoundPlotterViewModel
             SoundPlotterChart.Legends.Add(myLegend)
             myLegend.LegendStyle = LegendStyle.Row
             myLegend.Docking = Docking.Bottom
-            myLegend.Alignment = Drawing.StringAlignment.Center
+            myLegend.Alignment = Global.System.Drawing.StringAlignment.Center
 
             ' NC Points
             nLabels = {"NC15", "NC20", "NC25", "NC30", "NC35", "NC40",
@@ -984,7 +985,7 @@ Public Class SoundPlotterViewModel
 
             ' Instantiate a new chart area and add it to the chart
             Dim chartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
-            Dim labelFont = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold)
+            Dim labelFont = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold)
             SoundPlotterChart.ChartAreas.Add(chartArea)
 
             chartArea.Name = "Sound Plot Area"
@@ -993,7 +994,7 @@ Public Class SoundPlotterViewModel
 
             ' Create a new chart title and add it to the chart
             Dim chartTitle As New Title
-            chartTitle.Font = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic)
+            chartTitle.Font = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold Or Global.System.Drawing.FontStyle.Italic)
             chartTitle.Text = GetChartTitle()
             SoundPlotterChart.Titles.Add(chartTitle)
 
@@ -1015,7 +1016,7 @@ Public Class SoundPlotterViewModel
             SoundPlotterChart.Legends.Add(myLegend)
             myLegend.LegendStyle = LegendStyle.Row
             myLegend.Docking = Docking.Bottom
-            myLegend.Alignment = Drawing.StringAlignment.Center
+            myLegend.Alignment = Global.System.Drawing.StringAlignment.Center
 
             ' RC Points
             nLabels = {"RC15", "RC20", "RC25", "RC30", "RC35", "RC40",
@@ -1031,7 +1032,7 @@ Public Class SoundPlotterViewModel
             For Each t In nLabels
                 If t = "Input Data" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Red
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Red
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -1040,7 +1041,7 @@ Public Class SoundPlotterViewModel
                     SoundPlotterChart.Series(t).BorderDashStyle = ChartDashStyle.Dash
                 ElseIf t = "Attenuated Data" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Blue
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Blue
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -1049,7 +1050,7 @@ Public Class SoundPlotterViewModel
                     SoundPlotterChart.Series(t).BorderDashStyle = ChartDashStyle.Dash
                 ElseIf t = "Input RC" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Red
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Red
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -1058,7 +1059,7 @@ Public Class SoundPlotterViewModel
                     SoundPlotterChart.Series(t).BorderDashStyle = ChartDashStyle.Solid
                 ElseIf t = "Atten RC" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Blue
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Blue
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline

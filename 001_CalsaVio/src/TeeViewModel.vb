@@ -86,10 +86,10 @@ Public Class TeeViewModel : Inherits AttenuationElementBase
             End If
 #End Region
             ' The range check includes both ends. For example, a width of 12 matches a row with
-            ' MinValue 10 and MaxValue 12. WidthDisplay is in display units, so in metric projects
-            ' it is compared in millimetres.
-            sb.Append(" AND " + Me.WidthDisplay.ToString + " >= MinValue")
-            sb.Append(" AND MaxValue >= " + Me.WidthDisplay.ToString)
+            ' MinValue 10 and MaxValue 12. The ranges are in inches, so the stored width is
+            ' compared, written with a point as the filter syntax needs.
+            sb.Append(" AND " + Me.Width.ToString(Global.System.Globalization.CultureInfo.InvariantCulture) + " >= MinValue")
+            sb.Append(" AND MaxValue >= " + Me.Width.ToString(Global.System.Globalization.CultureInfo.InvariantCulture))
             Me.Tee_IL_Levels_ViewSource.Source = Me.m_AHRI885DataSet.TeeAndElbowInsertionLoss.Select(sb.ToString)
         End If
         i_Tee_IL_Levels = New ArrayList

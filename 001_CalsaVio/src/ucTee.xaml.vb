@@ -11,6 +11,8 @@ Partial Public Class ucTee
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        ' Shows the control's own view model until SetViewModel hands it a loaded one.
+        DataContext = GetViewModel()
 
     End Sub
 

@@ -9,10 +9,12 @@ Public Class ucFlexDuct
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
+        ' Shows the control's own view model until SetViewModel hands it a loaded one.
+        DataContext = GetViewModel()
     End Sub
 
     ''' <summary>
-    ''' Returns the instance from this control's resources, the same object its inner grid binds to.
+    ''' Returns the instance from this control's resources, which the control shows until SetViewModel.
     ''' </summary>
     Public Function GetViewModel() As ViewModelBase
         Return DirectCast(Resources("FlexDuctViewModel"), FlexDuctViewModel)
