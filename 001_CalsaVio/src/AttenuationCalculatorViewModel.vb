@@ -609,6 +609,8 @@ Public Class AttenuationCalculatorViewModel
     Public Sub CeilingChanged(ByVal sender As Object, ByVal e As System.EventArgs)
         If Not IsValidViewSource(AHRI885CeilingViewSource, True) Then _
             Return
+        ' Kept on the radiated profile so that the save writes it as CeilingTypeID.
+        CurrentRadiatedSoundProfile.CeilingID = SafeGetInt(AHRI885CeilingViewSource.View.CurrentItem("ID"), 0)
         ' A ceiling description starting with NO, in any case, means no ceiling. The ceiling loss
         ' is then zero, and the no-ceiling loss takes the space effect values at indexes 1 to 6,
         ' converted to whole numbers.
@@ -803,6 +805,13 @@ Public Class AttenuationCalculatorViewModel
         ' May save the profile when its user-defined 3 or 4 text is empty, so it runs after all
         ' values are loaded.
         LoadUserDefinedAtt()
+        ' The ceiling list follows the loaded profile's CeilingTypeID; the move runs CeilingChanged.
+        For Each ceiling As Object In AHRI885CeilingViewSource.View
+            If SafeGetInt(ceiling("ID"), 0) = CurrentRadiatedSoundProfile.CeilingID Then
+                AHRI885CeilingViewSource.View.MoveCurrentTo(ceiling)
+                Exit For
+            End If
+        Next
         If IsValidViewSource(AttenuationElementViewSource, True) Then
             Me.AttenuationElementViewSource.View.MoveCurrentTo(Nothing)
         End If
