@@ -93,7 +93,7 @@ Public Class CurvedSlotViewModel
         RiseEnabled = False
         AngleEnabled = False
 
-        If CurveSelectorTable.Rows.Count > 0 Then
+        If CurveSelectorTable IsNot Nothing AndAlso CurveSelectorTable.Rows.Count > 0 Then
             If SelectedCurveOption > 0 Then
                 Dim oSelectorRow As DataRow = UtilityFunctions.SafeGetRow(CurveSelectorTable, "[selector_id] =" & SelectedCurveOption)
                 If oSelectorRow IsNot Nothing Then
