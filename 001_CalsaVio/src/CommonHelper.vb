@@ -186,10 +186,23 @@ Public Class UtilityFunctions
     End Function
 
     ''' <summary>
-    ''' The one row that the filter selects, or Nothing (see UserDataImporter.SafeGetRow).
+    ''' Returns Nothing when the filter matches zero or several rows, or when the filter cannot be
+    ''' evaluated.
     ''' </summary>
     Public Shared Function SafeGetRow(ByVal dt As DataTable, ByVal sFilter As String) As DataRow
-        Return UserDataImporter.SafeGetRow(dt, sFilter)
+        Dim rowRet As DataRow = Nothing
+        Dim arrRows As DataRow()
+
+        If dt IsNot Nothing Then
+            Try
+                arrRows = dt.Select(sFilter)
+                If arrRows.Length = 1 Then
+                    rowRet = arrRows(0)
+                End If
+            Catch ex As Exception
+            End Try
+        End If
+        Return rowRet
     End Function
 
     ''' <summary>

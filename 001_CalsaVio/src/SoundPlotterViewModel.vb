@@ -33,7 +33,7 @@ Public Class SoundPlotterViewModel
     Public Sub New()
         ' This cap in dB applies to each band before the energy sums in CalculateDBAResult and
         ' CalculateSpectralDeviation. It must be set before the first calculation runs.
-        MaxSoundValue = 150
+        MaxSoundValue = SoundPlotCalculations.MaxSoundValue
 
         ' Set default chart color styles and other values.
         ResetOctaveBandStyles()
@@ -298,8 +298,8 @@ Public Class SoundPlotterViewModel
             ' Compute NC LEvels ( Input ) NC Levels(AttenData) & DBA Levels
             CalculateNCLevels(NCPlotSoundProfile.InputData1Levels, NCPlotSoundProfile.InputData1NCLevels)
             CalculateNCLevels(NCPlotSoundProfile.AttenData1Levels, NCPlotSoundProfile.AttenData1NCLevels)
-            CalculateDBALevels(NCPlotSoundProfile.InputData1NCLevels, NCPlotSoundProfile.InputData1DBALevels)
-            CalculateDBALevels(NCPlotSoundProfile.AttenData1NCLevels, NCPlotSoundProfile.AttenData1DBALevels)
+            CalculateDBALevels(NCPlotSoundProfile.InputData1Levels, NCPlotSoundProfile.InputData1DBALevels)
+            CalculateDBALevels(NCPlotSoundProfile.AttenData1Levels, NCPlotSoundProfile.AttenData1DBALevels)
 
             ' Default to the decibels measuring scale, and compute Noise Criteria
             Dim soundResult1 As SoundResult = CalculateNoiseCriteria(NCPlotSoundProfile.InputData1NCLevels)
@@ -333,10 +333,10 @@ Public Class SoundPlotterViewModel
             CalculateNCLevels(NCCompareSoundProfile.AttenData1Levels, NCCompareSoundProfile.AttenData1NCLevels)
             CalculateNCLevels(NCCompareSoundProfile.InputData2Levels, NCCompareSoundProfile.InputData2NCLevels)
             CalculateNCLevels(NCCompareSoundProfile.AttenData2Levels, NCCompareSoundProfile.AttenData2NCLevels)
-            CalculateDBALevels(NCCompareSoundProfile.InputData1NCLevels, NCCompareSoundProfile.InputData1DBALevels)
-            CalculateDBALevels(NCCompareSoundProfile.AttenData1NCLevels, NCCompareSoundProfile.AttenData1DBALevels)
-            CalculateDBALevels(NCCompareSoundProfile.InputData2NCLevels, NCCompareSoundProfile.InputData2DBALevels)
-            CalculateDBALevels(NCCompareSoundProfile.AttenData2NCLevels, NCCompareSoundProfile.AttenData2DBALevels)
+            CalculateDBALevels(NCCompareSoundProfile.InputData1Levels, NCCompareSoundProfile.InputData1DBALevels)
+            CalculateDBALevels(NCCompareSoundProfile.AttenData1Levels, NCCompareSoundProfile.AttenData1DBALevels)
+            CalculateDBALevels(NCCompareSoundProfile.InputData2Levels, NCCompareSoundProfile.InputData2DBALevels)
+            CalculateDBALevels(NCCompareSoundProfile.AttenData2Levels, NCCompareSoundProfile.AttenData2DBALevels)
 
             ' Default to the decibels measuring scale, and compute Noise Criteria
             Dim soundResult As List(Of SoundResult) = New List(Of SoundResult)
@@ -368,8 +368,8 @@ Public Class SoundPlotterViewModel
             'Compute NC LEvels & DBA Levels
             CalculateNCLevels(RCPlotSoundProfile.InputData1Levels, RCPlotSoundProfile.InputData1NCLevels)
             CalculateNCLevels(RCPlotSoundProfile.AttenData1Levels, RCPlotSoundProfile.AttenData1NCLevels)
-            CalculateDBALevels(RCPlotSoundProfile.InputData1NCLevels, RCPlotSoundProfile.InputData1DBALevels)
-            CalculateDBALevels(RCPlotSoundProfile.AttenData1NCLevels, RCPlotSoundProfile.AttenData1DBALevels)
+            CalculateDBALevels(RCPlotSoundProfile.InputData1Levels, RCPlotSoundProfile.InputData1DBALevels)
+            CalculateDBALevels(RCPlotSoundProfile.AttenData1Levels, RCPlotSoundProfile.AttenData1DBALevels)
 
             ' Default to the decibels measuring scale, and compute Noise Criteria
             CalculateNoiseCriteria(RCPlotSoundProfile.InputData1NCLevels)
@@ -394,110 +394,6 @@ Public Class SoundPlotterViewModel
             ResetOctaveBandStyles()
         End If
     End Sub
-
-    ''' <summary>
-    ''' Each band index has its own linear formula, and indexes above 5 are skipped. lstOutput must
-    ''' have at least as many slots as lstInput.
-    ''' </summary>
-    Private Sub CalculateNCLevels(ByVal lstInput As ObservableCollection(Of Integer), ByVal lstOutput As List(Of Double))
-        'To Compute NC Levels at the Appropriate Point
-        'Calculate Sound Levels on the list of Octave bands.
-
-        'General Equation Form of : NC(n) = Slope x Lowest Octive(Input Value) - YIntercept
-        For nIdx = 0 To lstInput.Count - 1
-            Select Case nIdx
-                Case 0
-                    ' Decimal.Round without a mode rounds half to even. With 40 dB in every band
-                    ' the six results are 20, 28, 35, 39, 41 and 42.
-                    lstOutput(nIdx) = Convert.ToDouble(Decimal.Round(1.28 * lstInput(nIdx) - 31.6))
-                Case 1
-                    lstOutput(nIdx) = Convert.ToDouble(Decimal.Round(1.18 * lstInput(nIdx) - 18.9))
-                Case 2
-                    lstOutput(nIdx) = Convert.ToDouble(Decimal.Round(1.09 * lstInput(nIdx) - 8.5))
-                Case 3
-                    lstOutput(nIdx) = Convert.ToDouble(Decimal.Round(1.02 * lstInput(nIdx) - 2.2))
-                Case 4
-                    Dim minVal As Double = Convert.ToDouble(Decimal.Round(lstInput(nIdx) + 1))
-                    ' Only bands 4 and 5 floor results below 5 to 0. Bands 0 to 3 may come out
-                    ' negative.
-                    If minVal < 5 Then
-                        lstOutput(nIdx) = 0
-                    Else
-                        lstOutput(nIdx) = minVal
-                    End If
-                Case 5
-                    Dim minVal As Double = Convert.ToDouble(Decimal.Round(0.98 * lstInput(nIdx) + 3.1))
-                    If minVal < 5 Then
-                        lstOutput(nIdx) = 0
-                    Else
-                        lstOutput(nIdx) = minVal
-                    End If
-            End Select
-        Next
-    End Sub
-
-    Private Sub CalculateDBALevels(ByVal lstInput As List(Of Double), ByVal lstOutput As List(Of Double))
-        ' These are the standard A-weighting offsets for the 125 Hz to 4 kHz octave bands, one per
-        ' slot in input order, so the input must have no more than six entries. A level of 35 in
-        ' slot 0 becomes 18.9.
-        Dim dbaLook() As Double = {-16.1, -8.6, -3.2, 0, 1.2, 1.0}
-
-        For nIdx = 0 To lstInput.Count - 1
-            lstOutput(nIdx) = Convert.ToDouble(Decimal.Round(lstInput(nIdx) + dbaLook(nIdx), 2, MidpointRounding.AwayFromZero))
-        Next
-    End Sub
-
-    Private Function CalculateNoiseCriteria(ByVal lstLevels As List(Of Double)) As SoundResult
-        Dim nMaxValue As Double
-        Dim soundResult As SoundResult = New SoundResult
-
-        ' Ties go to the lowest band, because FindIndex returns the first match. Levels {20, 28,
-        ' 35, 39, 41, 42} give SoundLevel 42 at band 5.
-        nMaxValue = lstLevels.OrderByDescending(Function(m) m).FirstOrDefault()
-        soundResult.OctaveBand = lstLevels.FindIndex(Function(m) m = nMaxValue)
-        soundResult.SoundLevel = Convert.ToDouble(Decimal.Round(nMaxValue))
-
-        Return soundResult
-    End Function
-
-    ''' <summary>
-    ''' This combines the band levels on an energy basis and returns a whole dB value.
-    ''' </summary>
-    Private Function CalculateDBAResult(ByVal lstLevels As List(Of Double)) As Integer
-        Dim nRetValue As Double = 0
-
-        For Each nItem As Double In lstLevels
-            ' Each level is capped at MaxSoundValue (150) before it is turned into energy.
-            nItem = Math.Min(nItem, MaxSoundValue)
-            nRetValue += Math.Pow(10, nItem / 10)
-        Next
-
-        If nRetValue > 0 Then
-            ' This is the energy sum of the bands: 40 dB in all six bands gives 10*log10(6*10^4) =
-            ' 47.78. The guard only matters for an empty list, which returns 0.
-            nRetValue = 10 * Math.Log10(nRetValue)
-        End If
-
-        ' Returning a Double as Integer rounds to the nearest whole number, with halves to even,
-        ' so 47.78 becomes 48.
-        Return nRetValue
-    End Function
-
-    'To find the critical octavee band for room criteria
-    'Display room criteria at NC contour points comparison
-    Private Function CalculateRoomCriteria(ByVal lstLevels As ObservableCollection(Of Integer)) As Integer
-        Dim nResult As Integer
-
-        ' With fewer than six levels the result stays 0, and GetRCContourPoints then picks the
-        ' lowest table level.
-        If lstLevels.Count > 5 Then
-            ' Integer / in Visual Basic divides as Double, so the mean keeps its fraction before
-            ' rounding: 40, 41 and 43 give 41.33, rounded to 41. A sum divided by 3 never ends in
-            ' .5, so the midpoint mode never comes into play.
-            nResult = Convert.ToInt32(Decimal.Round((lstLevels(2) + lstLevels(3) + lstLevels(4)) / 3, 0, MidpointRounding.AwayFromZero))
-        End If
-        Return nResult
-    End Function
 
     ''' <summary>
     ''' This returns the Y values of the RC contour at or just below nLookupValue, used for the
@@ -725,8 +621,8 @@ Public Class SoundPlotterViewModel
 
                 Dim anno As New TextAnnotation()
                 anno.Text = SafeGet(series.Name, "").Replace(sSeriesKeyword, "")
-                anno.ForeColor = Drawing.Color.Black
-                anno.Font = New Drawing.Font("Arial", FontSize, Drawing.FontStyle.Regular)
+                anno.ForeColor = Global.System.Drawing.Color.Black
+                anno.Font = New Global.System.Drawing.Font("Arial", FontSize, Global.System.Drawing.FontStyle.Regular)
                 anno.AnchorDataPoint = dataPoint
                 ' i counts over the whole series collection, so FirstOffsetY applies only when the
                 ' first series added (NC15 or RC15) gets a label.
@@ -736,7 +632,7 @@ Public Class SoundPlotterViewModel
                     anno.AnchorOffsetY = NextOffsetY
                 End If
                 anno.AnchorOffsetX = 0
-                anno.Alignment = Drawing.ContentAlignment.BottomRight
+                anno.Alignment = Global.System.Drawing.ContentAlignment.BottomRight
                 SoundPlotterChart.Annotations.Add(anno)
             End If
         Next
@@ -758,7 +654,7 @@ Public Class SoundPlotterViewModel
 
             ' Instantiate a new chart area and add it to the chart
             Dim chartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
-            Dim labelFont = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold)
+            Dim labelFont = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold)
             SoundPlotterChart.ChartAreas.Add(chartArea)
 
             chartArea.Name = "Sound Plot Area"
@@ -767,7 +663,7 @@ Public Class SoundPlotterViewModel
 
             ' Create a new chart title and add it to the chart
             Dim chartTitle As New Title
-            chartTitle.Font = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic)
+            chartTitle.Font = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold Or Global.System.Drawing.FontStyle.Italic)
             chartTitle.Text = GetChartTitle()
             SoundPlotterChart.Titles.Add(chartTitle)
 
@@ -790,7 +686,7 @@ Public Class SoundPlotterViewModel
             SoundPlotterChart.Legends.Add(myLegend)
             myLegend.LegendStyle = LegendStyle.Row
             myLegend.Docking = Docking.Bottom
-            myLegend.Alignment = Drawing.StringAlignment.Center
+            myLegend.Alignment = Global.System.Drawing.StringAlignment.Center
 
             ' NC Points
             nLabels = {"NC15", "NC20", "NC25", "NC30", "NC35", "NC40",
@@ -805,7 +701,7 @@ Public Class SoundPlotterViewModel
             For Each t In nLabels
                 If t = "Input Data" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Red
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Red
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -814,7 +710,7 @@ Public Class SoundPlotterViewModel
                     SoundPlotterChart.Series(t).BorderDashStyle = ChartDashStyle.Dash
                 ElseIf t = "Attenuated Data" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Blue
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Blue
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -874,7 +770,7 @@ Public Class SoundPlotterViewModel
 
             ' Instantiate a new chart area and add it to the chart
             Dim chartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
-            Dim labelFont = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold)
+            Dim labelFont = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold)
             SoundPlotterChart.ChartAreas.Add(chartArea)
 
             chartArea.Name = "Sound Plot Area"
@@ -883,7 +779,7 @@ Public Class SoundPlotterViewModel
 
             ' Create a new chart title and add it to the chart
             Dim chartTitle As New Title
-            chartTitle.Font = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic)
+            chartTitle.Font = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold Or Global.System.Drawing.FontStyle.Italic)
             chartTitle.Text = GetChartTitle()
             SoundPlotterChart.Titles.Add(chartTitle)
 
@@ -904,7 +800,7 @@ Public Class SoundPlotterViewModel
             SoundPlotterChart.Legends.Add(myLegend)
             myLegend.LegendStyle = LegendStyle.Row
             myLegend.Docking = Docking.Bottom
-            myLegend.Alignment = Drawing.StringAlignment.Center
+            myLegend.Alignment = Global.System.Drawing.StringAlignment.Center
 
             ' NC Points
             nLabels = {"NC15", "NC20", "NC25", "NC30", "NC35", "NC40",
@@ -984,7 +880,7 @@ Public Class SoundPlotterViewModel
 
             ' Instantiate a new chart area and add it to the chart
             Dim chartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
-            Dim labelFont = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold)
+            Dim labelFont = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold)
             SoundPlotterChart.ChartAreas.Add(chartArea)
 
             chartArea.Name = "Sound Plot Area"
@@ -993,7 +889,7 @@ Public Class SoundPlotterViewModel
 
             ' Create a new chart title and add it to the chart
             Dim chartTitle As New Title
-            chartTitle.Font = New System.Drawing.Font("Arial", 12, Drawing.FontStyle.Bold Or Drawing.FontStyle.Italic)
+            chartTitle.Font = New System.Drawing.Font("Arial", 12, Global.System.Drawing.FontStyle.Bold Or Global.System.Drawing.FontStyle.Italic)
             chartTitle.Text = GetChartTitle()
             SoundPlotterChart.Titles.Add(chartTitle)
 
@@ -1015,7 +911,7 @@ Public Class SoundPlotterViewModel
             SoundPlotterChart.Legends.Add(myLegend)
             myLegend.LegendStyle = LegendStyle.Row
             myLegend.Docking = Docking.Bottom
-            myLegend.Alignment = Drawing.StringAlignment.Center
+            myLegend.Alignment = Global.System.Drawing.StringAlignment.Center
 
             ' RC Points
             nLabels = {"RC15", "RC20", "RC25", "RC30", "RC35", "RC40",
@@ -1031,7 +927,7 @@ Public Class SoundPlotterViewModel
             For Each t In nLabels
                 If t = "Input Data" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Red
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Red
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -1040,7 +936,7 @@ Public Class SoundPlotterViewModel
                     SoundPlotterChart.Series(t).BorderDashStyle = ChartDashStyle.Dash
                 ElseIf t = "Attenuated Data" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Blue
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Blue
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -1049,7 +945,7 @@ Public Class SoundPlotterViewModel
                     SoundPlotterChart.Series(t).BorderDashStyle = ChartDashStyle.Dash
                 ElseIf t = "Input RC" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Red
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Red
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline
@@ -1058,7 +954,7 @@ Public Class SoundPlotterViewModel
                     SoundPlotterChart.Series(t).BorderDashStyle = ChartDashStyle.Solid
                 ElseIf t = "Atten RC" Then
                     SoundPlotterChart.Series(t).IsVisibleInLegend = True
-                    SoundPlotterChart.Series(t).Color = Drawing.Color.Blue
+                    SoundPlotterChart.Series(t).Color = Global.System.Drawing.Color.Blue
                     SoundPlotterChart.Series(t).LegendText = t
                     SoundPlotterChart.Series(t).ToolTip = "#VALY, #VALX"
                     SoundPlotterChart.Series(t).ChartType = SeriesChartType.Spline

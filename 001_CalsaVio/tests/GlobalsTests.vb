@@ -20,20 +20,6 @@ Public Class GlobalsTests
     End Function
 
     <Fact>
-    Public Sub UserDataUpgradeImportsOlderCopiesEqualAndSkipsNewer()
-        ' Older UpgradeMe data than the installed file: import into the new structure.
-        Assert.True(UserDataImporter.NeedToImportUserdata(1.17D, 1.18D))
-        Assert.False(UserDataImporter.DoStraightUserdataCopy(1.17D, 1.18D))
-        ' Same version: plain copy.
-        Assert.False(UserDataImporter.NeedToImportUserdata(1.18D, 1.18D))
-        Assert.True(UserDataImporter.DoStraightUserdataCopy(1.18D, 1.18D))
-        ' Newer UpgradeMe data, or an unreadable installed version: neither.
-        Assert.False(UserDataImporter.NeedToImportUserdata(1.19D, 1.18D))
-        Assert.False(UserDataImporter.DoStraightUserdataCopy(1.19D, 1.18D))
-        Assert.False(UserDataImporter.DoStraightUserdataCopy(0D, 0D))
-    End Sub
-
-    <Fact>
     Public Sub UpdateCheckReadsUpdatesXmlServedFromThisMachine()
         Dim sFolder As String = NewTempFolder()
         Dim sOldPath As String = Globals.UpdateDownloadPath
