@@ -1081,9 +1081,8 @@ Public Class WaterCoilCalculations
     Public Function GetHW_DataRow(ByVal iNbrRows As Integer) As TUDataDataSet.TUCoil_ParamsRow()
         Dim drHW_Data_RowsCollection As TUDataDataSet.TUCoil_ParamsRow()
         Dim strMDL As String = ""
-        ' A new data set is created on every call, so the table is always empty and is refilled
-        ' from the database each time.
-        _TUDataDataSet = New TUDataDataSet()
+        ' The data set is made and filled from the database only when none is held yet.
+        If _TUDataDataSet Is Nothing Then _TUDataDataSet = New TUDataDataSet()
         If _TUDataDataSet.TUCoil_Params.Rows.Count = 0 Then Call New TUDataDataSetTableAdapters.TUCoil_ParamsTableAdapter().Fill(_TUDataDataSet.TUCoil_Params)
 
         If strModel.ToUpper().StartsWith("EST") Then
