@@ -54,17 +54,7 @@ Partial Public Class TUPerformanceViewModel
         TU_HWCRowsViewSource = New CollectionViewSource
         TU_CCRowsViewSource = New CollectionViewSource
         ControlTypeViewSource = New CollectionViewSource
-        AttenuationProfilesViewSource = New CollectionViewSource
-        If AttenuationProfiles.Tables.Contains("AttenuationProfiles") Then
-            AttenuationProfilesViewSource.Source = AttenuationProfiles.Tables("AttenuationProfiles")
-            AddHandler AttenuationProfilesViewSource.View.CurrentChanged, Sub()
-                                                                              If AttenuationProfilesViewSource.View.CurrentItem IsNot Nothing Then
-                                                                                  SoundProfileName = SafeGet(AttenuationProfilesViewSource.View.CurrentItem("StandardName"), "")
-                                                                                  SelectedProfile = AttenuationProfilesViewSource.View.CurrentPosition
-                                                                              End If
-                                                                          End Sub
-            AttenuationProfilesViewSource.View.MoveCurrentToFirst()
-        End If
+        PopulateSoundProfilesBox()
 
         DoSoundCalculations = True
         DoCoilCalculations = True
@@ -121,18 +111,44 @@ Partial Public Class TUPerformanceViewModel
         End Using
         TUDataDataSet = ds
         VoltPhaseDataTable = FilterAndCopyToTable(ds.TUVoltPhase, "ElectricCoilVoltPhase", Nothing, "ElectricCoilVoltPhase ASC", True)
+    End Sub
 
-        ' Sound profiles of the project (used for the attenuation of the space sound levels)
+    ''' <summary>
+    ''' Loads the sound profiles (used for the attenuation of the space sound levels) and lists a
+    ''' copy with duplicate standards removed, as the Defaults screen does; AttenuationProfiles
+    ''' keeps every row for the discharge attenuation by CFM range. Runs again on every
+    ''' UpdateAttenuationProfiles message; the profile of the line stays selected.
+    ''' </summary>
+    Public Sub PopulateSoundProfilesBox()
+        Dim sProfile As String = SoundProfileName
         AttenuationProfiles = New UserDataDataSet
         Try
-            Using cn As New OleDbConnection(My.Settings.UserDataConnectionString)
-                Using da As New OleDbDataAdapter("SELECT * FROM [AttenuationProfiles]", cn)
-                    da.Fill(AttenuationProfiles, "AttenuationProfiles")
-                End Using
-            End Using
+            Call New UserDataDataSetTableAdapters.AttenuationProfilesTableAdapter().Fill(AttenuationProfiles.AttenuationProfiles)
         Catch ex As Exception
-            HandleException(ex, False, True, "TUPerformanceViewModel FillProductTables AttenuationProfiles")
+            HandleException(ex, False, True, "TUPerformanceViewModel PopulateSoundProfilesBox")
         End Try
+        FilteredAttenuationProfiles = CType(AttenuationProfiles.Copy, UserDataDataSet)
+        SoundAttenuationProfile.RemoveDuplicateStandards(FilteredAttenuationProfiles.AttenuationProfiles, "AHRI 885")
+        ' The table itself is the source (not an array of rows): TUCalculatorEx reads the current
+        ' item as a DataRowView.
+        Dim cvs As New CollectionViewSource
+        cvs.Source = FilteredAttenuationProfiles.AttenuationProfiles
+        Dim takeCurrent As EventHandler = Sub(sender, e)
+                                              If cvs.View.CurrentItem IsNot Nothing Then
+                                                  SoundProfileName = SafeGet(cvs.View.CurrentItem("StandardName"), "")
+                                                  SelectedProfile = cvs.View.CurrentPosition
+                                              End If
+                                          End Sub
+        AddHandler cvs.View.CurrentChanged, takeCurrent
+        cvs.View.MoveCurrentToFirst()
+        UtilityFunctions.SelectCurrentItemByValue(cvs, "StandardName", sProfile)
+        ' A new view starts on its first row without raising CurrentChanged.
+        takeCurrent(cvs.View, EventArgs.Empty)
+        AttenuationProfilesViewSource = cvs
+    End Sub
+
+    Private Sub HandleUpdateAttenuationProfiles(ByVal msg As UpdateAttenuationProfiles)
+        PopulateSoundProfilesBox()
     End Sub
 
 #End Region
@@ -156,6 +172,9 @@ Partial Public Class TUPerformanceViewModel
         Messenger.Default.Unregister(Of LineItemOperationMessage)(Me, AddressOf DoLineItemOperation)
         Messenger.Default.Unregister(Of ShowFanCurveChart)(Me, AddressOf HandleShowFanCurveChart)
         Messenger.Default.Unregister(Of SaveCalcResultsMessage)(Me, AddressOf DoSaveAutoResults)
+        Messenger.Default.Unregister(Of ShowCalculationErrorsMessage)(Me, AddressOf HandleShowCalculationErrors)
+        Messenger.Default.Unregister(Of UpdateAttenuationProfiles)(Me, AddressOf HandleUpdateAttenuationProfiles)
+        Messenger.Default.Unregister(Of DefaultSettingChanged)(Me, AddressOf HandleDefaultSettingChanged)
 
         Messenger.Default.Register(Of ShowScreenTUByIDMessage)(Me, AddressOf DoLoad)
         Messenger.Default.Register(Of ShowTUModelMessage)(Me, AddressOf ChangeModel)
@@ -163,6 +182,9 @@ Partial Public Class TUPerformanceViewModel
         Messenger.Default.Register(Of LineItemOperationMessage)(Me, AddressOf DoLineItemOperation)
         Messenger.Default.Register(Of ShowFanCurveChart)(Me, AddressOf HandleShowFanCurveChart)
         Messenger.Default.Register(Of SaveCalcResultsMessage)(Me, AddressOf DoSaveAutoResults)
+        Messenger.Default.Register(Of ShowCalculationErrorsMessage)(Me, AddressOf HandleShowCalculationErrors)
+        Messenger.Default.Register(Of UpdateAttenuationProfiles)(Me, AddressOf HandleUpdateAttenuationProfiles)
+        Messenger.Default.Register(Of DefaultSettingChanged)(Me, AddressOf HandleDefaultSettingChanged)
     End Sub
 
 #End Region
@@ -274,6 +296,24 @@ Partial Public Class TUPerformanceViewModel
         End If
     End Sub
 
+    ''' <summary>
+    ''' Takes a project default changed on the Defaults screen into the screen, in the form the
+    ''' load and panel defaults set it (LoadSelected, SetFBPanelDefaults, SetHWPanelDefaults).
+    ''' </summary>
+    Public Sub HandleDefaultSettingChanged(ByVal msg As DefaultSettingChanged)
+        Select Case msg.PropName
+            Case "IsMetric"
+                If SafeGetBln(msg.Value, False) Then CelsiusOrFarenheitSymbol = "°C" Else CelsiusOrFarenheitSymbol = "°F"
+                RefreshUnits()
+            Case "PrimaryAirTemp"
+                PrimaryAirTemp = SafeGet(msg.Value, GetDefaultColdPrimaryTemp())
+            Case "ReturnAirTemp"
+                ReturnAirTemp = ConvertIfNeeded(SafeGetDbl(msg.Value, 0), "FarenheitToCelsius").ToString
+            Case "RowCalcTimeLimit"
+                RowCalcTimeLimit = SafeGetInt(msg.Value, RowCalcTimeLimit)
+        End Select
+    End Sub
+
     Public Function GetDefaultColdPrimaryTemp() As String
         Return gCurrentProject.Defaults.ColdAirTemp.ToString
     End Function
@@ -354,6 +394,7 @@ Partial Public Class TUPerformanceViewModel
         SelectedDownstreamSP = SafeGet(dr("DownStPress"), "")
         PrimaryAirTemp = SafeGet(dr("PrimaryEAT"), GetDefaultColdPrimaryTemp())
         SoundProfileName = SafeGet(dr("SoundProfile"), SoundProfileName)
+        UtilityFunctions.SelectCurrentItemByValue(AttenuationProfilesViewSource, "StandardName", SoundProfileName)
 
         If ECPanelVisibility = Visibility.Visible Then
             SelectedElecMethod = SafeGet(dr("ECMethod"), SelectedElecMethod)
@@ -853,8 +894,19 @@ Partial Public Class TUPerformanceViewModel
         MyCalculator = New TUCalculatorEx()
         MyCalculator.SaveLineItemSettings(Me)
         MyCalculator.Calculate()
-        Messenger.Default.Send(New ResultsGridUpdateMessage(MyCalculator.OutputTable))
+        If MyCalculator.CanShowResults() Then
+            Messenger.Default.Send(New ResultsGridUpdateMessage(MyCalculator.OutputTable))
+        End If
         If MyCalculator.CanShowSummary(False) Then
+            ShowAutoCalculationErrorSummary()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The schedule's "Show All Errors": the errors of the last auto run, also after a cancel.
+    ''' </summary>
+    Public Sub HandleShowCalculationErrors(ByVal msg As ShowCalculationErrorsMessage)
+        If MyCalculator IsNot Nothing AndAlso MyCalculator.CanShowSummary(True) Then
             ShowAutoCalculationErrorSummary()
         End If
     End Sub

@@ -81,4 +81,32 @@ Public Class TUTests
         Assert.Null(interp.GetCFMsSingleInterp(0.05, dt, "DownstreamSP"))
     End Sub
 
+    ''' <summary>
+    ''' Sound-profile list of the TU screen (filled as the Defaults screen fills its own): the listed
+    ''' copy holds one "AHRI 885" row, the first; the loaded table keeps every CFM range row, which
+    ''' the discharge attenuation is looked up in.
+    ''' </summary>
+    <Fact>
+    Public Sub SoundProfileListShowsOneRowPerStandard()
+        Dim ds As New UserDataDataSet
+        For Each r In {({"AHRI 885", 0, 300}), ({"AHRI 885", 301, 700}), ({"Custom", 0, 0}), ({"AHRI 885", 701, 2000})}
+            Dim row As DataRow = ds.AttenuationProfiles.NewRow
+            row("StandardName") = r(0)
+            row("ProfileName") = r(0)
+            row("MinCFM") = r(1)
+            row("MaxCFM") = r(2)
+            ds.AttenuationProfiles.Rows.Add(row)
+        Next
+        ds.AcceptChanges()
+
+        Dim filtered As UserDataDataSet = CType(ds.Copy, UserDataDataSet)
+        SoundAttenuationProfile.RemoveDuplicateStandards(filtered.AttenuationProfiles, "AHRI 885")
+
+        Dim listed As DataView = filtered.AttenuationProfiles.DefaultView
+        Assert.Equal(2, listed.Count)
+        Assert.Equal("AHRI 885", listed(0)("StandardName"))
+        Assert.Equal(300, CInt(listed(0)("MaxCFM")))
+        Assert.Equal(3, ds.AttenuationProfiles.Select("StandardName ='AHRI 885'").Length)
+    End Sub
+
 End Class
