@@ -57,21 +57,11 @@ Partial Public Class AHRI885DataSet
     End Property
 
     Partial Public Class AHRI885CeilingDataTable
-        Inherits TypedTableBase(Of AHRI885CeilingRow)
+        Inherits ProgramDataTable(Of AHRI885CeilingRow)
 
         Public Sub New()
-            TableName = "AHRI885Ceiling"
-            ProductDataTables.AddColumns(Me, GetType(String), "Description")
-            ProductDataTables.AddColumns(Me, GetType(Double), "OB2", "OB3", "OB4", "OB5", "OB6", "OB7")
+            MyBase.New("AHRI885Ceiling", "Description:S,OB2:D,OB3:D,OB4:D,OB5:D,OB6:D,OB7:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New AHRI885CeilingRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(AHRI885CeilingRow)
-        End Function
     End Class
 
     Partial Public Class AHRI885CeilingRow
@@ -83,19 +73,11 @@ Partial Public Class AHRI885DataSet
     End Class
 
     Partial Public Class AttenuationElementDataTable
-        Inherits TypedTableBase(Of AttenuationElementRow)
+        Inherits ProgramDataTable(Of AttenuationElementRow)
 
         Public Sub New()
-            TableName = "AttenuationElement"
+            MyBase.New("AttenuationElement")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New AttenuationElementRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(AttenuationElementRow)
-        End Function
     End Class
 
     Partial Public Class AttenuationElementRow
@@ -107,23 +89,11 @@ Partial Public Class AHRI885DataSet
     End Class
 
     Partial Public Class InsertionLossConstantsDataTable
-        Inherits TypedTableBase(Of InsertionLossConstantsRow)
+        Inherits ProgramDataTable(Of InsertionLossConstantsRow)
 
         Public Sub New()
-            TableName = "InsertionLossConstants"
-            ProductDataTables.AddColumns(Me, GetType(String), "ElementName")
-            ProductDataTables.AddColumns(Me, GetType(Boolean), "IsCircular")
-            ProductDataTables.AddColumns(Me, GetType(Double), "LiningThickness", "Diameter", "Constant")
-            ProductDataTables.AddColumns(Me, GetType(Double), "OB1", "OB2", "OB3", "OB4", "OB5", "OB6", "OB7", "OB8")
+            MyBase.New("InsertionLossConstants", "ElementName:S,IsCircular:B,LiningThickness:D,Diameter:D,Constant:D,OB1:D,OB2:D,OB3:D,OB4:D,OB5:D,OB6:D,OB7:D,OB8:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New InsertionLossConstantsRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(InsertionLossConstantsRow)
-        End Function
     End Class
 
     Partial Public Class InsertionLossConstantsRow
@@ -135,23 +105,11 @@ Partial Public Class AHRI885DataSet
     End Class
 
     Partial Public Class TeeAndElbowInsertionLossDataTable
-        Inherits TypedTableBase(Of TeeAndElbowInsertionLossRow)
+        Inherits ProgramDataTable(Of TeeAndElbowInsertionLossRow)
 
         Public Sub New()
-            TableName = "TeeAndElbowInsertionLoss"
-            ProductDataTables.AddColumns(Me, GetType(String), "ElementName")
-            ProductDataTables.AddColumns(Me, GetType(Boolean), "IsCircular", "HasVanes", "HasLining")
-            ProductDataTables.AddColumns(Me, GetType(Double), "MinValue", "MaxValue")
-            ProductDataTables.AddColumns(Me, GetType(Double), "OB1", "OB2", "OB3", "OB4", "OB5", "OB6", "OB7", "OB8")
+            MyBase.New("TeeAndElbowInsertionLoss", "ElementName:S,IsCircular:B,HasVanes:B,HasLining:B,MinValue:D,MaxValue:D,OB1:D,OB2:D,OB3:D,OB4:D,OB5:D,OB6:D,OB7:D,OB8:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New TeeAndElbowInsertionLossRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(TeeAndElbowInsertionLossRow)
-        End Function
     End Class
 
     Partial Public Class TeeAndElbowInsertionLossRow
@@ -163,21 +121,11 @@ Partial Public Class AHRI885DataSet
     End Class
 
     Partial Public Class TeeAndElbowTypesDataTable
-        Inherits TypedTableBase(Of TeeAndElbowTypesRow)
+        Inherits ProgramDataTable(Of TeeAndElbowTypesRow)
 
         Public Sub New()
-            TableName = "TeeAndElbowTypes"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "ID")
-            ProductDataTables.AddColumns(Me, GetType(String), "TypeName")
+            MyBase.New("TeeAndElbowTypes", "ID:I,TypeName:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New TeeAndElbowTypesRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(TeeAndElbowTypesRow)
-        End Function
     End Class
 
     Partial Public Class TeeAndElbowTypesRow

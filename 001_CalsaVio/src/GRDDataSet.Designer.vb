@@ -165,21 +165,11 @@ Partial Public Class GRDDataSet
     End Property
 
     Partial Public Class ADPIModelsDataTable
-        Inherits TypedTableBase(Of ADPIModelsRow)
+        Inherits ProgramDataTable(Of ADPIModelsRow)
 
         Public Sub New()
-            TableName = "ADPIModels"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "ModelID", "InstallationID")
-            ProductDataTables.AddColumns(Me, GetType(String), "ADPIType")
+            MyBase.New("ADPIModels", "ModelID:I,InstallationID:I,ADPIType:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New ADPIModelsRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(ADPIModelsRow)
-        End Function
     End Class
 
     Partial Public Class ADPIModelsRow
@@ -191,22 +181,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class ADPIParametersDataTable
-        Inherits TypedTableBase(Of ADPIParametersRow)
+        Inherits ProgramDataTable(Of ADPIParametersRow)
 
         Public Sub New()
-            TableName = "ADPIParameters"
-            ProductDataTables.AddColumns(Me, GetType(String), "ADPIType", "Mode", "InstallDesc")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "InstallationID")
-            ProductDataTables.AddColumns(Me, GetType(Double), "Load", "TLMin", "TLMax", "TLBest", "ADPIMax", "ADPIMin")
+            MyBase.New("ADPIParameters", "ADPIType:S,Mode:S,InstallDesc:S,InstallationID:I,Load:D,TLMin:D,TLMax:D,TLBest:D,ADPIMax:D,ADPIMin:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New ADPIParametersRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(ADPIParametersRow)
-        End Function
     End Class
 
     Partial Public Class ADPIParametersRow
@@ -218,23 +197,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDFieldOptionsDataTable
-        Inherits TypedTableBase(Of GRDFieldOptionsRow)
+        Inherits ProgramDataTable(Of GRDFieldOptionsRow)
 
         Public Sub New()
-            TableName = "GRDFieldOptions"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "Model_ID", "OptionOrder")
-            ProductDataTables.AddColumns(Me, GetType(String), "Field", "Code", "Description", "ExtraField1", "ExtraField2")
-            ProductDataTables.AddColumns(Me, GetType(Boolean), "IsSelectable")
-            ProductDataTables.AddColumns(Me, GetType(Double), "NumberField1")
+            MyBase.New("GRDFieldOptions", "Model_ID:I,OptionOrder:I,Field:S,Code:S,Description:S,ExtraField1:S,ExtraField2:S,IsSelectable:B,NumberField1:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDFieldOptionsRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDFieldOptionsRow)
-        End Function
     End Class
 
     Partial Public Class GRDFieldOptionsRow
@@ -246,21 +213,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDFieldsDataTable
-        Inherits TypedTableBase(Of GRDFieldsRow)
+        Inherits ProgramDataTable(Of GRDFieldsRow)
 
         Public Sub New()
-            TableName = "GRDFields"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "Model_ID", "Order", "Row")
-            ProductDataTables.AddColumns(Me, GetType(String), "Binding", "FieldType", "LabelText", "TooltipText", "UnitsImperial", "UnitsMetric", "Orientation", "Default")
+            MyBase.New("GRDFields", "Model_ID:I,Order:I,Row:I,Binding:S,FieldType:S,LabelText:S,TooltipText:S,UnitsImperial:S,UnitsMetric:S,Orientation:S,Default:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDFieldsRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDFieldsRow)
-        End Function
     End Class
 
     Partial Public Class GRDFieldsRow
@@ -272,20 +229,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDImageSelectorDataTable
-        Inherits TypedTableBase(Of GRDImageSelectorRow)
+        Inherits ProgramDataTable(Of GRDImageSelectorRow)
 
         Public Sub New()
-            TableName = "GRDImageSelector"
-            ProductDataTables.AddColumns(Me, GetType(String), "ModelCode", "Field", "Code", "ModelImage")
+            MyBase.New("GRDImageSelector", "ModelCode:S,Field:S,Code:S,ModelImage:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDImageSelectorRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDImageSelectorRow)
-        End Function
     End Class
 
     Partial Public Class GRDImageSelectorRow
@@ -297,21 +245,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDOptionsJoinDataTable
-        Inherits TypedTableBase(Of GRDOptionsJoinRow)
+        Inherits ProgramDataTable(Of GRDOptionsJoinRow)
 
         Public Sub New()
-            TableName = "GRDOptionsJoin"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "Model_ID")
-            ProductDataTables.AddColumns(Me, GetType(String), "ComboField1", "ComboField2", "Code1", "Code2")
+            MyBase.New("GRDOptionsJoin", "Model_ID:I,ComboField1:S,ComboField2:S,Code1:S,Code2:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDOptionsJoinRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDOptionsJoinRow)
-        End Function
     End Class
 
     Partial Public Class GRDOptionsJoinRow
@@ -323,23 +261,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDParametersDataTable
-        Inherits TypedTableBase(Of GRDParametersRow)
+        Inherits ProgramDataTable(Of GRDParametersRow)
 
         Public Sub New()
-            TableName = "GRDParameters"
-            ProductDataTables.AddColumns(Me, GetType(String), "TableName", "Pattern", "DuctSize", "InletDia", "FaceSize", "Width", "Height", "DeflAngleCore", "DeflAngleLvr", "LvrSpacing", "JetType", "UnitSize", "PlenInletSize", "Mesh", "HEPA", "ExtraInputParam1", "RatioAk1Core", "RatioAk2Core", "RatioAk3Core", "RatioAk4Core", "CFMRatio1", "CFMRatio2", "CFMRatio3", "CFMRatio4")
-            ProductDataTables.AddColumns(Me, GetType(Boolean), "OBDamper", "Return")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "NbrSlots")
-            ProductDataTables.AddColumns(Me, GetType(Double), "SlotWidth", "AK", "AkMult", "K2", "K3", "K4", "A0", "B0", "C0", "ThrowMx", "NeckAreaCP", "CFM1Inch", "Vel1Inch", "NCSlope", "NCIntercept", "CoreWidthDiff", "CoreHeightDiff", "CoreAreaRef")
+            MyBase.New("GRDParameters", "TableName:S,Pattern:S,DuctSize:S,InletDia:S,FaceSize:S,Width:S,Height:S,DeflAngleCore:S,DeflAngleLvr:S,LvrSpacing:S,JetType:S,UnitSize:S,PlenInletSize:S,Mesh:S,HEPA:S,ExtraInputParam1:S,RatioAk1Core:S,RatioAk2Core:S,RatioAk3Core:S,RatioAk4Core:S,CFMRatio1:S,CFMRatio2:S,CFMRatio3:S,CFMRatio4:S,OBDamper:B,Return:B,NbrSlots:I,SlotWidth:D,AK:D,AkMult:D,K2:D,K3:D,K4:D,A0:D,B0:D,C0:D,ThrowMx:D,NeckAreaCP:D,CFM1Inch:D,Vel1Inch:D,NCSlope:D,NCIntercept:D,CoreWidthDiff:D,CoreHeightDiff:D,CoreAreaRef:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDParametersRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDParametersRow)
-        End Function
     End Class
 
     Partial Public Class GRDParametersRow
@@ -351,21 +277,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDPatternHolesDataTable
-        Inherits TypedTableBase(Of GRDPatternHolesRow)
+        Inherits ProgramDataTable(Of GRDPatternHolesRow)
 
         Public Sub New()
-            TableName = "GRDPatternHoles"
-            ProductDataTables.AddColumns(Me, GetType(String), "PatternCode")
-            ProductDataTables.AddColumns(Me, GetType(Double), "HoleSpacing", "HoleArea")
+            MyBase.New("GRDPatternHoles", "PatternCode:S,HoleSpacing:D,HoleArea:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDPatternHolesRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDPatternHolesRow)
-        End Function
     End Class
 
     Partial Public Class GRDPatternHolesRow
@@ -377,20 +293,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDRCLookupDataTable
-        Inherits TypedTableBase(Of GRDRCLookupRow)
+        Inherits ProgramDataTable(Of GRDRCLookupRow)
 
         Public Sub New()
-            TableName = "GRDRCLookup"
-            ProductDataTables.AddColumns(Me, GetType(Double), "RC", "OB2", "OB3", "OB4", "OB5", "OB6", "OB7")
+            MyBase.New("GRDRCLookup", "RC:D,OB2:D,OB3:D,OB4:D,OB5:D,OB6:D,OB7:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDRCLookupRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDRCLookupRow)
-        End Function
     End Class
 
     Partial Public Class GRDRCLookupRow
@@ -402,20 +309,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDSoundDataTable
-        Inherits TypedTableBase(Of GRDSoundRow)
+        Inherits ProgramDataTable(Of GRDSoundRow)
 
         Public Sub New()
-            TableName = "GRDSound"
-            ProductDataTables.AddColumns(Me, GetType(Double), "CFM", "CoreVelocity", "OB2", "OB3", "OB4", "OB5", "OB6", "OB7")
+            MyBase.New("GRDSound", "CFM:D,CoreVelocity:D,OB2:D,OB3:D,OB4:D,OB5:D,OB6:D,OB7:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDSoundRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDSoundRow)
-        End Function
     End Class
 
     Partial Public Class GRDSoundRow
@@ -427,21 +325,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class GRDTableSelectorDataTable
-        Inherits TypedTableBase(Of GRDTableSelectorRow)
+        Inherits ProgramDataTable(Of GRDTableSelectorRow)
 
         Public Sub New()
-            TableName = "GRDTableSelector"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "ModelList_ID", "QueryType")
-            ProductDataTables.AddColumns(Me, GetType(String), "PerfTableName")
+            MyBase.New("GRDTableSelector", "ModelList_ID:I,QueryType:I,PerfTableName:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New GRDTableSelectorRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(GRDTableSelectorRow)
-        End Function
     End Class
 
     Partial Public Class GRDTableSelectorRow
@@ -453,21 +341,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class HeightsSpiralDataTable
-        Inherits TypedTableBase(Of HeightsSpiralRow)
+        Inherits ProgramDataTable(Of HeightsSpiralRow)
 
         Public Sub New()
-            TableName = "HeightsSpiral"
-            ProductDataTables.AddColumns(Me, GetType(Double), "MinDuctDia")
-            ProductDataTables.AddColumns(Me, GetType(String), "HeightCode")
+            MyBase.New("HeightsSpiral", "MinDuctDia:D,HeightCode:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New HeightsSpiralRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(HeightsSpiralRow)
-        End Function
     End Class
 
     Partial Public Class HeightsSpiralRow
@@ -479,21 +357,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class NC_CurvesDataTable
-        Inherits TypedTableBase(Of NC_CurvesRow)
+        Inherits ProgramDataTable(Of NC_CurvesRow)
 
         Public Sub New()
-            TableName = "NC_Curves"
-            ProductDataTables.AddColumns(Me, GetType(String), "NCLevel")
-            ProductDataTables.AddColumns(Me, GetType(Double), "XCo", "YCo")
+            MyBase.New("NC_Curves", "NCLevel:S,XCo:D,YCo:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New NC_CurvesRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(NC_CurvesRow)
-        End Function
     End Class
 
     Partial Public Class NC_CurvesRow
@@ -505,23 +373,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class SL_InsertionLossDataTable
-        Inherits TypedTableBase(Of SL_InsertionLossRow)
+        Inherits ProgramDataTable(Of SL_InsertionLossRow)
 
         Public Sub New()
-            TableName = "SL_InsertionLoss"
-            ProductDataTables.AddColumns(Me, GetType(String), "Model", "Flow")
-            ProductDataTables.AddColumns(Me, GetType(Double), "Length")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "Capacity")
-            ProductDataTables.AddColumns(Me, GetType(Double), "Velocity", "OB1", "OB2", "OB3", "OB4", "OB5", "OB6", "OB7", "OB8")
+            MyBase.New("SL_InsertionLoss", "Model:S,Flow:S,Length:D,Capacity:I,Velocity:D,OB1:D,OB2:D,OB3:D,OB4:D,OB5:D,OB6:D,OB7:D,OB8:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New SL_InsertionLossRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(SL_InsertionLossRow)
-        End Function
     End Class
 
     Partial Public Class SL_InsertionLossRow
@@ -533,22 +389,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class SL_SelfNoiseDataTable
-        Inherits TypedTableBase(Of SL_SelfNoiseRow)
+        Inherits ProgramDataTable(Of SL_SelfNoiseRow)
 
         Public Sub New()
-            TableName = "SL_SelfNoise"
-            ProductDataTables.AddColumns(Me, GetType(String), "Model")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "Capacity")
-            ProductDataTables.AddColumns(Me, GetType(Double), "Velocity", "OB1", "OB2", "OB3", "OB4", "OB5", "OB6", "OB7", "OB8")
+            MyBase.New("SL_SelfNoise", "Model:S,Capacity:I,Velocity:D,OB1:D,OB2:D,OB3:D,OB4:D,OB5:D,OB6:D,OB7:D,OB8:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New SL_SelfNoiseRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(SL_SelfNoiseRow)
-        End Function
     End Class
 
     Partial Public Class SL_SelfNoiseRow
@@ -560,23 +405,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class SL_SizeLimitsDataTable
-        Inherits TypedTableBase(Of SL_SizeLimitsRow)
+        Inherits ProgramDataTable(Of SL_SizeLimitsRow)
 
         Public Sub New()
-            TableName = "SL_SizeLimits"
-            ProductDataTables.AddColumns(Me, GetType(String), "model")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "capacity")
-            ProductDataTables.AddColumns(Me, GetType(Double), "length")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "height_max", "width_max")
+            MyBase.New("SL_SizeLimits", "model:S,capacity:I,length:D,height_max:I,width_max:I")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New SL_SizeLimitsRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(SL_SizeLimitsRow)
-        End Function
     End Class
 
     Partial Public Class SL_SizeLimitsRow
@@ -588,23 +421,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class SL_StaticPressureDataTable
-        Inherits TypedTableBase(Of SL_StaticPressureRow)
+        Inherits ProgramDataTable(Of SL_StaticPressureRow)
 
         Public Sub New()
-            TableName = "SL_StaticPressure"
-            ProductDataTables.AddColumns(Me, GetType(String), "Model")
-            ProductDataTables.AddColumns(Me, GetType(Double), "Length")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "Capacity")
-            ProductDataTables.AddColumns(Me, GetType(Double), "Vel1Inch")
+            MyBase.New("SL_StaticPressure", "Model:S,Length:D,Capacity:I,Vel1Inch:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New SL_StaticPressureRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(SL_StaticPressureRow)
-        End Function
     End Class
 
     Partial Public Class SL_StaticPressureRow
@@ -616,21 +437,11 @@ Partial Public Class GRDDataSet
     End Class
 
     Partial Public Class SlotNumberDataTable
-        Inherits TypedTableBase(Of SlotNumberRow)
+        Inherits ProgramDataTable(Of SlotNumberRow)
 
         Public Sub New()
-            TableName = "SlotNumber"
-            ProductDataTables.AddColumns(Me, GetType(String), "ModelCode", "BorderType", "SlotWidth")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "SlotNumber")
+            MyBase.New("SlotNumber", "ModelCode:S,BorderType:S,SlotWidth:S,SlotNumber:I")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New SlotNumberRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(SlotNumberRow)
-        End Function
     End Class
 
     Partial Public Class SlotNumberRow

@@ -39,21 +39,11 @@ Partial Public Class ProgramDataDataSet
     End Property
 
     Partial Public Class AttenuationProfilesDataTable
-        Inherits TypedTableBase(Of AttenuationProfilesRow)
+        Inherits ProgramDataTable(Of AttenuationProfilesRow)
 
         Public Sub New()
-            TableName = "AttenuationProfiles"
-            ProductDataTables.AddColumns(Me, GetType(String), "ProfileName", "TotalDischargeAttenuation", "TotalRadiatedAttenuation")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "MinCFM")
+            MyBase.New("AttenuationProfiles", "ProfileName:S,TotalDischargeAttenuation:S,TotalRadiatedAttenuation:S,MinCFM:I")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New AttenuationProfilesRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(AttenuationProfilesRow)
-        End Function
     End Class
 
     Partial Public Class AttenuationProfilesRow
@@ -65,21 +55,11 @@ Partial Public Class ProgramDataDataSet
     End Class
 
     Partial Public Class FieldFormatsDataTable
-        Inherits TypedTableBase(Of FieldFormatsRow)
+        Inherits ProgramDataTable(Of FieldFormatsRow)
 
         Public Sub New()
-            TableName = "FieldFormats"
-            ProductDataTables.AddColumns(Me, GetType(String), "Property", "ModelCode", "ExtraField2", "StringFormat")
-            ProductDataTables.AddColumns(Me, GetType(Double), "Min", "Max", "NearestFraction")
+            MyBase.New("FieldFormats", "Property:S,ModelCode:S,ExtraField2:S,StringFormat:S,Min:D,Max:D,NearestFraction:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New FieldFormatsRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(FieldFormatsRow)
-        End Function
     End Class
 
     Partial Public Class FieldFormatsRow
@@ -91,21 +71,11 @@ Partial Public Class ProgramDataDataSet
     End Class
 
     Partial Public Class ProductTypesDataTable
-        Inherits TypedTableBase(Of ProductTypesRow)
+        Inherits ProgramDataTable(Of ProductTypesRow)
 
         Public Sub New()
-            TableName = "ProductTypes"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "ID")
-            ProductDataTables.AddColumns(Me, GetType(String), "Description", "ZenrodorDescription")
+            MyBase.New("ProductTypes", "ID:I,Description:S,ZenrodorDescription:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New ProductTypesRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(ProductTypesRow)
-        End Function
     End Class
 
     Partial Public Class ProductTypesRow

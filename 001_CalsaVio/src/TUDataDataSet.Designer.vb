@@ -1,49 +1,8 @@
 ' Typed dataset over the terminal-unit tables of the program database (coil parameters, sizes,
-' sound selectors and tables, pressure and motor data), and its table adapters; also the typed-table
-' base the program-database datasets share. Each table declares the columns the code reads by name;
-' a fill adds any further database columns.
-Imports System.Reflection
+' sound selectors and tables, pressure and motor data), and its table adapters. Each table (a
+' ProgramDataTable) declares the columns the code reads by name; a fill adds any further database
+' columns.
 Imports System.Text.RegularExpressions
-
-''' <summary>
-''' Typed table of the program-database datasets whose rows are TRow. The columns are given as "Name:Type" pairs, where Type is
-''' S (String), I (Integer), D (Double) or B (Boolean).
-''' </summary>
-Public MustInherit Class ProgramDataTable(Of TRow As DataRow)
-    Inherits TypedTableBase(Of TRow)
-
-    Protected Sub New(name As String, columnList As String)
-        TableName = name
-        For Each spec As String In columnList.Split(","c)
-            Dim parts() As String = spec.Split(":"c)
-            Columns.Add(parts(0).Trim(), ColumnType(parts(1).Trim()))
-        Next
-    End Sub
-
-    Private Shared Function ColumnType(code As String) As Type
-        Select Case code
-            Case "I" : Return GetType(Integer)
-            Case "D" : Return GetType(Double)
-            Case "B" : Return GetType(Boolean)
-            Case Else : Return GetType(String)
-        End Select
-    End Function
-
-    Public ReadOnly Property Count As Integer
-        Get
-            Return Rows.Count
-        End Get
-    End Property
-
-    Protected Overrides Function GetRowType() As Type
-        Return GetType(TRow)
-    End Function
-
-    Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-        Return CType(Activator.CreateInstance(GetType(TRow), BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public,
-                                              Nothing, New Object() {builder}, Nothing), DataRow)
-    End Function
-End Class
 
 Partial Public Class TUDataDataSet
     Inherits DataSet

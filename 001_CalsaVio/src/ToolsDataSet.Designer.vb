@@ -39,21 +39,11 @@ Partial Public Class ToolsDataSet
     End Property
 
     Partial Public Class Tools_CurveSlotSelectorDataTable
-        Inherits TypedTableBase(Of Tools_CurveSlotSelectorRow)
+        Inherits ProgramDataTable(Of Tools_CurveSlotSelectorRow)
 
         Public Sub New()
-            TableName = "Tools_CurveSlotSelector"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "selector_id", "default")
-            ProductDataTables.AddColumns(Me, GetType(String), "enabled_controls")
+            MyBase.New("Tools_CurveSlotSelector", "selector_id:I,default:I,enabled_controls:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New Tools_CurveSlotSelectorRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(Tools_CurveSlotSelectorRow)
-        End Function
     End Class
 
     Partial Public Class Tools_CurveSlotSelectorRow
@@ -65,20 +55,11 @@ Partial Public Class ToolsDataSet
     End Class
 
     Partial Public Class Tools_HeaterVoltagesDataTable
-        Inherits TypedTableBase(Of Tools_HeaterVoltagesRow)
+        Inherits ProgramDataTable(Of Tools_HeaterVoltagesRow)
 
         Public Sub New()
-            TableName = "Tools_HeaterVoltages"
-            ProductDataTables.AddColumns(Me, GetType(Integer), "Voltage", "Default")
+            MyBase.New("Tools_HeaterVoltages", "Voltage:I,Default:I")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New Tools_HeaterVoltagesRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(Tools_HeaterVoltagesRow)
-        End Function
     End Class
 
     Partial Public Class Tools_HeaterVoltagesRow
@@ -90,22 +71,11 @@ Partial Public Class ToolsDataSet
     End Class
 
     Partial Public Class Tools_SoundCurvesDataTable
-        Inherits TypedTableBase(Of Tools_SoundCurvesRow)
+        Inherits ProgramDataTable(Of Tools_SoundCurvesRow)
 
         Public Sub New()
-            TableName = "Tools_SoundCurves"
-            ProductDataTables.AddColumns(Me, GetType(String), "CriteriaType", "SeriesLabel")
-            ProductDataTables.AddColumns(Me, GetType(Integer), "CriteriaLevel")
-            ProductDataTables.AddColumns(Me, GetType(Double), "XCo", "YCo")
+            MyBase.New("Tools_SoundCurves", "CriteriaType:S,SeriesLabel:S,CriteriaLevel:I,XCo:D,YCo:D")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New Tools_SoundCurvesRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(Tools_SoundCurvesRow)
-        End Function
     End Class
 
     Partial Public Class Tools_SoundCurvesRow

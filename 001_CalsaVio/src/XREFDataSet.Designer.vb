@@ -30,20 +30,11 @@ Partial Public Class XREFDataSet
     End Property
 
     Partial Public Class manufacturer_listDataTable
-        Inherits TypedTableBase(Of manufacturer_listRow)
+        Inherits ProgramDataTable(Of manufacturer_listRow)
 
         Public Sub New()
-            TableName = "manufacturer_list"
-            ProductDataTables.AddColumns(Me, GetType(String), "mfg_name")
+            MyBase.New("manufacturer_list", "mfg_name:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New manufacturer_listRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(manufacturer_listRow)
-        End Function
     End Class
 
     Partial Public Class manufacturer_listRow
@@ -55,20 +46,11 @@ Partial Public Class XREFDataSet
     End Class
 
     Partial Public Class xreference_listDataTable
-        Inherits TypedTableBase(Of xreference_listRow)
+        Inherits ProgramDataTable(Of xreference_listRow)
 
         Public Sub New()
-            TableName = "xreference_list"
-            ProductDataTables.AddColumns(Me, GetType(String), "zenrodor_conf_string")
+            MyBase.New("xreference_list", "zenrodor_conf_string:S")
         End Sub
-
-        Protected Overrides Function NewRowFromBuilder(builder As DataRowBuilder) As DataRow
-            Return New xreference_listRow(builder)
-        End Function
-
-        Protected Overrides Function GetRowType() As Type
-            Return GetType(xreference_listRow)
-        End Function
     End Class
 
     Partial Public Class xreference_listRow
