@@ -366,31 +366,7 @@ Partial Public Class TUCalculatorEx
             NewCalc.Type = "SOUND"
             Calculations.Add(NewCalc)
 
-            ' Sound is skipped when the hot water panel is shown and this combination has zero
-            ' coil rows; SoundData then keeps the values cleared above.
-            Dim bHidden = False
-            If Settings.HWPanelVisibility = Visibility.Visible AndAlso
-                CurrentIteration.HWC_Rows = 0 Then
-                bHidden = True
-            End If
-
-
-            If Not bHidden Then
-                Dim newSoundData As TUSoundValues = Nothing
-                ' SINGLEDUCT and DUALDUCT must match exactly and SERIES is matched
-                ' case-sensitively, while PARALLEL ignores case. For any other model type
-                ' newSoundData stays Nothing and SoundData is set to Nothing.
-                If Settings.ModelType = "SINGLEDUCT" Then
-                    newSoundData = GetSingleDuctSoundData(Settings.PrimaryCFM, NewResults.DPS, CurrentIteration.InletSizeCode)
-                ElseIf Settings.ModelType = "DUALDUCT" Then
-                    newSoundData = GetDualDuctSoundData(Settings.PrimaryCFM, NewResults.DPS)
-                ElseIf Settings.ModelType.Contains("SERIES") Then
-                    newSoundData = GetSeriesSoundData(Settings.FanAirflow, NewResults.DPS)
-                ElseIf Settings.ModelType.ToUpper.Contains("PARALLEL") Then
-                    newSoundData = GetParallelSoundData(Settings.PrimaryCFM, Settings.FanAirflow, NewResults.DPS)
-                End If
-                NewResults.SoundData = newSoundData
-            End If
+            SetSoundData(NewResults)
         End If
 
         ' calculate coil data
@@ -481,6 +457,54 @@ Partial Public Class TUCalculatorEx
 
     End Sub
 
+
+    ''' <summary>
+    ''' Sound of the current iteration by the routine of its model type, into NewResults.SoundData.
+    ''' </summary>
+    Private Sub SetSoundData(ByVal NewResults As TUCalcResults)
+        ' Sound is skipped when the hot water panel is shown and this combination has zero
+        ' coil rows; SoundData then keeps its cleared values.
+        Dim bHidden = False
+        If Settings.HWPanelVisibility = Visibility.Visible AndAlso
+            CurrentIteration.HWC_Rows = 0 Then
+            bHidden = True
+        End If
+
+        If Not bHidden Then
+            Dim newSoundData As TUSoundValues = Nothing
+            ' SINGLEDUCT and DUALDUCT must match exactly and SERIES is matched
+            ' case-sensitively, while PARALLEL ignores case. For any other model type
+            ' newSoundData stays Nothing and SoundData is set to Nothing.
+            If Settings.ModelType = "SINGLEDUCT" Then
+                newSoundData = GetSingleDuctSoundData(Settings.PrimaryCFM, NewResults.DPS, CurrentIteration.InletSizeCode)
+            ElseIf Settings.ModelType = "DUALDUCT" Then
+                newSoundData = GetDualDuctSoundData(Settings.PrimaryCFM, NewResults.DPS)
+            ElseIf Settings.ModelType.Contains("SERIES") Then
+                newSoundData = GetSeriesSoundData(Settings.FanAirflow, NewResults.DPS)
+            ElseIf Settings.ModelType.ToUpper.Contains("PARALLEL") Then
+                newSoundData = GetParallelSoundData(Settings.PrimaryCFM, Settings.FanAirflow, NewResults.DPS)
+            End If
+            NewResults.SoundData = newSoundData
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Sound of the one unit configured on the screen (manual Calculate, no auto run): the
+    ''' screen's settings and sound profile (SaveLineItemSettings, whose "Auto" inlet size only
+    ''' steers CreateIterationsToSolve, not run here) with the configured sizes as the current
+    ''' iteration, then the routine of the model type as in DoCalculations. Errors go to EventLogger.
+    ''' </summary>
+    Public Function GetConfiguredUnitSoundData(ByVal vm As TUPerformanceViewModel) As TUSoundValues
+        SaveLineItemSettings(vm)
+        CurrentIteration = CreateIterationFromVM(vm.FloModel, vm.ModelType, vm.HW_NbrRows, vm.SelectedCasingSize, vm.SelectedUnitSize, vm.SelectedInletSize)
+        CurrentIteration.InletSizeCode = vm.InletSizeCode
+        CurrentIteration.UnitSizeCode = vm.UnitSizeCode
+        Settings.PrimaryCFM = GetPrimaryCFM()
+        Dim NewResults As New TUCalcResults
+        NewResults.DPS = GetTableLookupDPS()
+        SetSoundData(NewResults)
+        Return NewResults.SoundData
+    End Function
 
     Private Sub RunCalculationsForIteration(ByVal newIteration As TUCalcIteration)
         Dim newRes As New TUCalcResults

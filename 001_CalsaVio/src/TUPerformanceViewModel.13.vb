@@ -535,6 +535,11 @@ Partial Public Class TUPerformanceViewModel
         Dim dAirPD As Decimal = 0
         If HWPanelVisibility = Visibility.Visible Then dAirPD = AirPD(0)
         AssyMinDeltaPS = clsTUCalcs.CalculateAssyMinDPS(Min_dPs, dAirPD, SelectedCoil).ToString
+        ' Assembly minimum total pressure: static plus velocity pressure at the assembly maximum
+        ' airflow, each rounded to 2 places as the engine does (TUCalculatorEx.CalcAssemblyPressures).
+        Dim iAssyMaxCFM As Integer = TUCalculator.CalculateAssyMaxCFM(New String() {SelectedMaxAirFlow, SelectedMinAirFlow, SelectedReheatAirFlow})
+        Dim dcAssyDPV As Decimal = clsTUCalcs.CalculateAssyMinDPV(iAssyMaxCFM, SelectedCasingSize, SafeGet(SelectedUnitSize, "").Replace("x", "").Replace("E", "").Replace(" ", ""))
+        MinOperPT = Decimal.Round(Decimal.Round(CDec(AssyMinDeltaPS), 2, MidpointRounding.AwayFromZero) + Decimal.Round(dcAssyDPV, 2, MidpointRounding.AwayFromZero), 2, MidpointRounding.AwayFromZero).ToString
 
         If FBPanelVisibility = Visibility.Visible Then
             SetFanFlowRange()
@@ -635,8 +640,9 @@ Partial Public Class TUPerformanceViewModel
     End Sub
 
     ''' <summary>
-    ''' Sound levels of the configured unit. The screen's own routine covers dual duct units; the
-    ''' single duct, series and parallel routines exist only in the auto engine (TUCalculatorEx).
+    ''' Sound levels of the configured unit with the selected sound profile. The screen's own
+    ''' routine covers dual duct units; single duct, series and parallel units go through the
+    ''' engine's routines (TUCalculatorEx.GetConfiguredUnitSoundData), whose errors join InfoMsgText.
     ''' </summary>
     Private Sub RecalculateSoundData()
         ClearSoundData()
@@ -644,7 +650,63 @@ Partial Public Class TUPerformanceViewModel
         If IsDualDuctTerminal Then
             Dim iPrimaryCFM As Integer = SafeGetInt(SelectedMaxAirFlow, 0) + SafeGetInt(PriMaxAirflowHot, 0)
             GetDualDuctSoundData(iPrimaryCFM, SafeGetDbl(SelectedInletSP, 0) - SafeGetDbl(SelectedDownstreamSP, 0))
+        Else
+            Dim calc As New TUCalculatorEx(False)
+            SetSoundValues(calc.GetConfiguredUnitSoundData(Me))
+            If calc.EventLogger.Count > 0 Then
+                Dim sErrors As String = String.Join(vbNewLine, calc.EventLogger)
+                If Trim(InfoMsgText).Length = 0 Then InfoMsgText = sErrors Else InfoMsgText = InfoMsgText & vbNewLine & sErrors
+            End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Puts the engine's sound results into the screen's sound properties, the NC values as their
+    ''' display text (as TUCalculatorEx.SaveSoundParameters stores them). Nothing leaves them cleared.
+    ''' </summary>
+    Private Sub SetSoundValues(ByVal sv As TUSoundValues)
+        If sv Is Nothing Then Return
+        RadiatedSoundLevels = sv.RadiatedSoundLevels
+        DischargeSoundLevels = sv.DischargeSoundLevels
+        SpaceSoundLevels = sv.SpaceSoundLevels
+        RadiatedAttenuation = sv.RadiatedAttenuation
+        DischargeAttenuation = sv.DischargeAttenuation
+        AttenuatedRadiatedSoundLevels = sv.AttenuatedRadiatedSoundLevels
+        AttenuatedDischargeSoundLevels = sv.AttenuatedDischargeSoundLevels
+        RadiatedNC = sv.RadiatedNC_Display
+        DischargeNC = sv.DischargeNC_Display
+        SpaceNC = sv.SpaceNC
+        RadiatedDominantOB = sv.RadiatedDominantOB
+        DischargeDominantOB = sv.DischargeDominantOB
+        SpaceDominantOB = sv.SpaceDominantOB
+
+        RadiatedFanSoundLevels = sv.RadiatedFanSoundLevels
+        DischargeFanSoundLevels = sv.DischargeFanSoundLevels
+        SpaceFanSoundLevels = sv.SpaceFanSoundLevels
+        RadiatedFanAttenuation = sv.RadiatedFanAttenuation
+        DischargeFanAttenuation = sv.DischargeFanAttenuation
+        AttenuatedRadiatedFanSoundLevels = sv.AttenuatedRadiatedFanSoundLevels
+        AttenuatedDischargeFanSoundLevels = sv.AttenuatedDischargeFanSoundLevels
+        RadiatedFanNC = sv.RadiatedFanNC_Display
+        DischargeFanNC = sv.DischargeFanNC_Display
+        SpaceFanNC = sv.SpaceFanNC
+        RadiatedFanDominantOB = sv.RadiatedFanDominantOB
+        DischargeFanDominantOB = sv.DischargeFanDominantOB
+        SpaceFanDominantOB = sv.SpaceFanDominantOB
+
+        RadiatedFanPRISoundLevels = sv.RadiatedFanPRISoundLevels
+        DischargeFanPRISoundLevels = sv.DischargeFanPRISoundLevels
+        SpaceFanPRISoundLevels = sv.SpaceFanPRISoundLevels
+        RadiatedFanPRIAttenuation = sv.RadiatedFanPRIAttenuation
+        DischargeFanPRIAttenuation = sv.DischargeFanPRIAttenuation
+        AttenuatedRadiatedFanPRISoundLevels = sv.AttenuatedRadiatedFanPRISoundLevels
+        AttenuatedDischargeFanPRISoundLevels = sv.AttenuatedDischargeFanPRISoundLevels
+        RadiatedFanPRINC = sv.RadiatedFanPRINC_Display
+        DischargeFanPRINC = sv.DischargeFanPRINC
+        SpaceFanPRINC = sv.SpaceFanPRINC
+        RadiatedFanPRIDominantOB = sv.RadiatedFanPRIDominantOB
+        DischargeFanPRIDominantOB = sv.DischargeFanPRIDominantOB
+        SpaceFanPRIDominantOB = sv.SpaceFanPRIDominantOB
     End Sub
 
     ''' <summary>
@@ -687,18 +749,6 @@ Partial Public Class TUPerformanceViewModel
             aProfileDischargeAtt.RemoveAt(0)
         End If
     End Sub
-
-    ''' <summary>
-    ''' False unless the list holds at least six whole-number sound values.
-    ''' </summary>
-    Private Function IsValidSoundArray(ByVal aInput As ArrayList) As Boolean
-        If aInput Is Nothing OrElse aInput.Count < 6 Then Return False
-        Dim intSoundValue As Integer
-        For i As Integer = 0 To aInput.Count - 1
-            If Not Int32.TryParse(aInput(i), intSoundValue) Then Return False
-        Next
-        Return True
-    End Function
 
 #End Region
 

@@ -30,6 +30,7 @@ Partial Public Class TUPerformanceViewModel
         LoadingScreen = True
         Dim drv = ModelsViewSource.View.CurrentItem
         ModelType = SafeGet(drv("ModelType"), "")
+        clsTUCalcs.ModelType = ModelType
         FamilyCode = SafeGet(drv("FamilyCode"), "")
         ZenrodorModel = SafeGet(drv("ZenrodorModel"), "")
         ProductClass = SafeGet(drv("ProductClass"), "")

@@ -218,8 +218,8 @@ Partial Public Class TUPerformanceViewModel
             End If
 
             'Calc Space Sound Criteria
-            Dim bRadiatedDataOk As Boolean = IsValidSoundArray(Me.AttenuatedRadiatedSoundLevels)
-            bDischargeDataOk = IsValidSoundArray(Me.AttenuatedDischargeSoundLevels)
+            Dim bRadiatedDataOk As Boolean = TUCalculatorEx.IsValidSoundArray(Me.AttenuatedRadiatedSoundLevels)
+            bDischargeDataOk = TUCalculatorEx.IsValidSoundArray(Me.AttenuatedDischargeSoundLevels)
 
             If Not bRadiatedDataOk OrElse Not bDischargeDataOk Then
                 SpaceNC = "*"

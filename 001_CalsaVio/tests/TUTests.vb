@@ -109,4 +109,19 @@ Public Class TUTests
         Assert.Equal(3, ds.AttenuationProfiles.Select("StandardName ='AHRI 885'").Length)
     End Sub
 
+    ''' <summary>
+    ''' Calculate: the screen's assembly minimum static pressure (TUCalculator, whose ModelType the
+    ''' view model now sets with the model) adds the coil's air pressure drop for a single duct unit
+    ''' with a coil; a series unit keeps the terminal value, as does a calculator without a type.
+    ''' </summary>
+    <Fact>
+    Public Sub AssemblyMinPressureAddsCoilDropByModelType()
+        Dim calc As New TUCalculator(Nothing)
+        Assert.Equal(0.25D, calc.CalculateAssyMinDPS("0.25", 0.1D, "HOT WATER"))
+        calc.ModelType = "SINGLEDUCT"
+        Assert.Equal(0.35D, calc.CalculateAssyMinDPS("0.25", 0.1D, "HOT WATER"))
+        calc.ModelType = "SERIES"
+        Assert.Equal(0.25D, calc.CalculateAssyMinDPS("0.25", 0.1D, "HOT WATER"))
+    End Sub
+
 End Class
