@@ -1,4 +1,3 @@
-Imports System.Data
 
 ''' <summary>
 ''' The order-file (FloExportSet) export and import settings and field maps, created once at start

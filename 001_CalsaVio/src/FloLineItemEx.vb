@@ -1,4 +1,3 @@
-Imports System.Data
 
 ''' <summary>
 ''' One line item of an order (a FloLineItem row of a FloExportSet) while the exporter fills it.

@@ -1,9 +1,6 @@
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
-Imports System.Windows
-Imports System.Windows.Media
 
-' ITerminalItem_Measured_Done (all interface members of the view model are implemented)
 ''' <summary>
 ''' Cooling coil panel properties (the ITerminalItem members) over the backing fields declared in
 ''' TUPerformanceViewModel.vb. They follow the hot water panel properties of TUPerformanceViewModel.3.

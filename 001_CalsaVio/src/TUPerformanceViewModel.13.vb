@@ -2,8 +2,6 @@ Imports System.Collections.ObjectModel
 Imports System.ComponentModel
 Imports System.Data.OleDb
 Imports System.Text
-Imports System.Windows
-Imports System.Windows.Data
 Imports GalaSoft.MvvmLight.Messaging
 
 ''' <summary>

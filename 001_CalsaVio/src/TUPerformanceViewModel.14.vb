@@ -1,6 +1,4 @@
 Imports System.ComponentModel
-Imports System.Windows
-Imports System.Windows.Data
 
 ''' <summary>
 ''' Model selection and the input chains that the property setters of the other pieces call.

@@ -1,7 +1,3 @@
-Imports System.Windows
-Imports System.Windows.Controls
-Imports System.Windows.Data
-Imports System.Windows.Media
 
 ''' <summary>
 ''' Marks again the invalid entries of a panel that (re)enters the screen: the text of each visible

@@ -1,4 +1,3 @@
-Imports System.Windows.Controls
 ''' <summary>
 ''' Interaction logic for ucTools.xaml
 ''' </summary>

@@ -1,6 +1,4 @@
-Imports System.Data
 Imports System.IO
-Imports System.Linq
 Imports ClosedXML.Excel
 
 ''' <summary>

@@ -1,4 +1,3 @@
-Imports System.Data
 Imports GalaSoft.MvvmLight.Messaging
 
 ''' <summary>
