@@ -12,7 +12,7 @@ Public Class ReleaseNotesManager
         FoundNewRelease()
     End Sub
     Public Sub Init()
-        sReleaseFile = AppDomain.CurrentDomain.BaseDirectory & "ReleaseLog.xml"
+        sReleaseFile = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ReleaseLog.xml")
     End Sub
 
     Public Sub FoundNewRelease()

@@ -739,7 +739,19 @@ Public Class UserDataImporter
   ''' evaluated.
   ''' </summary>
   Public Shared Function SafeGetRow(ByVal dt As DataTable, ByVal sFilter As String) As DataRow
-    Return UtilityFunctions.SafeGetRow(dt, sFilter)
+    Dim rowRet As DataRow = Nothing
+    Dim arrRows As DataRow()
+
+    If dt IsNot Nothing Then
+      Try
+        arrRows = dt.Select(sFilter)
+        If arrRows.Length = 1 Then
+          rowRet = arrRows(0)
+        End If
+      Catch ex As Exception
+      End Try
+    End If
+    Return rowRet
   End Function
   ''' <summary>
   ''' Returns the first match if the log holds several rows for the same column.

@@ -81,4 +81,11 @@ Public Class ShellTests
         End Try
     End Sub
 
+    ' The Help screen numbers the release notes read from the ReleaseLog.xml beside the program.
+    <Fact>
+    Public Sub HelpShowsTheReleaseNotesOfTheReleaseLog()
+        Dim vm As New HelpViewModel()
+        Assert.StartsWith("1.  Version 1.57", vm.ReleaseNotesText)
+    End Sub
+
 End Class

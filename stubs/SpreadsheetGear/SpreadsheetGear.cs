@@ -19,9 +19,6 @@ namespace SpreadsheetGear
     public enum LineStyle { None, Continuous }
     public enum BordersIndex { EdgeLeft, EdgeTop, EdgeBottom, EdgeRight, InsideVertical, InsideHorizontal }
 
-    /// <summary>Only declared by the program (a field type); nothing is called on it.</summary>
-    public interface IRangeChangeHandler { }
-
     public static class Factory
     {
         /// <summary>A new workbook with one sheet, "Sheet1".</summary>
