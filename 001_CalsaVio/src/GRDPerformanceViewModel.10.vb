@@ -34,8 +34,8 @@ Partial Public Class GRDPerformanceViewModel
             Dim a_iMax As Integer
             Dim a_iIncrement As Integer
             Dim dThrowMultiplier As Double = 1.0
-            Dim dNCSlope As Double = 1.0
-            Dim dNCIntercept As Double = 1.0
+            Dim dNCSlope As Double = 0.0
+            Dim dNCIntercept As Double = 0.0
             Dim sAirflowUnits As String = "GRD"
             Dim dCoreWidthDiff As Double = 0.0      ' what gets subtracted from Width to get core width
             Dim dCoreHeightDiff As Double = 0.0     ' what gets subtracted from Height to get core height

@@ -111,7 +111,7 @@ Partial Public Class GRDPerformanceViewModel
                 ' A height of 0 marks a round inlet, so the diameter takes the width's text; a
                 ' rectangular inlet gets a diameter of 0. ExtraInputParam1 is then set to "-"
                 ' because the size code only applies to the 2424 face.
-                If Height = 0 Then
+                If Globals.SafeGetDbl(Height, 0) = 0 Then
                     InletDiameter = Width.Substring(0)
                 Else
                     InletDiameter = 0

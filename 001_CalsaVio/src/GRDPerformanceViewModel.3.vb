@@ -329,6 +329,11 @@ Partial Public Class GRDPerformanceViewModel
 
             SetPropertiesFromFLOConfig(ModelViewSource.View.CurrentItem("FLOConfigDefinition"), Globals.SafeGet(dr("FLOConfig"), ""), dr)
 
+            '(Tell model screen about our new zenrodor model)
+            ' Runs before the ADPI inputs are restored, because its handlers can set up the ADPI
+            ' panel again and reset them to the defaults.
+            CallModelScreenEventHandlers()
+
             ' Each saved ADPI input replaces the current value only when it is non-empty.
             ' Otherwise the value set by the earlier steps stays.
             If Globals.SafeGet(dr("InstallType"), "").Length > 0 Then
@@ -362,9 +367,6 @@ Partial Public Class GRDPerformanceViewModel
             Else
                 HeatModeChecked = False
             End If
-
-            '(Tell model screen about our new zenrodor model)
-            CallModelScreenEventHandlers()
 
             'SELECTION SCREEN SPECIFIC
             SetSelectedGenericOptions(Globals.SafeGet(dr("GenericOptions"), ""))
@@ -430,7 +432,7 @@ Partial Public Class GRDPerformanceViewModel
         'CAREFUL!!! ModelsTable is not sorted so that I can do a binary search!
         Dim ModelPosition As Integer = -1
 
-        If UtilityFunctions.IsValidViewSource(ModelViewSource, True) Then
+        If UtilityFunctions.IsValidViewSource(ModelViewSource, False) Then
             Dim dr() As DataRow = ModelViewSource.Source
             Dim i As Integer = 0
             Dim FoundFlg As Boolean = False
@@ -552,6 +554,7 @@ Partial Public Class GRDPerformanceViewModel
         If o.SelectedModelCode <> "" Then
             ImportFlag = False
             FloModel = o.SelectedModelCode
+            SetModelViewSourcePosition(FloModel)
             Model_Selected()
 
         End If
