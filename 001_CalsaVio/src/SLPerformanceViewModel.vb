@@ -645,6 +645,8 @@ Public Class SLPerformanceViewModel
 
             ' Close the connection.
             oConnection.Close()
+            ' The line now exists, so the next Save updates it instead of adding another.
+            LineNumber = CStr(oCommand.Parameters("LineNumber").Value)
             ' Refresh the schedule view
             Messenger.Default.Send(Of SLScheduleUpdateMessage)(New SLScheduleUpdateMessage)
         Catch ex As Exception
@@ -966,8 +968,8 @@ Public Class SLPerformanceViewModel
             CallModelScreenEventHandlers()
             RaisePropertyChanged("AreAllFieldsValid")
 
-            ' Selecting the first output row runs Row_Selected.
-            GRDOutputViewSource.View.MoveCurrentToFirst()
+            ' The previous calculation's rows are dropped, so no old row's capacity is taken over.
+            InitializeCalcOutputGrid()
 
             ' Step 11 Activate the Selection Menu
             ViewSchedule = True
