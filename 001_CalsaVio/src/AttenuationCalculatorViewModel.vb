@@ -172,9 +172,10 @@ Public Class AttenuationCalculatorViewModel
             If AttenuationElements IsNot Nothing Then
                 Dim ae As AttenuationElementBase
                 For Each ae In AttenuationElements
-                    ' Elements are tied to the profile ID just set by SaveProfileRecord. For a new
-                    ' profile, that is its new database ID.
-                    ae.ProfileID = SelectedProfile
+                    ' Elements are tied to the same profile ID as the fixed elements: the outgoing
+                    ' profile while the selection changes, else the one just set by
+                    ' SaveProfileRecord (for a new profile, its new database ID).
+                    ae.ProfileID = If(ChangedProfile AndAlso PreviousSelectedProfile > 0, PreviousSelectedProfile, SelectedProfile)
                     ae.SaveAttenuationElement()
                 Next
 
@@ -292,7 +293,7 @@ Public Class AttenuationCalculatorViewModel
         ' The blank row exists only in the dataset until SaveProfileRecord runs da.Update. The
         ' DoCheckModified(True) call above saves the previous profile without a prompt when it
         ' qualifies.
-        AttenuationProfiles.AttenuationProfiles.Rows.Add()
+        AttenuationProfiles.AttenuationProfiles.Rows.Add()("UserDefined") = True
         AttenuationProfilesViewSource.Source = AttenuationProfiles.AttenuationProfiles
         AttenuationProfilesViewSource.View.MoveCurrentToLast()
         UserDefinedProfile = True
@@ -351,6 +352,8 @@ Public Class AttenuationCalculatorViewModel
         NumAttElements = 0
         GalaSoft.MvvmLight.Messaging.Messenger.Default.Send(Of ClearAttenuationElementsMessage)(New ClearAttenuationElementsMessage())
         CurrentRadiatedSoundProfile = New RadiatedSoundAttenuationProfile
+        ' The fresh radiated profile takes the ceiling the list shows.
+        CeilingChanged(Nothing, Nothing)
         RecalculateTotalIL()
         ' The element view must already exist here; GetData creates it before calling this method.
         If AttenuationElements IsNot Nothing AndAlso AttenuationElements.Count = 0 Then _
@@ -379,8 +382,10 @@ Public Class AttenuationCalculatorViewModel
             ' selected profile.
             AttenuationProfilesViewSource.View.CurrentItem.Delete()
             da.Update(AttenuationProfiles)
-            ' ClearAttenuationProfile sets SelectedProfile to -1, which also empties the pending
-            ' element deletions.
+            ' The view has moved on to a neighbouring row; with no current row the clearing below
+            ' writes no blank name or description into it. ClearAttenuationProfile sets
+            ' SelectedProfile to -1, which also empties the pending element deletions.
+            AttenuationProfilesViewSource.View.MoveCurrentTo(Nothing)
             ClearAttenuationProfile()
             Me.isDeleting = False
             Messenger.Default.Send(Of UpdateAttenuationProfiles)(New UpdateAttenuationProfiles())
@@ -805,13 +810,15 @@ Public Class AttenuationCalculatorViewModel
         ' May save the profile when its user-defined 3 or 4 text is empty, so it runs after all
         ' values are loaded.
         LoadUserDefinedAtt()
-        ' The ceiling list follows the loaded profile's CeilingTypeID; the move runs CeilingChanged.
+        ' The ceiling list follows the loaded profile's CeilingTypeID. A move runs CeilingChanged,
+        ' but a ceiling already current raises nothing, so the shown ceiling is applied after.
         For Each ceiling As Object In AHRI885CeilingViewSource.View
             If SafeGetInt(ceiling("ID"), 0) = CurrentRadiatedSoundProfile.CeilingID Then
                 AHRI885CeilingViewSource.View.MoveCurrentTo(ceiling)
                 Exit For
             End If
         Next
+        CeilingChanged(Nothing, Nothing)
         If IsValidViewSource(AttenuationElementViewSource, True) Then
             Me.AttenuationElementViewSource.View.MoveCurrentTo(Nothing)
         End If
