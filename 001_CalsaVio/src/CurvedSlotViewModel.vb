@@ -263,22 +263,22 @@ Public Class CurvedSlotViewModel
         roundedRise = Math.Round(FormatCurveValue(dNewRise, 0), 2)
         roundedAngle = Math.Round(FormatCurveValue(dNewAngle, 0), 2)
 
-        ' Only values that differ from their rounded form are written. Each write re-enters a
-        ' setter, which runs CalculateCurveFields again, while values already at 2 places,
-        ' such as typed inputs, are left alone.
-        If dNewArcLength <> roundedArcLength Then
+        ' Only rounded values that differ from what the field holds are written. Each write
+        ' re-enters a setter, which runs CalculateCurveFields again, while typed inputs, already
+        ' at 2 places, are left alone.
+        If roundedArcLength <> TrueSafeGetDbl(ArcLength, 0.0) Then
             ArcLength = roundedArcLength.ToString()
         End If
-        If dNewRadius <> roundedRadius Then
+        If roundedRadius <> TrueSafeGetDbl(Radius, 0.0) Then
             Radius = roundedRadius.ToString()
         End If
-        If dNewChordLength <> roundedChordLength Then
+        If roundedChordLength <> TrueSafeGetDbl(ChordLength, 0.0) Then
             ChordLength = roundedChordLength.ToString()
         End If
-        If dNewRise <> roundedRise Then
+        If roundedRise <> TrueSafeGetDbl(Rise, 0.0) Then
             Rise = roundedRise.ToString()
         End If
-        If dNewAngle <> roundedAngle Then
+        If roundedAngle <> TrueSafeGetDbl(Angle, 0.0) Then
             Angle = roundedAngle.ToString()
         End If
     End Sub
