@@ -19,6 +19,7 @@ Public Class MotorFuseViewModel
         LoadData()
 
         'Set defaults
+        SelectedMethod = 1
         InfoMsgTextVisibility = Windows.Visibility.Collapsed
         InfoMsgText = ""
         HeaterAmps = "0"
