@@ -1615,6 +1615,7 @@ Public Class ScheduleViewModel
         Set(value As Boolean)
             _IsCSV = value
             RaisePropertyChanged("IsCSV")
+            Globals.gUserPreferences.SetPreference("ScheduleOutputCSV", CStr(value))
         End Set
     End Property
     Private _IsExcel As Boolean
@@ -1635,6 +1636,7 @@ Public Class ScheduleViewModel
         Set(value As String)
             _SaveFileLocation = value
             RaisePropertyChanged("SaveFileLocation")
+            Globals.gUserPreferences.SetPreference("SaveFileLocation", value)
         End Set
     End Property
     Private _LogoLocation As String = ""
@@ -1645,6 +1647,7 @@ Public Class ScheduleViewModel
         Set(value As String)
             _LogoLocation = value
             RaisePropertyChanged("LogoLocation")
+            Globals.gUserPreferences.SetPreference("LogoLocation", value)
         End Set
     End Property
     Private _IncludeLogo As Boolean
@@ -1655,6 +1658,12 @@ Public Class ScheduleViewModel
         Set(value As Boolean)
             _IncludeLogo = value
             RaisePropertyChanged("IncludeLogo")
+            Globals.gUserPreferences.SetPreference("ScheduleIncludeLogo", CStr(value))
+            ' The logo file and its Browse button show while the logo is included (Excel only).
+            If Me.IsExcel = True Then
+                _IncludeLogoVisible = If(value, Visibility.Visible, Visibility.Collapsed)
+                RaisePropertyChanged("IncludeLogoVisible")
+            End If
         End Set
     End Property
     Private _AutoOpenFile As Boolean
@@ -1665,6 +1674,7 @@ Public Class ScheduleViewModel
         Set(value As Boolean)
             _AutoOpenFile = value
             RaisePropertyChanged("AutoOpenFile")
+            Globals.gUserPreferences.SetPreference("AutoOpenSchedule", CStr(value))
         End Set
     End Property
 
