@@ -550,7 +550,12 @@ Public Class ScheduleViewModel
             End If
 
         ElseIf IsCSV = True Then
-
+            Dim oEx As New ExcelAndCSVExporter(SaveFileLocation)
+            For Each dt In ds.Tables
+                Dim sFile As String = SaveFileLocation & BuildCSVFilename()
+                IO.File.WriteAllBytes(sFile, oEx.csvBytesWriter(dt, ScheduleMetaData, dt.TableName, True))
+                If Me.AutoOpenFile = True Then Process.Start(sFile)
+            Next
         End If
         ' Reset on every path, including errors and empty projects.
         CanExportSchedule = False
