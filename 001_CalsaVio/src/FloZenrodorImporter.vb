@@ -162,7 +162,7 @@ Public Class FloZenrodorImporter
 
     Private Sub HandleOlderImports(ByVal dsOrder As FloExportSet, _
                                    ByVal schVersion As Decimal)
-        If Not IsDatasetEmpty(dsOrder) Then
+        If dsOrder.FloLineItem.Rows.Count > 0 Then
             Dim blnChanges As Boolean = False
 
             ' Changes for version 2.1: 

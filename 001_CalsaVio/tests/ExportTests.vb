@@ -161,4 +161,18 @@ Public Class ExportTests
         Assert.Equal(22.5F, logo.Height)
     End Sub
 
+    ' An older order file is upgraded even though it has no detail rows (version 1 never has any).
+    <Fact>
+    Public Sub OlderOrderFile_WithoutDetails_GetsTheRenamedModel()
+        Dim dsOrder As New FloExportSet()
+        Dim floLI As New FloLineItemEx(dsOrder)
+        floLI.Row("ModelCode") = "EZTA+"
+        floLI.Save(dsOrder)
+
+        GetType(FloZenrodorImporter).GetMethod("HandleOlderImports", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(New FloZenrodorImporter(), New Object() {dsOrder, 1D})
+
+        Assert.Equal("EZTAPLUS", dsOrder.FloLineItem.Rows(0)("ModelCode"))
+        Assert.Equal("EZTAPLUS", dsOrder.FloLineItem.Rows(0)("FloModel"))
+    End Sub
+
 End Class
