@@ -136,6 +136,9 @@ Public Class ManageViewsViewModel
                 If (CurrentViewsViewSource.View.CurrentItem Is Nothing) Then
                     CurrentViewsViewSource.View.MoveCurrentToFirst()
                 End If
+                ' The view kept from an earlier pick raises no CurrentChanged, so the lists are
+                ' refreshed for this type here.
+                ScheduleViewSelected(Nothing, Nothing)
             End If
         End If
     End Sub
