@@ -80,6 +80,8 @@ Public Class ProjectsViewModel
         gCurrentProject.LoadCurrentProjectFromDatabase(nProjectID)
         gUserPreferences.SetPreference("LastOpenProjectID", CStr(nProjectID))
         Messenger.Default.Send(Of FilterProductMenu)(New FilterProductMenu(gCurrentProject))
+        ' The schedule reloads its views, line items and line-number counters for this project.
+        Messenger.Default.Send(Of ScheduleViewUpdateMessage)(New ScheduleViewUpdateMessage)
     End Sub
 
     Public Function CanCreateProject() As Boolean
