@@ -1,7 +1,7 @@
 Imports GalaSoft.MvvmLight.Messaging
 
 ''' <summary>
-''' Rules of the schedule screen (issue 11) that run without WPF: view validity against the master
+''' Rules of the schedule screen that run without WPF: view validity against the master
 ''' tables, empty-column removal, the results column order, the field metadata lookups, and the
 ''' line-item processor the schedule's requests go to.
 ''' </summary>
@@ -27,7 +27,7 @@ Public Class ScheduleTests
         Return dt
     End Function
 
-    ' Job 1/2: a user view is kept (and shown) only when every field is a column of its master
+    ' A user view is kept (and shown) only when every field is a column of its master
     ' table; GRD and SL tables must get their columns, or every GRD/SL view would be deleted.
     <Fact>
     Public Sub ViewFieldListIsCheckedAgainstTheMasterTable()
@@ -38,7 +38,7 @@ Public Class ScheduleTests
         Assert.False(ScheduleRules.IsValidScheduleFormat("SL", ViewRow("SL", "")))
     End Sub
 
-    ' Job 1: string columns empty in every row are dropped before display; others stay.
+    ' String columns empty in every row are dropped before display; others stay.
     <Fact>
     Public Sub ColumnsWithoutDataAreRemoved()
         Dim ds As New DataSet
@@ -55,7 +55,7 @@ Public Class ScheduleTests
         Assert.Equal(New String() {"ID", "Tag", "DeleteFlag"}, dt.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
     End Sub
 
-    ' Job 6: the results are shown with the view's fields first, in its order; names the results
+    ' The results are shown with the view's fields first, in its order; names the results
     ' lack are skipped.
     <Fact>
     Public Sub ResultsColumnsFollowTheViewOrder()
@@ -69,7 +69,7 @@ Public Class ScheduleTests
         Assert.Equal(New String() {"C", "A", "B", "D"}, dt.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName).ToArray())
     End Sub
 
-    ' Job 1: column labels come from the type's row or a row for every type; an unknown field
+    ' Column labels come from the type's row or a row for every type; an unknown field
     ' leaves nothing of an earlier lookup behind.
     <Fact>
     Public Sub FieldMetaDataIsLookedUpPerScheduleType()
@@ -86,7 +86,7 @@ Public Class ScheduleTests
         Assert.Equal("", meta.FieldLabel)
     End Sub
 
-    ' Job 3: Manage Views lists descriptions and stores field names.
+    ' Manage Views lists descriptions and stores field names.
     <Fact>
     Public Sub ManageViewsMapsDescriptionsBackToFieldNames()
         Dim meta As New ScheduleFieldMetaData(MetaDataTable())
@@ -96,7 +96,7 @@ Public Class ScheduleTests
         Assert.Equal("MaxAirflow", meta.FieldName)
     End Sub
 
-    ' Job 6: saving the checked auto results reaches the selection screens as SaveCalcResultsMessage
+    ' Saving the checked auto results reaches the selection screens as SaveCalcResultsMessage
     ' for the terminal family, with the results table.
     <Fact>
     Public Sub SavingAutoResultsIsPassedOnToTheSelectionScreen()

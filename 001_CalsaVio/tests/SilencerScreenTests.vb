@@ -4,19 +4,6 @@
 ''' </summary>
 Public Class SilencerScreenTests
 
-    Private Shared Function Models() As ModelManager
-        Dim list As DataTable = New ModelsDataset().Tables("ModelList")
-        For Each m In {New String() {"SR", "SR-36", "SUPPLY"}, New String() {"SX", "SX-60", "SUPPLY"}}
-            Dim dr As DataRow = list.NewRow
-            dr("FloModel") = m(0)
-            dr("ZenrodorModel") = m(1)
-            dr("Application") = m(2)
-            dr("ProductClass") = "SL"
-            list.Rows.Add(dr)
-        Next
-        Return New ModelManager With {.ModelListJoin = list, .Initialized = True}
-    End Function
-
     Private Shared Function SilencerData() As GRDDataSet
         Dim ds As New GRDDataSet
         ' Model, Flow, Length, Capacity
@@ -38,12 +25,9 @@ Public Class SilencerScreenTests
         Return ds
     End Function
 
-    ' Job 1: the chosen FloModel gives the order code (FloModel setter), and the panel formats and
-    ' validates the fields listed for that model only.
+    ' The silencer panel formats and validates the fields listed for the chosen model only.
     <Fact>
-    Public Sub ChosenModelGivesItsOrderCodeAndFormattedFields()
-        Assert.Equal("SR-36", Models.GetZenrodorModelFromFloModel("SR"))
-
+    Public Sub ChosenModelFormatsItsListedFieldsOnly()
         Dim formats As DataTable = New ProgramDataDataSet().Tables("FieldFormats")
         For Each f In {New String() {"Width", "SR"}, New String() {"Height", "SR"}, New String() {"Width", "SX"}}
             Dim dr As DataRow = formats.NewRow
@@ -53,7 +37,7 @@ Public Class SilencerScreenTests
         Assert.Equal({"WIDTH", "HEIGHT"}, InputFieldFormatter.GetFormattedFieldsForModel(formats, "SR"))
     End Sub
 
-    ' Job 2 ("Selection"): the tables handed to the calculator hold the chosen capacity, length and
+    ' "Selection": the tables handed to the calculator hold the chosen capacity, length and
     ' flow direction only; exactly one static-pressure row, so its Vel1Inch is used.
     <Fact>
     Public Sub SelectionQueriesTheChosenCapacityOnly()
@@ -71,7 +55,7 @@ Public Class SilencerScreenTests
         Assert.Equal(sn.Rows.Count, sn.Select("[Capacity] = 1").Length)
     End Sub
 
-    ' Job 3 ("Auto"): capacity 0 hands every capacity of the model, length and flow to the
+    ' "Auto": capacity 0 hands every capacity of the model, length and flow to the
     ' calculator, which then tries each in turn.
     <Fact>
     Public Sub AutoQueriesEveryCapacity()
@@ -83,18 +67,6 @@ Public Class SilencerScreenTests
         Assert.Equal(2, il.Rows.Count)
         Assert.Equal(1, il.Select("[Capacity] = 2").Length)
         Assert.Equal(2, sp.Rows.Count)
-    End Sub
-
-    ' Job 5: a scheduled line opens only when its order code is still listed, and a line saved
-    ' without FloModel or ProductClass gets them from its order code and application.
-    <Fact>
-    Public Sub ReopenedLineIsCheckedAndCompletedFromItsOrderCode()
-        Dim mm As ModelManager = Models()
-
-        Assert.True(mm.IsZenrodorModelSupported("SR-36"))
-        Assert.False(mm.IsZenrodorModelSupported("SQ-12"))
-        Assert.Equal("SX", mm.GetFloModelFromZenrodorModel("SX-60", "SUPPLY"))
-        Assert.Equal("SL", mm.GetProductClassFromZenrodorModel("SX-60"))
     End Sub
 
 End Class

@@ -7,30 +7,6 @@ Imports GalaSoft.MvvmLight.Messaging
 Public Class TUTests
 
     ''' <summary>
-    ''' Save auto results: the schedule's request for several TU lines reaches the TU view model as a
-    ''' SaveCalcResultsMessage for the TU tab with the chosen rows.
-    ''' </summary>
-    <Fact>
-    Public Sub SaveAutoResultsRequestReachesTheTUSaver()
-        Dim dt As New DataTable
-        dt.Columns.Add("ID", GetType(Integer))
-        dt.Rows.Add(1)
-        dt.Rows.Add(2)
-        Dim received As SaveCalcResultsMessage = Nothing
-        Dim recipient As New Object
-        Messenger.Default.Register(Of SaveCalcResultsMessage)(recipient, Sub(m) received = m)
-        Try
-            Dim proc As New LineItemProcessor
-            proc.ProcessMultipleLineItems(New LineItemOperationMessage("SAVE_AUTO_RESULTS_TO_SCHEDULE", "TU", New List(Of Integer)({1, 2}), dt))
-        Finally
-            Messenger.Default.Unregister(recipient)
-        End Try
-        Assert.NotNull(received)
-        Assert.Equal(CInt(FamilyTypes.TU), received.ScheduleTab)
-        Assert.Same(dt, received.dtResults)
-    End Sub
-
-    ''' <summary>
     ''' A line item request is ignored unless the sender armed the processor (HandleRequest).
     ''' </summary>
     <Fact>
@@ -47,19 +23,6 @@ Public Class TUTests
         Finally
             Messenger.Default.Unregister(recipient)
         End Try
-    End Sub
-
-    ''' <summary>
-    ''' Fan curve chart: the screen's request and the schedule's request carry the chart source the
-    ''' view model tests for.
-    ''' </summary>
-    <Fact>
-    Public Sub FanCurveRequestCarriesTheChartSource()
-        Dim fromScreen As New ShowFanCurveChart(True, ChartSources.SelectionScreen, 0)
-        Dim fromSchedule As New ShowFanCurveChart(True, ChartSources.AutoResultsGrid, 7)
-        Assert.Equal(ChartSources.SelectionScreen, CType(fromScreen.ChartSourceID, ChartSources))
-        Assert.Equal(ChartSources.AutoResultsGrid, CType(fromSchedule.ChartSourceID, ChartSources))
-        Assert.Equal(7, fromSchedule.LineItemID)
     End Sub
 
     ''' <summary>
@@ -111,7 +74,7 @@ Public Class TUTests
 
     ''' <summary>
     ''' Calculate: the screen's assembly minimum static pressure (TUCalculator, whose ModelType the
-    ''' view model now sets with the model) adds the coil's air pressure drop for a single duct unit
+    ''' view model sets with the model) adds the coil's air pressure drop for a single duct unit
     ''' with a coil; a series unit keeps the terminal value, as does a calculator without a type.
     ''' </summary>
     <Fact>

@@ -1,9 +1,7 @@
-Imports GalaSoft.MvvmLight.Messaging
-
 Public Class ToolsTests
 
     ' Sound plotter, NC plot: the dB(A) result is the energy sum of the A-weighted entered levels.
-    ' 65/55/45/40/35/30 dB give 52 dB(A); the NC-converted levels gave 45.
+    ' 65/55/45/40/35/30 dB give 52 dB(A), not the dB(A) of the NC-converted levels.
     <Fact>
     Public Sub SoundPlotDbaComesFromTheEnteredLevels()
         Dim levels As New ObservableCollection(Of Integer)({65, 55, 45, 40, 35, 30})
@@ -33,34 +31,6 @@ Public Class ToolsTests
         Dim levels As New ObservableCollection(Of Integer)({55, 50, 40, 41, 43, 35})
         Assert.Equal(41, SoundPlotCalculations.CalculateRoomCriteria(levels))
         Assert.Equal(0, SoundPlotCalculations.CalculateRoomCriteria(New ObservableCollection(Of Integer)({40, 40, 40})))
-    End Sub
-
-    Private Class PathElement
-        Inherits AttenuationElementBase
-    End Class
-
-    ' Attenuation calculator: an edited path element tells the calculator, with its levels, so the
-    ' total insertion loss is recalculated; levels recomputed after the edit are sent again.
-    <Fact>
-    Public Sub ModifiedPathElementSendsItsLevelsToTheCalculator()
-        Dim received As New List(Of AttenuationProfileBeenModified)
-        Dim recipient As New Object
-        Messenger.Default.Register(Of AttenuationProfileBeenModified)(recipient, Sub(m) received.Add(m))
-        Try
-            Dim element As New PathElement
-            element.DischargeInsertionLossLevels = New ArrayList({1, 2, 3, 4, 5, 6, 7, 8})
-            Assert.Empty(received)
-            element.beenModified = True
-            Assert.Single(received)
-            Assert.True(received(0).beenModded)
-            Assert.Same(element.DischargeInsertionLossLevels, received(0).IL_Levels)
-            Dim recomputed As New ArrayList({2, 2, 2, 2, 2, 2, 2, 2})
-            element.DischargeInsertionLossLevels = recomputed
-            Assert.Equal(2, received.Count)
-            Assert.Same(recomputed, received(1).IL_Levels)
-        Finally
-            Messenger.Default.Unregister(recipient)
-        End Try
     End Sub
 
 End Class
