@@ -985,6 +985,7 @@ Partial Public Class TUPerformanceViewModel
             _FanSupplyMotorVoltage = value
             RaisePropertyChanged("FanSupplyMotorVoltage")
             WasModified = True
+            If Not LoadingLineItem Then SetFanHPAndMotorFLA(False)
         End Set
     End Property
 

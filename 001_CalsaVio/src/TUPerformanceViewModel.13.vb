@@ -108,7 +108,10 @@ Partial Public Class TUPerformanceViewModel
             Next
         End Using
         TUDataDataSet = ds
-        VoltPhaseDataTable = FilterAndCopyToTable(ds.TUVoltPhase, "ElectricCoilVoltPhase", Nothing, "ElectricCoilVoltPhase ASC", True)
+        ' The "0" rows are the fan motor voltages of units without an electric coil, not a coil
+        ' choice. The filter is left on the DefaultView, which the fan motor voltage list reads, so it is cleared.
+        VoltPhaseDataTable = FilterAndCopyToTable(ds.TUVoltPhase, "ElectricCoilVoltPhase", "[ElectricCoilVoltPhase] <> '0'", "ElectricCoilVoltPhase ASC", True)
+        ds.TUVoltPhase.DefaultView.RowFilter = ""
     End Sub
 
     ''' <summary>
@@ -423,6 +426,8 @@ Partial Public Class TUPerformanceViewModel
             HWCapacity = SafeGetDbl(dr("MBHWater"), HWCapacity)
             MinLAT = SafeGet(dr("LAT"), MinLAT)
         End If
+        ' The return air is the dry bulb of the humidity values, so it comes before them.
+        If FBPanelVisibility = Visibility.Visible Then ReturnAirTemp = SafeGet(dr("ReturnEAT"), ReturnAirTemp)
         If CoolCoilPanelVisibility = Visibility.Visible Then
             CCMethod = SafeGet(dr("CCMethod"), CCMethod)
             CCapacity = SafeGetDbl(dr("CCapacity"), CCapacity)
@@ -438,7 +443,6 @@ Partial Public Class TUPerformanceViewModel
             RelHumidity = SafeGet(dr("RelHumidity"), RelHumidity)
         End If
         If FBPanelVisibility = Visibility.Visible Then
-            ReturnAirTemp = SafeGet(dr("ReturnEAT"), ReturnAirTemp)
             FanFlow = SafeGet(dr("FanAirflow"), FanFlow)
             If IsValidViewSource(TUFanReturnFilterViewSource, False) Then
                 UtilityFunctions.SelectCurrentItemByValue(TUFanReturnFilterViewSource, "Filter", SafeGet(dr("FilterType"), ""))
@@ -479,6 +483,7 @@ Partial Public Class TUPerformanceViewModel
         AssyMinDeltaPS = SafeGet(dr("AssyMinDeltaPs"), "")
         MinOperPT = SafeGet(dr("MinOperPt"), "")
         GenerateFanCurveChart()
+        FanChartButtonEnabled = CanCreateChart()
         AreAllFieldsValid = CheckRequiredFields()
         WasModified = False
         RaisePropertyChanged("CanSaveItemToSchedule")
@@ -537,11 +542,19 @@ Partial Public Class TUPerformanceViewModel
         ' airflow, each rounded to 2 places as the engine does (TUCalculatorEx.CalcAssemblyPressures).
         Dim iAssyMaxCFM As Integer = TUCalculator.CalculateAssyMaxCFM(New String() {SelectedMaxAirFlow, SelectedMinAirFlow, SelectedReheatAirFlow})
         Dim dcAssyDPV As Decimal = clsTUCalcs.CalculateAssyMinDPV(iAssyMaxCFM, SelectedCasingSize, SafeGet(SelectedUnitSize, "").Replace("x", "").Replace("E", "").Replace(" ", ""))
+        ' The dimension row found on the way is what the save writes.
+        CasingHeight = clsTUCalcs.CasingHeight
+        CasingWidth = clsTUCalcs.CasingWidth
+        CasingLength = clsTUCalcs.CasingLength
+        DischDuctHeight = clsTUCalcs.DischDuctHeight
+        DischDuctWidth = clsTUCalcs.DischDuctWidth
+        Weight = clsTUCalcs.Weight
         MinOperPT = Decimal.Round(Decimal.Round(CDec(AssyMinDeltaPS), 2, MidpointRounding.AwayFromZero) + Decimal.Round(dcAssyDPV, 2, MidpointRounding.AwayFromZero), 2, MidpointRounding.AwayFromZero).ToString
 
         If FBPanelVisibility = Visibility.Visible Then
             SetFanFlowRange()
             GenerateFanCurveChart()
+            FanChartButtonEnabled = CanCreateChart()
         End If
 
         WasModified = False
@@ -576,10 +589,10 @@ Partial Public Class TUPerformanceViewModel
     End Sub
 
     ''' <summary>
-    ''' Minimum operating pressure from the MinDPS tables at the maximum primary airflow, as the auto
-    ''' engine does (TUCalculatorEx.SetMinDPS_Standard): XEZTS/XEZTA single duct by the tool
-    ''' calculation (CFM / K)², the others by interpolation over the table rows. Dual duct units
-    ''' look up each inlet in the single-duct table.
+    ''' Minimum operating pressure at the maximum primary airflow by the auto engine's routine
+    ''' (TUCalculatorEx.SetMinDPS_Standard) with the screen's settings and configured sizes, so
+    ''' screen and auto selection agree. Dual duct units, which that routine does not cover, look
+    ''' up each inlet in the single-duct table.
     ''' </summary>
     Private Sub SetMinOperatingPressures()
         If LoadingScreen OrElse clsTUCalcs Is Nothing OrElse TUDataDataSet Is Nothing Then Return
@@ -593,7 +606,7 @@ Partial Public Class TUPerformanceViewModel
             If sType.Contains("DUAL") Then
                 ta.FillBySingleDuctParameters(ds.TUMinDPS, FloModel, CShort(InletSizeCode))
                 Dim dCold As Double = Math.Max(clsTUCalcs.GetMinDPS_SingleInterp(iMaxCFM, ds.TUMinDPS), dMinDPS)
-                ta.FillBySingleDuctParameters(ds.TUMinDPS, FloModel, CShort(ConvertInletSizeToInletSizeCode(InletSizeHot)))
+                ta.FillBySingleDuctParameters(ds.TUMinDPS, FloModel, CShort(TUCalculatorEx.ConvertInletSizeToInletSizeCode(TUDataDataSet.TUInletSizeList, InletSizeHot, gCurrentProject.Defaults.IsMetric)))
                 Dim dHot As Double = Math.Max(clsTUCalcs.GetMinDPS_SingleInterp(SafeGetInt(PriMaxAirflowHot, 0), ds.TUMinDPS), dMinDPS)
                 MinDPS_Cold = dCold.ToString
                 MinDPS_Hot = dHot.ToString
@@ -601,36 +614,14 @@ Partial Public Class TUPerformanceViewModel
                 Return
             End If
 
-            Dim bToolCalc As Boolean = False
-            Dim dtTool As DataTable = Nothing
-            If sType.Contains("SINGLE") Then
-                If FloModel = "XEZTS" OrElse FloModel = "XEZTA" Then
-                    bToolCalc = True
-                    Dim sb As New StringBuilder
-                    If BellmouthAttached Then sb.Append("IncludeBellmouth") Else sb.Append("Not IncludeBellmouth")
-                    sb.Append(" And UnitSizeCode =" & InletSizeCode)
-                    sb.Append(" And (LinerCode ='" & SelectedLining & "' OR LinerCode IS NULL)")
-                    dtTool = FilterAndCopyToTable(TUDataDataSet.TUMinDPS_XEZT, "", sb.ToString, "", False)
-                Else
-                    ta.FillBySingleDuctParameters(ds.TUMinDPS, FloModel, CShort(InletSizeCode))
-                End If
-            ElseIf sType.Contains("SERIES") Then
-                ta.FillBySeriesParameters(ds.TUMinDPS, ModelType, CShort(UnitSizeCode), CShort(InletSizeCode))
-            ElseIf sType.Contains("PARALLEL") Then
-                ta.FillByParallelParameters(ds.TUMinDPS, ModelType, FloModel, SelectedCasingSize, CShort(InletSizeCode), CDec(SafeGetInt(HW_NbrRows, 0)))
-            End If
-
-            Dim dValue As Double = dMinDPS
-            If bToolCalc Then
-                If dtTool.Rows.Count > 0 Then
-                    Dim kFactor As Integer = SafeGetInt(dtTool.Rows(0)("KFactor"), 0)
-                    'dPStot = (CFM / Kfactor)^2
-                    If kFactor <> 0 AndAlso iMaxCFM <> 0 Then dValue = Math.Max(Math.Round((iMaxCFM / kFactor) ^ 2, 2), dMinDPS)
-                End If
-            ElseIf ds.TUMinDPS.Rows.Count > 0 AndAlso iMaxCFM > 0 Then
-                dValue = Math.Max(Math.Round(clsTUCalcs.GetMinDPS_SingleInterp(iMaxCFM, ds.TUMinDPS), 2), dMinDPS)
-            End If
-            Min_dPs = dValue.ToString
+            Dim calc As New TUCalculatorEx(False)
+            calc.SaveLineItemSettings(Me)
+            Dim iteration As TUCalcIteration = TUCalculatorEx.CreateIterationFromVM(FloModel, ModelType, HW_NbrRows, SelectedCasingSize, SelectedUnitSize, SelectedInletSize)
+            iteration.InletSizeCode = InletSizeCode
+            iteration.UnitSizeCode = UnitSizeCode
+            Dim result As New TUCalcResults
+            calc.SetMinDPS_Standard(iteration, iMaxCFM, result)
+            Min_dPs = result.MinOperatingPS_Cold.ToString
             MinDPS_Cold = Min_dPs
         Catch ex As Exception
             HandleException(ex, False, True, "TUPerformanceViewModel SetMinOperatingPressures")
@@ -705,47 +696,6 @@ Partial Public Class TUPerformanceViewModel
         RadiatedFanPRIDominantOB = sv.RadiatedFanPRIDominantOB
         DischargeFanPRIDominantOB = sv.DischargeFanPRIDominantOB
         SpaceFanPRIDominantOB = sv.SpaceFanPRIDominantOB
-    End Sub
-
-    ''' <summary>
-    ''' Discharge and radiated attenuation of the selected sound profile, as the auto engine reads
-    ''' it (TUCalculatorEx.GetAttenuationFromProfile): radiated from the profile row, discharge from
-    ''' the row of a user-defined profile or else from the profile's row for the CFM range holding
-    ''' nCFMLimit. Eight-band lists keep their six middle bands.
-    ''' </summary>
-    Private Sub GetAttenuationFromProfile(ByRef aProfileDischargeAtt As ArrayList, ByRef aProfileRadiatedAtt As ArrayList, ByVal nCFMLimit As Integer)
-        If Not IsValidViewSource(AttenuationProfilesViewSource, True) Then Return
-        Dim row = AttenuationProfilesViewSource.View.CurrentItem
-        Dim sProfileName As String = SafeGet(row("StandardName"), "")
-        Dim sAttArray As String() = {}
-        If SafeGet(row("TotalRadiatedAttenuation"), "") <> "" Then
-            For Each number In row("TotalRadiatedAttenuation").ToString.Split("~")
-                aProfileRadiatedAtt.Add(CInt(number))
-            Next
-            If aProfileRadiatedAtt.Count = 8 Then
-                aProfileRadiatedAtt.RemoveAt(7)
-                aProfileRadiatedAtt.RemoveAt(0)
-            End If
-        End If
-        If SafeGetBln(row("UserDefined"), False) Then
-            If SafeGet(row("TotalDischargeAttenuation"), "") <> "" Then
-                sAttArray = row("TotalDischargeAttenuation").ToString.Split("~")
-            End If
-        ElseIf AttenuationProfiles IsNot Nothing AndAlso AttenuationProfiles.Tables.Contains("AttenuationProfiles") AndAlso nCFMLimit >= 0 Then
-            For Each profiledetail As DataRow In AttenuationProfiles.Tables("AttenuationProfiles").Select("StandardName ='" & sProfileName.Replace("'", "''") & "'")
-                If nCFMLimit >= SafeGetInt(profiledetail("MinCFM"), 0) AndAlso nCFMLimit <= SafeGetInt(profiledetail("MaxCFM"), 0) Then
-                    sAttArray = profiledetail("TotalDischargeAttenuation").ToString.Split("~")
-                    Exit For
-                End If
-            Next
-        End If
-        For Each number As String In sAttArray
-            aProfileDischargeAtt.Add(CInt(number))
-        Next
-        If aProfileDischargeAtt.Count = 8 Then
-            aProfileDischargeAtt.RemoveAt(7)
-            aProfileDischargeAtt.RemoveAt(0)
-        End If
     End Sub
 
 #End Region
@@ -916,12 +866,21 @@ Partial Public Class TUPerformanceViewModel
                                 oValue = SafeGet(Location, "")
                             Case "Tag"
                                 oValue = SafeGet(Tag, "")
+                            Case "Description"
+                                oValue = SafeGet(ModelDescShort, "")
+                            Case "FamilyCode"
+                                oValue = SafeGet(FamilyCode, "")
+                            Case "ImportFlag"
+                                oValue = ImportFlag
+                            Case "ConfigVersion"
+                                oValue = ConfigVersion
                             Case Else
                                 If dr.Table.Columns.Contains(sCol) Then oValue = dr(sCol) Else oValue = DBNull.Value
                         End Select
                         cmd.Parameters.Add(New OleDbParameter(sCol, oValue))
                     Next
                     cmd.ExecuteNonQuery()
+                    gCurrentProject.LineNumberTU = CInt(cmd.Parameters("LineNumber").Value)
                 Next
             Catch ex As Exception
                 ShowTimedMsgBox("Failed to save auto results to schedule!", 1)

@@ -61,6 +61,7 @@ Partial Public Class TUPerformanceViewModel
 
         ' Field options of the model
         Dim iModelID As Integer = SafeGetInt(drv("ID"), 0)
+        CurrentFloModels(0) = iModelID
         HeatCoilTable = FilterAndCopyToTable(TUDataDataSet.TUFieldOptions, "", String.Format("[ComboboxName] ='HeaterType' AND [ModelID] ={0} AND [IsSelectable]", iModelID), "[OrderBy] ASC", False)
         TUInsulationTable = FilterAndCopyToTable(TUDataDataSet.TUFieldOptions, "", String.Format("[ComboboxName] ='Insulation' AND [ModelID] ={0} AND [IsSelectable]", iModelID), "[OrderBy] ASC", False)
         UpdateControlTypes()
@@ -133,6 +134,8 @@ Partial Public Class TUPerformanceViewModel
             HWPanelVisibility = Visibility.Collapsed
             ContentControlCoilContent = Nothing
         End If
+        ' Without a hot water coil no row count is left for the fan curves and minimum pressures.
+        If HWPanelVisibility <> Visibility.Visible Then HW_NbrRows = ""
         ReheatAirflowEnabled = (sCoil <> "" AndAlso sCoil <> "NONE")
         ReheatVisibility = If(ReheatAirflowEnabled, Visibility.Visible, Visibility.Collapsed)
         MCAVisibility = If(ECPanelVisibility = Visibility.Visible OrElse FBPanelVisibility = Visibility.Visible, Visibility.Visible, Visibility.Collapsed)
@@ -180,18 +183,6 @@ Partial Public Class TUPerformanceViewModel
             End If
         Next
     End Sub
-
-    ''' <summary>
-    ''' The code number of an inlet size in TUInletSizeList (0 when not found), as the auto engine's
-    ''' ConvertInletSizeToInletSizeCode.
-    ''' </summary>
-    Private Function ConvertInletSizeToInletSizeCode(ByVal strSize As String) As Integer
-        If TUDataDataSet Is Nothing OrElse String.IsNullOrEmpty(strSize) Then Return 0
-        Dim sCol As String = If(gCurrentProject.Defaults.IsMetric, "DescriptionMetric", "Description")
-        Dim dr As DataRow = UtilityFunctions.SafeGetRow(TUDataDataSet.TUInletSizeList, "[" & sCol & "] ='" & strSize & "'")
-        If dr IsNot Nothing Then Return SafeGetInt(dr("CodeNumber"), 0)
-        Return 0
-    End Function
 
 #End Region
 

@@ -212,6 +212,7 @@ Partial Public Class TUPerformanceViewModel
         Set(value As String)
             If _AssyMinDeltaPS = value Then Return
             _AssyMinDeltaPS = value
+            RaisePropertyChanged("AssyMinDeltaPS")
         End Set
     End Property
 
@@ -223,6 +224,7 @@ Partial Public Class TUPerformanceViewModel
         Set(value As String)
             If _MinOperPt = value Then Exit Property
             _MinOperPt = value
+            RaisePropertyChanged("MinOperPT")
         End Set
     End Property
 
@@ -528,7 +530,7 @@ Partial Public Class TUPerformanceViewModel
     Private Sub ColdInletSize_Changed()
         ' The inlet code is updated first so the airflow and pressure lookups that follow use the
         ' new inlet size.
-        InletSizeCode = ConvertInletSizeToInletSizeCode(_SelectedInletSize)
+        InletSizeCode = TUCalculatorEx.ConvertInletSizeToInletSizeCode(TUDataDataSet.TUInletSizeList, _SelectedInletSize, gCurrentProject.Defaults.IsMetric)
         SetPrimaryAndFanAirFlows()
         RaisePropertyChanged("SelectedMinAirFlow")
         RaisePropertyChanged("SelectedMaxAirFlow")
@@ -640,6 +642,7 @@ Partial Public Class TUPerformanceViewModel
             SetFanFlowRange()
         End If
         GenerateFanCurveChart()
+        FanChartButtonEnabled = CanCreateChart()
         WasModified = True
     End Sub
 

@@ -137,7 +137,9 @@ Partial Public Class TUPerformanceViewModel
             Dim Attenuation As New ArrayList
             Dim Lw As New ArrayList
             ' As used below, Attenuation feeds the discharge side and Lw feeds the radiated side.
-            GetAttenuationFromProfile(Attenuation, Lw, CInt(MaxPrimaryCFM))
+            Dim calc As New TUCalculatorEx(False)
+            calc.SaveLineItemSettings(Me)
+            calc.GetAttenuationFromProfile(Attenuation, Lw, CInt(MaxPrimaryCFM))
 
             Dim bDischargeDataOk As Boolean
             If RadiatedSoundLevels IsNot Nothing AndAlso RadiatedSoundLevels.Count = 6 Then

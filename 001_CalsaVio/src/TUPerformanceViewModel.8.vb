@@ -481,6 +481,10 @@ Partial Public Class TUPerformanceViewModel
           If SelectedElecMethod.ToUpper = "SPACE HTG LOAD" Then
             Dim SSPW As Decimal = gCurrentProject.Defaults.SSPW
             dblLAT = TUCalculator.CalculateLAT_FromSpaceHeatingLoad(dblSpaceHeatingLoad, dblAirflow, dblDryAirDensity, SSPW)
+            ' The capacity that gives this LAT, as the LAT method works it out.
+            dblCapacityMBH = TUCalculator.CalculateCapacityFromLAT(dblAirflow, dblDryAirDensity, dblLAT, dblEAT)
+            dblCapacityKW = Calculators.Convert_MBHtoKW(dblCapacityMBH)
+            If IsECapacityKW Then ECapacity = dblCapacityKW Else ECapacity = dblCapacityMBH
           End If
 
           'dblLAT calculated above is based on inch-pound units, so must convert to Metric if necessary
