@@ -1010,17 +1010,7 @@ Public Class AttenuationCalculatorViewModel
     Private Sub SaveUserDefinedDiscAttenToViewSource(vs As CollectionViewSource, oc_Total_IL_Levels As Collections.ObjectModel.ObservableCollection(Of Integer), Optional nProfileID As Integer = -1)
         Dim soundValues As SoundValueCollection
         Dim ocTotalDischAtt As Collections.ObjectModel.ObservableCollection(Of Integer) = SoundValueCollection.ConvertOCForSave(oc_Total_IL_Levels)
-        Dim currentItem As Object = Nothing
-        If nProfileID = -1 Then
-            currentItem = vs.View.CurrentItem
-        Else
-            For Each obj In vs.View.SourceCollection
-                If SafeGetInt(obj("ID"), 0) = nProfileID Then
-                    currentItem = obj
-                    Exit For
-                End If
-            Next obj
-        End If
+        Dim currentItem As Object = RadiatedSoundAttenuationProfile.ProfileRow(vs, nProfileID)
         If currentItem IsNot Nothing Then
             soundValues = New SoundValueCollection(ocTotalDischAtt)
             currentItem("TotalDischargeAttenuation") = soundValues.ToDelimtedString

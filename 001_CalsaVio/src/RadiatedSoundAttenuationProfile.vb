@@ -50,22 +50,24 @@ Public Class RadiatedSoundAttenuationProfile
     End Property
 
     ''' <summary>
+    ''' The profile row with the given ID, or the view's current row when the ID is -1 (a profile
+    ''' not saved yet); Nothing when no row has that ID.
+    ''' </summary>
+    Public Shared Function ProfileRow(vs As CollectionViewSource, nProfileID As Integer) As Object
+        If nProfileID = -1 Then Return vs.View.CurrentItem
+        For Each obj In vs.View.SourceCollection
+            If SafeGetInt(obj("ID"), 0) = nProfileID Then Return obj
+        Next obj
+        Return Nothing
+    End Function
+
+    ''' <summary>
     ''' Writes the radiated values into the profile row with the given ID, or into the view's current
     ''' row when the ID is -1 (a profile not saved yet).
     ''' </summary>
     Public Sub SaveProfileToViewSource(vs As CollectionViewSource, oc_Total_IL_Levels As ObservableCollection(Of Integer), bUseEnvAdjFactor As Boolean, Optional nProfileID As Integer = -1)
         UseEnvAdjFactor = bUseEnvAdjFactor
-        Dim currentItem As Object = Nothing
-        If nProfileID = -1 Then
-            currentItem = vs.View.CurrentItem
-        Else
-            For Each obj In vs.View.SourceCollection
-                If SafeGetInt(obj("ID"), 0) = nProfileID Then
-                    currentItem = obj
-                    Exit For
-                End If
-            Next obj
-        End If
+        Dim currentItem As Object = ProfileRow(vs, nProfileID)
         If currentItem Is Nothing Then Return
         currentItem("IncludeEnvEffect") = UseEnvAdjFactor
         currentItem("CeilingTypeID") = CeilingID

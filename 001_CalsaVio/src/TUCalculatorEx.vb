@@ -495,15 +495,24 @@ Partial Public Class TUCalculatorEx
     ''' iteration, then the routine of the model type as in DoCalculations. Errors go to EventLogger.
     ''' </summary>
     Public Function GetConfiguredUnitSoundData(ByVal vm As TUPerformanceViewModel) As TUSoundValues
-        SaveLineItemSettings(vm)
-        CurrentIteration = CreateIterationFromVM(vm.FloModel, vm.ModelType, vm.HW_NbrRows, vm.SelectedCasingSize, vm.SelectedUnitSize, vm.SelectedInletSize)
-        CurrentIteration.InletSizeCode = vm.InletSizeCode
-        CurrentIteration.UnitSizeCode = vm.UnitSizeCode
+        SetConfiguredUnit(vm)
         Settings.PrimaryCFM = GetPrimaryCFM()
         Dim NewResults As New TUCalcResults
         NewResults.DPS = GetTableLookupDPS()
         SetSoundData(NewResults)
         Return NewResults.SoundData
+    End Function
+
+    ''' <summary>
+    ''' The screen's settings and sound profile, with the sizes configured on the screen as the
+    ''' current iteration, which is returned.
+    ''' </summary>
+    Public Function SetConfiguredUnit(ByVal vm As TUPerformanceViewModel) As TUCalcIteration
+        SaveLineItemSettings(vm)
+        CurrentIteration = CreateIterationFromVM(vm.FloModel, vm.ModelType, vm.HW_NbrRows, vm.SelectedCasingSize, vm.SelectedUnitSize, vm.SelectedInletSize)
+        CurrentIteration.InletSizeCode = vm.InletSizeCode
+        CurrentIteration.UnitSizeCode = vm.UnitSizeCode
+        Return CurrentIteration
     End Function
 
     Private Sub RunCalculationsForIteration(ByVal newIteration As TUCalcIteration)

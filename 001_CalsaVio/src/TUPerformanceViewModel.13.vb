@@ -615,12 +615,8 @@ Partial Public Class TUPerformanceViewModel
             End If
 
             Dim calc As New TUCalculatorEx(False)
-            calc.SaveLineItemSettings(Me)
-            Dim iteration As TUCalcIteration = TUCalculatorEx.CreateIterationFromVM(FloModel, ModelType, HW_NbrRows, SelectedCasingSize, SelectedUnitSize, SelectedInletSize)
-            iteration.InletSizeCode = InletSizeCode
-            iteration.UnitSizeCode = UnitSizeCode
             Dim result As New TUCalcResults
-            calc.SetMinDPS_Standard(iteration, iMaxCFM, result)
+            calc.SetMinDPS_Standard(calc.SetConfiguredUnit(Me), iMaxCFM, result)
             Min_dPs = result.MinOperatingPS_Cold.ToString
             MinDPS_Cold = Min_dPs
         Catch ex As Exception
