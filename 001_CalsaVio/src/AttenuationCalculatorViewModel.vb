@@ -101,6 +101,8 @@ Public Class AttenuationCalculatorViewModel
         If e.StatementType = StatementType.Insert Then
             Dim cmd As OleDbCommand = New OleDbCommand("SELECT @@IDENTITY", e.Command.Connection)
             Dim RecID As Integer = cmd.ExecuteScalar()
+            ' An outgoing profile saved for the first time keeps its new ID for its elements.
+            If ChangedProfile AndAlso CInt(e.Row("ID")) = PreviousSelectedProfile Then PreviousSelectedProfile = RecID
             e.Row("ID") = RecID
         End If
     End Sub
@@ -124,8 +126,7 @@ Public Class AttenuationCalculatorViewModel
 
         Try
             ' -1 marks a profile that has never been saved. It is passed on so that
-            ' SaveUserDefinedDiscAttenToViewSource writes to the view's current row instead of
-            ' looking one up by ID.
+            ' SaveUserDefinedDiscAttenToViewSource writes to the unsaved row.
             If SelectedProfile = -1 Then
                 CurrentRadiatedSoundProfile.SaveProfileToViewSource(AttenuationProfilesViewSource, Total_IL_Levels, UseEnvAdjFactor, SelectedProfile)
                 'Save User Defined Discharge Attenuation
@@ -669,15 +670,9 @@ Public Class AttenuationCalculatorViewModel
             If Not bAskToSave Then
                 Select Case MsgBox("Do you want to save changes to the current Attenuation Paths Profile?", MsgBoxStyle.YesNo, "Save Changes")
                     Case MsgBoxResult.Yes
-                        Dim da As New CalsaVio.UserDataDataSetTableAdapters.AttenuationProfilesTableAdapter()
-                        ' The profile table is pushed before SaveAttElements, which saves the
-                        ' profile record again through its own adapter.
-                        da.Update(Me.AttenuationProfiles.AttenuationProfiles)
                         SaveAttElements()
                 End Select
             Else
-                Dim da As New CalsaVio.UserDataDataSetTableAdapters.AttenuationProfilesTableAdapter()
-                da.Update(Me.AttenuationProfiles.AttenuationProfiles)
                 SaveAttElements()
             End If
             Messenger.Default.Send(Of UpdateAttenuationProfiles)(New UpdateAttenuationProfiles())
@@ -1004,8 +999,8 @@ Public Class AttenuationCalculatorViewModel
     End Sub
 
     ''' <summary>
-    ''' With -1, the view's current row is used. Otherwise the row with that ID is used, and if none
-    ''' matches, nothing is written.
+    ''' The row with that ID is used; when none matches, the view's current row for -1, else nothing
+    ''' is written.
     ''' </summary>
     Private Sub SaveUserDefinedDiscAttenToViewSource(vs As CollectionViewSource, oc_Total_IL_Levels As Collections.ObjectModel.ObservableCollection(Of Integer), Optional nProfileID As Integer = -1)
         Dim soundValues As SoundValueCollection

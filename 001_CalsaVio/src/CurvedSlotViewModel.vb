@@ -61,7 +61,7 @@ Public Class CurvedSlotViewModel
     ''' defaults present.
     ''' </summary>
     Private Sub SetDefaults()
-        IsImperial = Not gCurrentProject.Defaults.IsMetric
+        IsImperial = True
         InfoMsgText = String.Empty
         InfoMsgTextVisibility = Visibility.Collapsed
 

@@ -50,20 +50,19 @@ Public Class RadiatedSoundAttenuationProfile
     End Property
 
     ''' <summary>
-    ''' The profile row with the given ID, or the view's current row when the ID is -1 (a profile
-    ''' not saved yet); Nothing when no row has that ID.
+    ''' The profile row with the given ID; when no row has it, the view's current row for -1 (a
+    ''' profile not saved yet), else Nothing.
     ''' </summary>
     Public Shared Function ProfileRow(vs As CollectionViewSource, nProfileID As Integer) As Object
-        If nProfileID = -1 Then Return vs.View.CurrentItem
         For Each obj In vs.View.SourceCollection
             If SafeGetInt(obj("ID"), 0) = nProfileID Then Return obj
         Next obj
+        If nProfileID = -1 Then Return vs.View.CurrentItem
         Return Nothing
     End Function
 
     ''' <summary>
-    ''' Writes the radiated values into the profile row with the given ID, or into the view's current
-    ''' row when the ID is -1 (a profile not saved yet).
+    ''' Writes the radiated values into the profile row that ProfileRow finds for the given ID.
     ''' </summary>
     Public Sub SaveProfileToViewSource(vs As CollectionViewSource, oc_Total_IL_Levels As ObservableCollection(Of Integer), bUseEnvAdjFactor As Boolean, Optional nProfileID As Integer = -1)
         UseEnvAdjFactor = bUseEnvAdjFactor

@@ -550,6 +550,7 @@ Public Class ScheduleViewModel
             End If
 
         ElseIf IsCSV = True Then
+            IO.Directory.CreateDirectory(SaveFileLocation)
             Dim oEx As New ExcelAndCSVExporter(SaveFileLocation)
             For Each dt In ds.Tables
                 Dim sFile As String = SaveFileLocation & BuildCSVFilename()

@@ -482,6 +482,12 @@ Partial Public Class TUPerformanceViewModel
         End If
         AssyMinDeltaPS = SafeGet(dr("AssyMinDeltaPs"), "")
         MinOperPT = SafeGet(dr("MinOperPt"), "")
+        CasingHeight = SafeGetDbl(dr("CasingHeight"), 0)
+        CasingWidth = SafeGetDbl(dr("CasingWidth"), 0)
+        CasingLength = SafeGetDbl(dr("CasingLength"), 0)
+        DischDuctHeight = SafeGetDbl(dr("DischDuctHeight"), 0)
+        DischDuctWidth = SafeGetDbl(dr("DischDuctWidth"), 0)
+        Weight = SafeGetInt(dr("Weight"), 0)
         GenerateFanCurveChart()
         FanChartButtonEnabled = CanCreateChart()
         AreAllFieldsValid = CheckRequiredFields()
