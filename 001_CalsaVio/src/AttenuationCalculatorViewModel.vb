@@ -353,6 +353,7 @@ Public Class AttenuationCalculatorViewModel
         NumAttElements = 0
         GalaSoft.MvvmLight.Messaging.Messenger.Default.Send(Of ClearAttenuationElementsMessage)(New ClearAttenuationElementsMessage())
         CurrentRadiatedSoundProfile = New RadiatedSoundAttenuationProfile
+        CurrentRadiatedSoundProfile.UseEnvAdjFactor = UseEnvAdjFactor
         ' The fresh radiated profile takes the ceiling the list shows.
         CeilingChanged(Nothing, Nothing)
         RecalculateTotalIL()

@@ -81,6 +81,11 @@ Partial Public Class TUPerformanceViewModel
         Else
             ContentControlFBContent = Nothing
             FanChartButtonVisibility = Visibility.Collapsed
+            ' A unit without a fan box keeps no unit size, motor FLA or fan flow of an earlier fan
+            ' unit ("" because the unit-size setter ignores Nothing).
+            SelectedUnitSize = ""
+            FanMotorFLA = 0
+            FanFlow = Nothing
         End If
         If FloModel.ToUpper.Contains("DOAS") Then
             CoolCoilPanelVisibility = Visibility.Visible
