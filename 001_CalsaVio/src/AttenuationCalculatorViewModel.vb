@@ -185,9 +185,10 @@ Public Class AttenuationCalculatorViewModel
                 ' Each pending removal runs on its own connection. A failure is reported, and the
                 ' loop moves on to the next ID.
                 For Each elementID In _AttenuationElementsToDelete
+                    Dim Att_Con As OleDbConnection = Nothing
                     Try
                         Dim sCmd As String = "DELETE FROM AttenuationProfileDetail WHERE ID=?"
-                        Dim Att_Con As OleDbConnection = New OleDbConnection(My.Settings.UserDataConnectionString)
+                        Att_Con = New OleDbConnection(My.Settings.UserDataConnectionString)
                         Dim Att_Cmd As OleDbCommand = New OleDbCommand(sCmd, Att_Con)
                         Dim deleteCmd As OleDbCommand = New OleDbCommand(sCmd, Att_Con)
                         deleteCmd.Parameters.Add(New OleDbParameter("ID", elementID))
@@ -196,6 +197,8 @@ Public Class AttenuationCalculatorViewModel
                         Att_Con.Close()
                     Catch ex As Exception
                         HandleException(ex, False, True, "AttCalcWindowVM SaveAttElements")
+                    Finally
+                        If Att_Con IsNot Nothing Then Att_Con.Close()
                     End Try
                 Next
                 ' The modified flag is cleared only when an element list exists; with a Nothing
@@ -220,6 +223,7 @@ Public Class AttenuationCalculatorViewModel
         Else
             nProfileID = SelectedProfile
         End If
+        Dim Att_Con As OleDbConnection = Nothing
         Try
             ' Zero means no fixed-elements row exists for this profile yet. After a load,
             ' FixedElementsID holds the row's FixedElementsID column; after an insert, it holds
@@ -230,7 +234,7 @@ Public Class AttenuationCalculatorViewModel
                 ' Each profile has one detail row marked FixedElementsID=1 that holds the end
                 ' reflection, zone and room values. The insert below writes that marker.
                 bCmd.Append(" WHERE AttenuationProfileID=? AND FixedElementsID=1")
-                Dim Att_Con As OleDbConnection = New OleDbConnection(My.Settings.UserDataConnectionString)
+                Att_Con = New OleDbConnection(My.Settings.UserDataConnectionString)
                 Dim Att_Cmd As OleDbCommand = New OleDbCommand(bCmd.ToString, Att_Con)
                 ' OLE DB binds ? placeholders by position, not by name, so these Adds must stay in
                 ' the same order as the placeholders in the statement.
@@ -249,7 +253,7 @@ Public Class AttenuationCalculatorViewModel
                 bCmd.Append(" ( Sequence, AttenuationProfileID, FixedElementsID, EndReflectionDiameter,")
                 bCmd.Append(" NumberOfZones, RoomDistance, RoomVolume )")
                 bCmd.Append(" VALUES(?,?,?,?,?,?,?)")
-                Dim Att_Con As OleDbConnection = New OleDbConnection(My.Settings.UserDataConnectionString)
+                Att_Con = New OleDbConnection(My.Settings.UserDataConnectionString)
                 Dim Att_Cmd As OleDbCommand = New OleDbCommand(bCmd.ToString, Att_Con)
                 ' The same positional rule applies: the Adds follow the INSERT column list one for
                 ' one.
@@ -273,6 +277,8 @@ Public Class AttenuationCalculatorViewModel
 
         Catch ex As Exception
             HandleException(ex, False, True, "AttCalcWindowVM SaveFixedElements")
+        Finally
+            If Att_Con IsNot Nothing Then Att_Con.Close()
         End Try
     End Sub
 
@@ -365,11 +371,12 @@ Public Class AttenuationCalculatorViewModel
     Public Sub DoDeleteAttenuationProfile()
         ' Zero or less means no saved profile, so there is nothing to delete.
         If SelectedProfile <= 0 Then Return
+        Dim Att_Con As OleDbConnection = Nothing
         Try
             ' The detail rows go first and then the profile row, so no detail rows are left
             ' pointing at a removed profile.
             Dim sCmd As String = "DELETE FROM AttenuationProfileDetail WHERE AttenuationProfileID=?"
-            Dim Att_Con As OleDbConnection = New OleDbConnection(My.Settings.UserDataConnectionString)
+            Att_Con = New OleDbConnection(My.Settings.UserDataConnectionString)
             Dim Att_Cmd As OleDbCommand = New OleDbCommand(sCmd, Att_Con)
 
             Dim deleteCmd As OleDbCommand = New OleDbCommand(sCmd, Att_Con)
@@ -394,6 +401,10 @@ Public Class AttenuationCalculatorViewModel
         Catch ex As Exception
             Err.Clear()
             Err.Number = 0
+            Me.isDeleting = False
+            HandleException(ex, True, True, "AttCalcWindowVM DoDeleteAttenuationProfile")
+        Finally
+            If Att_Con IsNot Nothing Then Att_Con.Close()
         End Try
     End Sub
 
@@ -479,6 +490,8 @@ Public Class AttenuationCalculatorViewModel
         Catch ex As Exception
             Err.Clear()
             Err.Number = 0
+            isDeleting = False
+            HandleException(ex, True, True, "AttCalcWindowVM DoResetAllAttenuationProfiles")
         End Try
     End Sub
 
