@@ -44,34 +44,34 @@ Public Class CCoilCalculations
     If bLATMethod Then
       'these input values are known: dcCEAT, dcCLAT, iCoilAirFlow, dblMaxGPM
       'solve for the MLFT based on the known input variables.
-      dblQTot = iCoilAirFlow * dblDENSA * 60 * 0.24 * (dcCLAT - dcCEAT)
-      ' In this mode QTot is negative when the air leaves colder than it entered, and the fluid
+      dblQTot = iCoilAirFlow * dblDENSA * 60 * 0.24 * (dcCEAT - dcCLAT)
+      ' In this mode QTot is positive when the air leaves colder than it entered, and the fluid
       ' then leaves warmer than it entered.
-      dcCLFT = dcCEFT - (dblQTot / (8.020001 * dblGPM * dblDENSFL * dblCPF))
+      dcCLFT = dcCEFT + (dblQTot / (8.020001 * dblGPM * dblDENSFL * dblCPF))
     ElseIf bLWTMethod Then
       'these input values are known: dcCEAT, dblMaxGPM, dcCLFT (chilled water leaving temp)
       'solve for the MLAT
-      dblQTot = (dcCEFT - dcCLFT) * 8.020001 * dblGPM * dblDENSFL * dblCPF
-      dcCLAT = dcCEAT + (dblQTot / (dblDENSA * 0.24 * 60 * iCoilAirFlow))
+      dblQTot = (dcCLFT - dcCEFT) * 8.020001 * dblGPM * dblDENSFL * dblCPF
+      dcCLAT = dcCEAT - (dblQTot / (dblDENSA * 0.24 * 60 * iCoilAirFlow))
     ElseIf bMBHMethod Then
       'these input values are known: dcCEAT, dblMaxGPM, dcCLFT (entering water temp)
       'solve for the MLAT and LWT
       dblQTot = dblCapacity * 1000
-      dcCLAT = ((dblCapacity * 1000) / (iCoilAirFlow * dblDENSA * 60 * 0.24)) + dcCEAT
-      dcCLFT = dcCEFT - (dblQTot / (8.020001 * dblGPM * dblDENSFL * dblCPF))
+      dcCLAT = dcCEAT - ((dblCapacity * 1000) / (iCoilAirFlow * dblDENSA * 60 * 0.24))
+      dcCLFT = dcCEFT + (dblQTot / (8.020001 * dblGPM * dblDENSFL * dblCPF))
     End If
 
-    ' Differences here are taken as fluid temperature minus air temperature, and a negative one
+    ' Differences here are taken as air temperature minus fluid temperature, and a negative one
     ' is clamped to 0.0001.
-    If dcCEFT - dcCLAT < 0 Then
+    If dcCLAT - dcCEFT < 0 Then
       dblD1 = 0.0001
     Else
-      dblD1 = dcCEFT - dcCLAT
+      dblD1 = dcCLAT - dcCEFT
     End If
-    If dcCLFT - dcCEAT < 0 Then
+    If dcCEAT - dcCLFT < 0 Then
       dblD2 = 0.0001
     Else
-      dblD2 = dcCLFT - dcCEAT
+      dblD2 = dcCEAT - dcCLFT
     End If
 
     'If the ratio of the temp differences is > 1.1 or < 0.99, then use LMTD
@@ -173,7 +173,7 @@ Public Class CCoilCalculations
       Try
         If CurrentLogLevel = LogLevel.VERBOSE Then
           sbDbug.AppendLine("==============")
-          sbDbug.AppendLine(String.Format("Loop {0}: (HeatRatio < MinRatio Or > MaxRatio) AND CalcTime < {1} sec", iLoopCounter, RowCalcTimeLimit.Seconds))
+          sbDbug.AppendLine(String.Format("Loop {0}: (HeatRatio < MinRatio Or > MaxRatio) AND CalcTime < {1} sec", iLoopCounter, RowCalcTimeLimit.TotalSeconds))
           sbDbug.AppendLine("HeatRatio=" & dblRatioHigh & ", H1=" & dblH1 & ", H2=" & dblH2 & ", D1=" & dblD1 & ", D2=" & dblD2)
         End If
 
@@ -324,7 +324,7 @@ Public Class CCoilCalculations
     ' built and then discarded.
     If bDebug Then
       sbDbug.AppendLine("===  GPM Method SUMMARY ===")
-      sbDbug.AppendLine("AddToResults=" & bAddToResults & ", ElapsedTime=" & String.Format("{0} sec", TotalCalcTimer.Elapsed.Seconds))
+      sbDbug.AppendLine("AddToResults=" & bAddToResults & ", ElapsedTime=" & String.Format("{0} sec", TotalCalcTimer.Elapsed.TotalSeconds))
       sbDbug.AppendLine("RowElapsed=" & String.Format("{0} sec", GetRowCalcTime()))
       sbDbug.AppendLine("dcCLAT = " & dcCLAT & ", dcCLFT=" & dcCLFT & ", dblD1=" & dblD1 & ", dblD2=" & dblD2)
       sbDbug.AppendLine("dblMTD=" & dblMTD & ", dblH1=" & dblH1 & ", dblH2=" & dblH2 & ", dblResult=" & dblRatioHigh)
@@ -538,7 +538,7 @@ Public Class CCoilCalculations
 
   ''' <summary>
   ''' The leaving fluid temperature is known. The heat comes from the water side and sets the
-  ''' leaving air temperature. This method has no air pressure drop check before adding a result.
+  ''' leaving air temperature. A coil over the air pressure drop limit is not added.
   ''' </summary>
   Public Overrides Function GetEnergyBalanceLWT_Method(iNbrCircuits As Integer, iNbrRows As Integer, dblGPM As Double, dblFluidConnDia As Double,
                                     bAddToResults As Boolean) As Decimal
@@ -605,6 +605,12 @@ Public Class CCoilCalculations
 
       'Make sure we are still within the GPM and Fluid PD limits
       If ResultsWithinPDAndGPMLimits(dblGPM) Then
+
+        'Check that we haven't exceeded the air pressure drop limit
+        If (dblCAPD > dblMaxAPD) Then
+          CalculationMessage = "Cooling coil air pressure drop exceeds 0.25 in w.g."
+          Return decResult
+        End If
 
         'Get the time it takes to calculate this coil item
         Dim iRowCalcTime As Integer = Round(GetRowCalcTime())
