@@ -344,7 +344,7 @@ Public Class Calculators
         Dim dCoreAdj As Double
 
         'Were adding a positive adjustment the larger the core area.  This will happen for large many cores large Lw drops and small NC drops
-        dCoreAdj = 10 * Math.Log(dCoreArea / dCoreAreaReference)
+        dCoreAdj = 10 * Math.Log10(dCoreArea / dCoreAreaReference)
         If dCoreArea < dCoreAreaReference Then
             dCoreAdj *= -1
         End If
@@ -404,9 +404,9 @@ Public Class Calculators
         Next
 
         varNC1 = 1.28 * alLp(0) - 31.6
-        varNC2 = 1.18 + alLp(1) - 18.9
-        varNC3 = 1.09 + alLp(2) - 8.5
-        varNC4 = 1.02 + alLp(3) - 2.2
+        varNC2 = 1.18 * alLp(1) - 18.9
+        varNC3 = 1.09 * alLp(2) - 8.5
+        varNC4 = 1.02 * alLp(3) - 2.2
 
         ' A band-5 value below 5 is dropped to 0 so it cannot set the rating.
         If alLp(4) + 1 < 5 Then
@@ -415,7 +415,7 @@ Public Class Calculators
             varNC5 = alLp(4) + 1
         End If
 
-        If 0.9 * alLp(5) + 3.1 < 5 Then
+        If 0.98 * alLp(5) + 3.1 < 5 Then
             varNC6 = 0
         Else
             varNC6 = 0.98 * alLp(5) + 3.1
@@ -926,7 +926,6 @@ Public Class Calculators
         Dim a As Double = 0.0
         Dim sum0 As Double = 0.0
         Dim sum1 As Double = 0.0
-        X = 0
         Dim i As Integer = 0
 
         For i = 0 To x_Values.Length - 1
@@ -948,7 +947,6 @@ Public Class Calculators
         ' Infinity.
         b = sum0 / sum1
         a = y_mean - (b * x_mean)
-        X = 30
 
         Return a + (b * X)
     End Function
@@ -1030,11 +1028,12 @@ Public Class Calculators
 
         Dim strNbr As String = dcNbr.ToString
         Dim arr() As String = strNbr.Split("."c)
+        Dim dcFrac As Decimal = Math.Abs(dcNbr - Decimal.Truncate(dcNbr))
 
-        If CInt(arr(1)) >= 5 Then
+        If dcFrac >= 0.5D Then
             'Round Up to the next whole number
             dcNewNbr = Convert.ToDecimal(CInt(arr(0)) + 1)
-        ElseIf CInt(arr(1)) >= 1 And CInt(arr(1)) <= 4 Then
+        ElseIf dcFrac > 0D Then
             'Round Up to the next .5
             dcNewNbr = Convert.ToDecimal(arr(0) & ".5")
         Else
@@ -1075,7 +1074,7 @@ Public Class Calculators
 
     Public Shared Function Convert_ImperialToMetric(ByVal dcImperialValue As Decimal) As Decimal
         Dim dNewValue As Double = Convert.ToDouble(dcImperialValue) * 0.3048
-        Return Math.Round(dNewValue * 0.3048, 2)
+        Return Math.Round(dNewValue, 2)
     End Function
 
     ''' <summary>
