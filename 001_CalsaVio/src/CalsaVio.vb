@@ -35,6 +35,7 @@ Public Class ExcelExportHelper
         Dim HeaderRowIndex As Integer = 0
         Dim LastDataRowIndex As Integer = 0
 
+        Try
         XcelBook = XcelApp.Workbooks.Add
         XcelSheet = XcelBook.ActiveSheet
         For i As Integer = 0 To ds.Tables.Count - 1
@@ -102,9 +103,17 @@ Public Class ExcelExportHelper
             XcelApp.Visible = True
         Next
 
+        Catch
+            If Not XcelApp.Visible Then
+                XcelApp.DisplayAlerts = False
+                XcelApp.Quit()
+            End If
+            Throw
+        Finally
         ReleaseObject(XcelSheet)
         ReleaseObject(XcelBook)
         ReleaseObject(XcelApp)
+        End Try
     End Sub
 
     Public Shared Sub BorderAround(ByVal range As Microsoft.Office.Interop.Excel.Range, ByVal weight As Microsoft.Office.Interop.Excel.XlBorderWeight)

@@ -29,6 +29,10 @@ namespace Microsoft.Office.Interop.Excel
 
         public Workbooks Workbooks { get; }
         public bool Visible { get; set; }
+        public bool DisplayAlerts { get; set; }
+
+        /// <summary>Closes this Excel: it is no longer the one left open.</summary>
+        public void Quit() { if (Running == this) Running = null; }
         internal Workbook ActiveWorkbook { get; set; }
         internal Worksheet ActiveSheet => ActiveWorkbook?.ActiveSheet;
 
