@@ -115,7 +115,7 @@ Public Class CoilPopupViewModel
         FieldConverter = New Dictionary(Of String, String)
         ' Add throws on a duplicate key, so each key may appear only once.
         FieldConverter.Add("LAT", "LAT")
-        FieldConverter.Add("LWT", "LAT")
+        FieldConverter.Add("LWT", "LwtWater")
         FieldConverter.Add("WPD", "WpdWater")
         FieldConverter.Add("APD", "ApdWater")
         FieldConverter.Add("FluidFlow", "GpmWater")
