@@ -133,8 +133,8 @@ Public Class ComplexQueryFiller
                                 inputs.ParamsTable, _
                                 inputs.PerformanceTableName, _
                                 inputs.OBDamper, _
-                                inputs.Height, _
                                 inputs.Width, _
+                                inputs.Height, _
                                 inputs.CorePattern)
                     ' Any ModelType not named above, including an empty one, uses the standard
                     ' lookup.

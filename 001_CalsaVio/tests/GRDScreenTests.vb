@@ -38,6 +38,26 @@ Public Class GRDScreenTests
         Assert.Equal(0.6, CDbl(rows.Rows(0)("AK")))
     End Sub
 
+    ' A MOD CORE core that is not square takes the row of its own width and height.
+    <Fact>
+    Public Sub ModCoreTakesTheRowOfItsWidthAndHeight()
+        Dim inp As GRDCalculationInputs = Inputs("")
+        inp.ParamsTable = New GRDDataSet.GRDParametersDataTable()
+        For Each wh In {New Object() {"24", "12", 0.6}, New Object() {"12", "24", 0.3}}
+            Dim r As DataRow = inp.ParamsTable.NewRow()
+            r("TableName") = "PERF_GR" : r("OBDamper") = False
+            r("Width") = wh(0) : r("Height") = wh(1) : r("AK") = wh(2)
+            inp.ParamsTable.Rows.Add(r)
+        Next
+        inp.ModelType = "MOD CORE"
+        inp.Width = "24" : inp.Height = "12"
+
+        Dim rows As DataTable = ComplexQueryFiller.SelectGRDParams(inp)
+
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal(0.6, CDbl(rows.Rows(0)("AK")))
+    End Sub
+
     <Fact>
     Public Sub DuctSizeWithoutItsOwnRowFallsBackToTheTablesRows()
         Dim rows As DataTable = ComplexQueryFiller.SelectGRDParams(Inputs("2424"))
