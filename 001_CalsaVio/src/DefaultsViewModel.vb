@@ -111,6 +111,9 @@ Public Class DefaultsViewModel
         ProjectsDefaultViewSource = New System.Windows.Data.CollectionViewSource
         ProjectsDefaultViewSource.Source = ProjectsDefaults.ProjectsDefault
         PopulateSoundProfilesBox()
+        ' The glycol fields follow the loaded fluid types, as the fluid type setters do.
+        PctGlycolEnabled = (DefaultFluidType.ToUpper <> "WTR")
+        CC_PctGlycolEnabled = (CC_FluidType.ToUpper <> "WTR")
         ' An empty property name tells WPF that every property changed, so all bindings, labels
         ' and validations read the new row again.
         RaisePropertyChanged("")
@@ -346,9 +349,11 @@ Public Class DefaultsViewModel
 
             Next
         End If
-        ProjectsDefaults.ProjectsDefault.AddProjectsDefaultRow(DirectCast(drDest, UserDataDataSet.ProjectsDefaultRow))
-        Dim taProjectsDefault As New ProjectsDefaultTableAdapter
-        taProjectsDefault.Update(ProjectsDefaults.ProjectsDefault)
+        If drDest IsNot Nothing Then
+            ProjectsDefaults.ProjectsDefault.AddProjectsDefaultRow(DirectCast(drDest, UserDataDataSet.ProjectsDefaultRow))
+            Dim taProjectsDefault As New ProjectsDefaultTableAdapter
+            taProjectsDefault.Update(ProjectsDefaults.ProjectsDefault)
+        End If
     End Sub
 
     ''' <summary>
@@ -2053,8 +2058,8 @@ Public Class DefaultsViewModel
     End Property
     Protected _PctGlycolEnabled As Boolean
     ''' <summary>
-    ''' Starts False and changes only through DefaultFluidType's setter. After a row loads, the
-    ''' glycol range is not checked until a fluid type is assigned.
+    ''' Set from the loaded fluid type in SetProject and changed through DefaultFluidType's setter.
+    ''' While False, the glycol range is not checked.
     ''' </summary>
     Public Property PctGlycolEnabled() As Boolean
         Get
