@@ -176,7 +176,7 @@ Public Class DistributionDuctViewModel
         Next
         DistDuct_IL_Levels = aryDischargeILLevels
 
-        RaisePropertyChanged("DistDuct_IL_Levels ")
+        RaisePropertyChanged("DistDuct_IL_Levels")
     End Sub
     Public Sub RemoveAttenuationElement()
         ' The message carries ElementID and Sequence so the receiver can find this element.
@@ -209,9 +209,12 @@ Public Class DistributionDuctViewModel
             oCmd.Parameters.Add(New OleDbParameter("ID", ElementID))
 
 
-            oCmd.Connection.Open()
-            oCmd.ExecuteNonQuery()
-            oConn.Close()
+            Try
+                oCmd.Connection.Open()
+                oCmd.ExecuteNonQuery()
+            Finally
+                oConn.Close()
+            End Try
         Else
             AddSelectedElement = "Insert INTO AttenuationProfileDetail(" & _
                 " Sequence, AttenuationProfileID, DischargeElementType, IsCircular, Width, " & _
@@ -228,16 +231,19 @@ Public Class DistributionDuctViewModel
             oCmd.Parameters.Add(New OleDbParameter("Height", Height))
             oCmd.Parameters.Add(New OleDbParameter("LiningThickness", LiningThickness))
             oCmd.Parameters.Add(New OleDbParameter("Length", Length))
-            oCmd.Connection.Open()
-            oCmd.ExecuteNonQuery()
+            Try
+                oCmd.Connection.Open()
+                oCmd.ExecuteNonQuery()
 
-            'Get the ElementID for the new record
-            oCmd = New OleDbCommand("SELECT @@IDENTITY", oConn)
-            objCnt = oCmd.ExecuteScalar
-            ' Once ElementID is non-zero, the next save takes the Update branch instead of
-            ' inserting again.
-            ElementID = objCnt
-            oConn.Close()
+                'Get the ElementID for the new record
+                oCmd = New OleDbCommand("SELECT @@IDENTITY", oConn)
+                objCnt = oCmd.ExecuteScalar
+                ' Once ElementID is non-zero, the next save takes the Update branch instead of
+                ' inserting again.
+                ElementID = objCnt
+            Finally
+                oConn.Close()
+            End Try
         End If
     End Sub
     Public Function GetLabel(ByVal sLabel As String) As String
