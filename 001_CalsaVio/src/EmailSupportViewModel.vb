@@ -322,6 +322,8 @@ Public Class EmailSupportViewModel
         ' The command is created without a CanExecute, so this flag is the only thing that stops a
         ' send.
         If CanSendEmail Then
+            CurrentState = FormState.Sending
+            CanSendEmail = SetCanSendEmail()
             ' A new worker is built for each send, so handlers are never added twice to one
             ' instance.
             InitializeWorker()
@@ -413,8 +415,8 @@ Public Class EmailSupportViewModel
 
         'Add message text from user and computer info from system info
         Try
-            ' If gathering system info throws, the body stays empty and the message is still sent
-            ' with its attachments.
+            ' If gathering system info throws, the body holds only the user's details and the
+            ' message is still sent with its attachments.
             Dim sysInfo As New WMI
             sysInfo.GetAllTheInfo()
             Dim body As String = sysInfo.CreateSystemInfo(SendFromEmailAddress, UserPhone, BestReachTime, EnteredIssueText)
@@ -422,6 +424,11 @@ Public Class EmailSupportViewModel
 
             msg.Body = body
         Catch ex As Exception
+            msg.IsBodyHtml = False
+            msg.Body = "Email: " & SendFromEmailAddress & ControlChars.NewLine &
+                "Phone: " & UserPhone & ControlChars.NewLine &
+                "Best time to reach: " & BestReachTime & ControlChars.NewLine & ControlChars.NewLine &
+                EnteredIssueText
         End Try
 
         Dim emails As New DaldavanEmail
