@@ -107,20 +107,27 @@ Public Class ExcelAndCSVExporter
         End Try
     End Function
     ''' <summary>
-    ''' Always returns ""; a failed save is swallowed and not reported.
+    ''' Returns "" after a successful save; a failed save is traced and the exception rethrown.
     ''' </summary>
     Public Function OutputToFile() As String
         Try
             wkBook.SaveAs(DocumentPath, ExcelFormat)
         Catch ex As Exception
+            ProgramTracer.TraceOut("OutputToFile()" & Environment.NewLine & Environment.NewLine & ex.Message)
+            Throw
         End Try
         Return ""
     End Function
     ''' <summary>
-    ''' Order matters: Cleanup closes and drops the workbook, so the save must come first.
+    ''' Order matters: Cleanup closes and drops the workbook, so the save must come first. A failed
+    ''' save is reported to the user.
     ''' </summary>
     Public Sub OutputToFileAndCleanup()
-        OutputToFile()
+        Try
+            OutputToFile()
+        Catch ex As Exception
+            Globals.HandleException(ex, True, True, "")
+        End Try
         Cleanup()
     End Sub
     Public Function ShowExcel() As Boolean
@@ -174,7 +181,8 @@ Public Class ExcelAndCSVExporter
                 ' stays open.
                 If UserSelectedValidFilePath(filePath) = True Then
                     DocumentPath = filePath
-                    OutputToFileAndCleanup()
+                    OutputToFile()
+                    Cleanup()
                 End If
             Catch ex As Exception
                 ' DocumentPath already holds the chosen path here, so any partial file written
@@ -368,7 +376,8 @@ Public Class ExcelAndCSVExporter
             Dim imgWidth As Double = rngImageCells.ColumnCount * imgScale
             Dim imgHeight As Double = rngImageCells.RowCount * imgScale
             Dim imgOffset As Double = 0.2
-            InsertImage(wsheet, logoFilename, imgOffset, imgOffset, imgWidth, imgHeight)
+            Dim logoImage As System.Drawing.Image = InsertImage(wsheet, logoFilename, imgOffset, imgOffset, imgWidth, imgHeight)
+            If logoImage IsNot Nothing Then logoImage.Dispose()
             Return ""
         Catch ex As Exception
             ProgramTracer.TraceOut("WriteArray()" & Environment.NewLine & Environment.NewLine & ex.Message)
@@ -533,6 +542,7 @@ Public Class ExcelAndCSVExporter
         ws.Shapes.AddPicture(img, colStart, rowTop, width1, height1)
         Dim saveDoc As String = ExportFolder & "ImageSample.xlsx"
         wb.SaveAs(saveDoc, FileFormat.OpenXMLWorkbook)
+        wb.Close()
         Try
             Process.Start(saveDoc)
         Catch ex As Exception
