@@ -37,13 +37,16 @@ Public Class FlexDuctViewModel
                                     "AND LiningThickness = " & LiningThickness.ToString & " ORDER BY Constant"
         Dim oConnection As New OleDb.OleDbConnection(My.Settings.ProgramDataConnectionString)
         Dim OleDbSelectCommand1 As New OleDb.OleDbCommand(tempSQLStr, oConnection)
-        OleDbSelectCommand1.Connection.Open()
         Dim OleDBDataAdapter1 As New OleDb.OleDbDataAdapter(OleDbSelectCommand1)
         Dim dtCoeff As DataTable = New DataTable
 
-        OleDBDataAdapter1.Fill(dtCoeff)
-        oConnection.Close()
-        OleDBDataAdapter1.Dispose()
+        Try
+            OleDbSelectCommand1.Connection.Open()
+            OleDBDataAdapter1.Fill(dtCoeff)
+        Finally
+            oConnection.Close()
+            OleDBDataAdapter1.Dispose()
+        End Try
         Dim I As Integer
         Dim X As DataColumn
 
@@ -130,9 +133,12 @@ Public Class FlexDuctViewModel
             OleDbSelectCommand1.Parameters.Add(New OleDb.OleDbParameter("Diameter", Diameter))
             OleDbSelectCommand1.Parameters.Add(New OleDb.OleDbParameter("LiningThickness", LiningThickness))
             OleDbSelectCommand1.Parameters.Add(New OleDb.OleDbParameter("ID", ElementID))
-            OleDbSelectCommand1.Connection.Open()
-            OleDbSelectCommand1.ExecuteNonQuery()
-            oConnection.Close()
+            Try
+                OleDbSelectCommand1.Connection.Open()
+                OleDbSelectCommand1.ExecuteNonQuery()
+            Finally
+                oConnection.Close()
+            End Try
 
         Else
             sqlStr = "Insert INTO AttenuationProfileDetail( Sequence, AttenuationProfileID, DischargeElementType, " & _
@@ -156,7 +162,9 @@ Public Class FlexDuctViewModel
 
 
             Catch ex As Exception
+                oConnection.Close()
                 HandleException(ex, True, True, "")
+                Exit Sub
             End Try
 
             Dim identity = New OleDb.OleDbCommand("SELECT @@IDENTITY", oConnection)
@@ -251,7 +259,7 @@ Public Class FlexDuctViewModel
             ' Clear empties the old table before it is replaced, so any other holder of that table
             ' sees it emptied.
             If _FlexDuct_IL_DataTable Is Nothing Then _FlexDuct_IL_DataTable = New DataTable
-            _FlexDuct_IL_DataTable.Clear()
+            If value IsNot _FlexDuct_IL_DataTable Then _FlexDuct_IL_DataTable.Clear()
             _FlexDuct_IL_DataTable = value
             RaisePropertyChanged("FlexDuct_IL_DataTable")
         End Set
