@@ -147,7 +147,7 @@ Public Class FloZenrodorExporter
 
             Next dt
         Catch ex As Exception
-
+            Throw
         End Try
 
         Return dsOrderOut
@@ -501,12 +501,13 @@ Public Class FloZenrodorExporter
                 ' WorkerCancelled is tested first. Once HandleCancelTracking has set worker to
                 ' Nothing, the OrElse stops before worker is used. Returning Nothing also skips
                 ' the version and project tables.
-                If (WorkerCancelled OrElse worker.CancellationPending) Then
+                Dim bgWorker As BackgroundWorker = worker
+                If (WorkerCancelled OrElse bgWorker.CancellationPending) Then
                     Return Nothing
                 End If
 
-                If iNumItemsToProcess > 0 AndAlso worker IsNot Nothing Then
-                    worker.ReportProgress(Convert.ToInt32(iNumItemsProcessed * dcProgressDelta))
+                If iNumItemsToProcess > 0 AndAlso bgWorker IsNot Nothing Then
+                    bgWorker.ReportProgress(Convert.ToInt32(iNumItemsProcessed * dcProgressDelta))
                 End If
             Next dr
         Next dt
@@ -517,15 +518,15 @@ Public Class FloZenrodorExporter
     End Function
     Private Function WriteOrderToFile(ByVal ds As FloExportSet, ByVal sFilePath As String)
         Try
-            ' Any existing file is removed first. Failures are returned as False instead of being
-            ' thrown.
+            ' Any existing file is removed first. Failures are rethrown, so the caller removes a
+            ' partial file and reports the error.
             UtilityFunctions.DeleteFile(sFilePath)
             ds.AcceptChanges()
             ds.WriteXml(sFilePath)
             Return True
 
         Catch ex As Exception
-            Return False
+            Throw
         End Try
     End Function
     Private Sub SaveOrderToFile(ByVal dsOrder As FloExportSet)
@@ -596,7 +597,16 @@ Public Class FloZenrodorExporter
                                       Worker_DoWork(worker, win)
                                   End Sub
         AddHandler worker.RunWorkerCompleted, Sub(newSender, e)
-                                                  Worker_Completed(worker, win)
+                                                  If e.Error IsNot Nothing AndAlso Not WorkerCancelled Then
+                                                      FinishedSuccessfully = False
+                                                      If ucProgress IsNot Nothing Then
+                                                          ucProgress.MyDialogResult = MessageBoxResult.No
+                                                          ucProgress.Close()
+                                                      End If
+                                                      Globals.HandleException(e.Error, True, True, "")
+                                                  Else
+                                                      Worker_Completed(worker, win)
+                                                  End If
                                               End Sub
         AddHandler worker.ProgressChanged, Sub(newSender, e)
                                                Worker_ProgressChanged(win, e)
