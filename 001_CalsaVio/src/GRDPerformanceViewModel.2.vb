@@ -642,6 +642,7 @@ Partial Public Class GRDPerformanceViewModel
                 Messenger.Default.Send(Of GRDScheduleUpdateMessage)(New GRDScheduleUpdateMessage())
 
             Catch ex As Exception
+                myConnection.Close()
                 Globals.ShowTimedMsgBox("Failed to save item to schedule!", 1)
             End Try
         Next
@@ -723,6 +724,7 @@ Partial Public Class GRDPerformanceViewModel
                     Messenger.Default.Send(Of GRDScheduleUpdateMessage)(New GRDScheduleUpdateMessage())
 
                 Catch ex As Exception
+                    myQuickConnection.Close()
                     Globals.ShowTimedMsgBox("Failed to update item in schedule!", 1)
                 End Try
             Else
