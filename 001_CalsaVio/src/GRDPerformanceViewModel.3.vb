@@ -270,6 +270,7 @@ Partial Public Class GRDPerformanceViewModel
 
                 'Check if unsupported model configuration
                 If Not Globals.MyModelManager.IsZenrodorModelSupported(Globals.SafeGet(dr("ModelCode"), "")) Then
+                    HandleUnsupportedItemConfiguration()
                     Exit Sub
                 End If
 
