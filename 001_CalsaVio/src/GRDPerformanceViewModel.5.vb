@@ -43,7 +43,7 @@ Partial Public Class GRDPerformanceViewModel
             ' Only when both a row and a property name are given is SelectedValue bound to that
             ' property and the property set to the row's Default column. This happens before the
             ' item list is replaced.
-            If (dr IsNot Nothing AndAlso sBoundProperty IsNot Nothing) Then
+            If (dr IsNot Nothing AndAlso Not String.IsNullOrEmpty(sBoundProperty)) Then
                 sBoundProperty.ToUpper()
                 Dim bnd As New Binding(sBoundProperty)
                 cbo.SetBinding(ComboBox.SelectedValueProperty, bnd)
@@ -63,7 +63,7 @@ Partial Public Class GRDPerformanceViewModel
                 ' The first row is selected here, so a previous code that no longer exists in the
                 ' new list leaves the first option selected.
                 cbo.SelectedIndex = 0
-                AddHandler cbo.SelectionChanged, AddressOf HandleWidthChanged
+                If cbo IsNot cboWidth Then AddHandler cbo.SelectionChanged, AddressOf HandleWidthChanged
                 cboWidth = cbo
             End If
 
