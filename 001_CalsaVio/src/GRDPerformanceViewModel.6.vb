@@ -249,7 +249,7 @@ Partial Public Class GRDPerformanceViewModel
             ElseIf dblInletDia > Min(dblW, dblH) Then
                 Me.InletDiameter = Min(dblW, dblH)
             End If
-            If CDbl(Me.InletDiameter) < 0 Then Me.InletDiameter = 0 'dont allow negative inlet diameters
+            If Globals.SafeGetDbl(Me.InletDiameter, 0) < 0 Then Me.InletDiameter = 0 'dont allow negative inlet diameters
 
         ElseIf ModelType = "MOD CORE" Then
             UpdateInletDiameter_QC()
