@@ -378,13 +378,13 @@ Partial Public Class GRDPerformanceViewModel
             Dim cvs = New CollectionViewSource()
             cvs.Source = dtSource
             cbo.ItemsSource = cvs.View
-            ' With no existing view, the display paths are set and the view behind the new source
-            ' is used. SelectedIndex is always reset to 0, so the earlier selection is not kept.
+            ' With no existing view, the display paths are set. The view behind the new source is
+            ' always used. SelectedIndex is always reset to 0, so the earlier selection is not kept.
             If dv Is Nothing Then
                 cbo.SelectedValuePath = "Code"
                 cbo.DisplayMemberPath = "Description"
-                dv = CType(CType(cbo.ItemsSource, System.Windows.Data.BindingListCollectionView).SourceCollection, DataView)
             End If
+            dv = CType(CType(cbo.ItemsSource, System.Windows.Data.BindingListCollectionView).SourceCollection, DataView)
             dv.RowFilter = sNewFilter
             dv.Sort = sSortOrder
             cbo.SelectedIndex = 0
@@ -454,12 +454,12 @@ Partial Public Class GRDPerformanceViewModel
                 ' When the model has no ADPIModels rows, every installation is kept.
                 For i As Integer = dtInstallation.Rows.Count - 1 To 0 Step -1
                     Dim drCurrent As DataRow
-                    drCurrent = dtInstallation(i)
+                    drCurrent = dtInstallation.Rows(i)
                     'Boolean flag defaulted to false
                     Dim isRecordExist As Boolean = False
 
                     For Each adPIMatch As DataRow In drsADPIModels
-                        If Globals.SafeGetInt(dtInstallation(i)("InstallationID"), 0) = Globals.SafeGetInt(adPIMatch("InstallationID"), 0) Then
+                        If Globals.SafeGetInt(dtInstallation.Rows(i)("InstallationID"), 0) = Globals.SafeGetInt(adPIMatch("InstallationID"), 0) Then
                             isRecordExist = True
                         End If
                     Next
