@@ -79,7 +79,8 @@ Public Class GRDThrowCalculator
         ResetThrowValues(True)
     End Sub
     ''' <summary>
-    ''' A forced reset sets every H, M and L throw to -1 and blanks every summary string.
+    ''' A forced reset sets every H, M and L throw to -1, every _50 throw to 0 (which ADPICalculator
+    ''' reads as not computed) and blanks every summary string.
     ''' </summary>
     Private Sub ResetThrowValues(Optional ByVal bForceReset As Boolean = False)
         If bForceReset Then
@@ -87,6 +88,7 @@ Public Class GRDThrowCalculator
             Throw2H = -1 : Throw2M = -1 : Throw2L = -1
             Throw3H = -1 : Throw3M = -1 : Throw3L = -1
             Throw4H = -1 : Throw4M = -1 : Throw4L = -1
+            Throw1_50 = 0 : Throw2_50 = 0 : Throw3_50 = 0 : Throw4_50 = 0
             Throw1All = String.Empty : Throw2All = String.Empty : Throw3All = String.Empty : Throw4All = String.Empty
         Else
             ' FormatThrow never returns less than MinimumThrow, so with the default of 0 a
@@ -477,10 +479,9 @@ Public Class GRDThrowCalculator
         Dim bDir2 As Boolean = False
         Dim dThrowMx1 As Double = 1
         Dim dThrowMx2 As Double = 1
-        ' A table with a single row never yields linear throws, even when its row matched. Each
-        ' direction also needs a unique row match, a non-zero AK and no more slots than
+        ' Each direction needs a unique row match, a non-zero AK and no more slots than
         ' SlotNumber.
-        If (TableParams.Rows.Count > 1) Then
+        If (TableParams.Rows.Count > 0) Then
             If (SlotsDir1 > 0 AndAlso SlotsDir1 <= SlotNumber AndAlso AK1 <> 0 AndAlso drDirection1 IsNot Nothing) Then
                 bDir1 = True
             End If
@@ -571,10 +572,9 @@ Public Class GRDThrowCalculator
         Dim dThrowMx1 As Double = 1
         Dim dThrowMx2 As Double = 1
 
-        ' As in CalculateThrows6_LinearSlotDF, a single-row table gives no throws. A direction
-        ' also gets none without a unique row match, a non-zero AK and a slot count within
-        ' SlotNumber.
-        If (TableParams.Rows.Count > 1) Then
+        ' As in CalculateThrows6_LinearSlotDF, a direction gets no throws without a unique row
+        ' match, a non-zero AK and a slot count within SlotNumber.
+        If (TableParams.Rows.Count > 0) Then
             If (SlotsDir1 > 0 AndAlso SlotsDir1 <= SlotNumber AndAlso AK1 <> 0 AndAlso drDirection1 IsNot Nothing) Then
                 bDir1 = True
             End If
