@@ -31,20 +31,22 @@ Public Class LineItemProcessor
 
         Running = True
 
-        If (o.LineItems.Count > 1) Then
-            ' Process multiple serial calcs with one signal
-            If (o.ScheduleTable IsNot Nothing) Then
-                If (o.ScheduleTable.Rows.Count > 0) Then
-                    ProcessMultipleLineItems(o)
+        Try
+            If (o.LineItems.Count > 1) Then
+                ' Process multiple serial calcs with one signal
+                If (o.ScheduleTable IsNot Nothing) Then
+                    If (o.ScheduleTable.Rows.Count > 0) Then
+                        ProcessMultipleLineItems(o)
+                    End If
                 End If
+            Else
+                ' Process a single line item
+                ProcessSingleLineItem(o, vm)
             End If
-        Else
-            ' Process a single line item
-            ProcessSingleLineItem(o, vm)
-        End If
-
-        Running = False
-        HandleRequest = False
+        Finally
+            Running = False
+            HandleRequest = False
+        End Try
 
     End Sub
 
@@ -172,6 +174,7 @@ Public Class DaldavanEmail
             End If
             client.Send(mail)
         Finally
+            client.Dispose()
             mail.Dispose()
         End Try
     End Sub
@@ -237,6 +240,9 @@ Public Class DaldavanEmail
             client.Send(mail)
         Catch ex As Exception
 
+        Finally
+            client.Dispose()
+            mail.Dispose()
         End Try
     End Sub
 

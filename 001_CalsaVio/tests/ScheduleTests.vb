@@ -122,4 +122,33 @@ Public Class ScheduleTests
         End Try
     End Sub
 
+    ' A request whose saving throws does not leave the processor busy: the next one is handled.
+    <Fact>
+    Public Sub LineItemRequestIsHandledAfterAnEarlierOneFailed()
+        Dim count As Integer = 0
+        Dim recipient As New Object
+        Messenger.Default.Register(Of SaveCalcResultsMessage)(recipient,
+            Sub(m)
+                count += 1
+                If count = 1 Then Throw New InvalidOperationException("save failed")
+            End Sub, True)
+        Try
+            Dim dtResults As New DataTable
+            dtResults.Columns.Add("ID", GetType(Integer))
+            dtResults.Rows.Add(4)
+            dtResults.Rows.Add(9)
+            Dim msg As New LineItemOperationMessage("SAVE_AUTO_RESULTS_TO_SCHEDULE", "TU", New List(Of Integer) From {4, 9}, dtResults)
+            Dim processor As New LineItemProcessor
+
+            processor.HandleRequest = True
+            Assert.ThrowsAny(Of Exception)(Sub() processor.Process(msg, New Object))
+            processor.HandleRequest = True
+            processor.Process(msg, New Object)
+
+            Assert.Equal(2, count)
+        Finally
+            Messenger.Default.Unregister(recipient)
+        End Try
+    End Sub
+
 End Class
