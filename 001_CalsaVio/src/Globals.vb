@@ -289,9 +289,17 @@ Module Globals
     ''' The closer thread is started before MsgBox because MsgBox blocks until dismissed.
     ''' </summary>
     Public Sub ShowTimedMsgBox(ByVal strMsg As String, Optional ByVal iNbrSeconds As Integer = 1)
-        Dim oThread As New System.Threading.Thread(AddressOf CloseTimedMsgbox)
-        oThread.Start(iNbrSeconds)
+        Dim oDone As New System.Threading.ManualResetEvent(False)
+        Dim oThread As New System.Threading.Thread(Sub() CloseTimedMsgboxUnlessDone(iNbrSeconds, oDone))
+        oThread.Start()
         MsgBox(strMsg)
+        oDone.Set()
+    End Sub
+
+    Private Sub CloseTimedMsgboxUnlessDone(ByVal iNbrSeconds As Integer, ByVal oDone As System.Threading.ManualResetEvent)
+        If oDone.WaitOne(iNbrSeconds * 1000) Then Exit Sub
+        keybd_event(VK_RETURN, 0, KEYEVENTF_KEYDOWN, 0)
+        keybd_event(VK_RETURN, 0, KEYEVENTF_KEYUP, 0)
     End Sub
 
     ''' <summary>
