@@ -1263,7 +1263,7 @@ Public Class HWCalculations
 
         If bDebug Then
             strDebug = "===  GetEnergyBalanceGPM_Method(): " & vbCrLf
-            strDebug = strDebug & "AddToResults=" & bAddToResults & ", TotalElapsed=" & String.Format("{0}", TotalCalcTimer.Elapsed.Seconds)
+            strDebug = strDebug & "AddToResults=" & bAddToResults & ", TotalElapsed=" & String.Format("{0}", TotalCalcTimer.Elapsed.TotalSeconds)
             strDebug = strDebug & "RowElapsed=" & String.Format("{0}", Me.GetRowCalcTime) & vbCrLf
             strDebug = strDebug & "dcCLAT_New = " & dcLAT_New & ", dcCLFT_new=" & dcLWT_New & "dblD1=" & dblD1 & ", dblD2=" & dblD2 & vbCrLf
             strDebug = strDebug & "dblMTD=" & dblMTD & ", dblH1=" & dblH1 & ", dblH2=" & dblH2 & ", dblResult=" & dblTEMP & vbCrLf
