@@ -194,7 +194,7 @@ Public Class HWCoilCalculations
         End If
         If bDebug Then
             strDebug += "===  GetEnergyBalanceGPM_Method(): " & vbCrLf
-            strDebug += "AddToResults=" & bAddToResults & ", TotalElapsed=" & String.Format("{0}", Me.TotalCalcTimer.Elapsed.Seconds)
+            strDebug += "AddToResults=" & bAddToResults & ", TotalElapsed=" & String.Format("{0}", Me.TotalCalcTimer.Elapsed.TotalSeconds)
             strDebug += "RowElapsed=" & String.Format("{0}", Me.GetRowCalcTime()) & vbCrLf
             strDebug += "dcCLAT = " & Me.dcCLAT & ", dcCLFT=" & Me.dcCLFT & "dblD1=" & dblD1 & ", dblD2=" & dblD2 & vbCrLf
             strDebug += "dblMTD=" & dblMTD & ", dblH1=" & dblH1 & ", dblH2=" & dblH2 & ", dblResult=" & dblResult & vbCrLf
