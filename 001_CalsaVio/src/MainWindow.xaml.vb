@@ -195,6 +195,8 @@ Public Class MainWindow
             'deal with disabled ones
             If SafeGet(rowItem("ModelFamily"), "") = "DISABLED" Then
                 newItem.IsEnabled = False
+                mi.Items.Add(newItem)
+                LoadSubMenus(newItem, SafeGet(rowItem("MenuCode"), ""), dt, sModelHandler, filter)
             Else
                 ' Rows with a ModelFamily are selectable models. Rows without one are plain
                 ' headers with no Tag or handler, and they are never metric-filtered.
@@ -273,6 +275,7 @@ Public Class MainWindow
 
         'SEND REQUEST TO ENSURE SHOWING THE UC
         Call Messenger.Default.Send(New ShowScreenGRDMessage(oModel))
+        If TypeOf e Is RoutedEventArgs Then DirectCast(e, RoutedEventArgs).Handled = True
 
     End Sub
 
@@ -281,6 +284,7 @@ Public Class MainWindow
 
         'SEND REQUEST TO ENSURE SHOWING THE UC
         Call Messenger.Default.Send(New ShowScreenTUMessage(oModel))
+        If TypeOf e Is RoutedEventArgs Then DirectCast(e, RoutedEventArgs).Handled = True
 
     End Sub
 
@@ -290,6 +294,7 @@ Public Class MainWindow
 
         'SEND REQUEST TO ENSURE SHOWING THE UC
         Call Messenger.Default.Send(New ShowScreenSLMessage(oModel))
+        If TypeOf e Is RoutedEventArgs Then DirectCast(e, RoutedEventArgs).Handled = True
 
     End Sub
 
