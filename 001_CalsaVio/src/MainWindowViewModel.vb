@@ -161,7 +161,9 @@ Public Class MainWindowViewModel
     End Sub
     Public Sub HandleDTTick(ByVal sender As Object, ByVal e As EventArgs)
         ' The timer is stopped on its first tick, so it acts as a one-shot delay.
-        dt.Stop()
+        Dim tmr As System.Windows.Threading.DispatcherTimer = CType(sender, System.Windows.Threading.DispatcherTimer)
+        tmr.Stop()
+        If tmr IsNot dt Then Exit Sub
         dt = Nothing
         ' ProductClassToShow and ModelCodeToShow are read when the timer fires, not when it was
         ' started. Any class other than TU, GR, DF or SL sends nothing.
