@@ -45,6 +45,7 @@ Public Class RegistryFunctions
             ' GetValue returns sDefaultValue when the value name is absent. The stored object is
             ' converted to String implicitly, and a failed conversion reaches the caller.
             sNewValue = rkSubKeyToRead.GetValue(sValueName, sDefaultValue)
+            rkSubKeyToRead.Close()
         End If
 
         ' getvalue
@@ -84,6 +85,7 @@ Public Class RegistryFunctions
         Else
             nNewValue = nDefaultValue
         End If
+        If rkSubKeyToRead IsNot Nothing Then rkSubKeyToRead.Close()
 
         ' getvalue
         GetValueDWORD = nNewValue
@@ -121,6 +123,7 @@ Public Class RegistryFunctions
         Else
             dNewValue = dDefaultValue
         End If
+        If rkSubKeyToRead IsNot Nothing Then rkSubKeyToRead.Close()
 
         ' getvalue
         GetValueDouble = dNewValue
@@ -179,6 +182,7 @@ Public Class RegistryFunctions
             Catch ex As Exception
                 SetValue = False
             End Try
+            rkSubKeyToWriteTo.Close()
         End If
 
 
@@ -228,6 +232,7 @@ Public Class RegistryFunctions
             Catch ex As Exception
                 SetValue = False
             End Try
+            rkSubKeyToWriteTo.Close()
         End If
 
 
@@ -278,6 +283,7 @@ Public Class RegistryFunctions
             Catch ex As Exception
                 SetValue = False
             End Try
+            rkSubKeyToWriteTo.Close()
         End If
 
 
@@ -324,6 +330,7 @@ Public Class RegistryFunctions
                 ' you may receive an error 
                 ' if the value you are attempting to delete is not present
             End Try
+            rkSubKeyToDeleteFrom.Close()
         End If
 
     End Sub
@@ -354,8 +361,9 @@ Public Class RegistryFunctions
             If rk Is Nothing Then
                 ' make sure you publish the msi/setup program with developer
                 ' permissions so the user can create new registry keys
-                Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sSubKey)
+                rk = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(sSubKey)
             End If
+            If rk IsNot Nothing Then rk.Close()
 
 
         Catch ex As Exception
