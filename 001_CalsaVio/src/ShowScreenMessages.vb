@@ -190,11 +190,11 @@ Public Class ScheduleFieldMetaData
         If _DT IsNot Nothing Then
             Dim rows As DataRow()
             ' A row matches on FieldName and on either this schedule type or a NULL
-            ' ScheduleType, so one generic row serves every schedule type. No sort is given,
-            ' so when both a specific and a generic row match, the filter does not pick
-            ' between them and rows(0) is whichever Select returns first.
+            ' ScheduleType, so one generic row serves every schedule type. Sorting ScheduleType
+            ' descending puts NULLs last, so when both a specific and a generic row match,
+            ' rows(0) is the specific row.
             Dim filter As String = String.Format("[FieldName] = '{0}' AND ([ScheduleType] = '{1}' OR [ScheduleType] IS NULL)", EscapeFilterValue(sField), EscapeFilterValue(sScheduleType))
-            rows = _DT.Select(filter)
+            rows = _DT.Select(filter, "[ScheduleType] DESC")
             If rows.Length >= 1 Then
                 FieldName = Globals.SafeGet(rows(0)("FieldName"), "")
                 FieldLabel = Globals.SafeGet(rows(0)("FieldLabel"), "")
@@ -239,8 +239,7 @@ Public Class ScheduleFieldMetaData
                 ClearValues()
                 Exit Sub
             End If
-            ' TooltipText is not assigned in this branch, so it keeps whatever the previous
-            ' lookup or ClearValues left in it.
+            ' TooltipText is assigned in this branch along with every other field.
             If rows.Length >= 1 Then
                 FieldName = Globals.SafeGet(rows(0)("FieldName"), "")
                 FieldLabel = Globals.SafeGet(rows(0)("FieldLabel"), "")
@@ -255,6 +254,7 @@ Public Class ScheduleFieldMetaData
                 ImperialToMetricFormula = Globals.SafeGet(rows(0)("ImperialToMetricFormula"), "")
                 DashThreshold = Globals.SafeGetDbl(rows(0)("DashThreshold"), -2147483648.0)
                 DashOutput = Globals.SafeGet(rows(0)("DashOutput"), "")
+                TooltipText = Globals.SafeGet(rows(0)("TooltipText"), "")
                 Exit Sub
             End If
         Else
@@ -264,8 +264,7 @@ Public Class ScheduleFieldMetaData
 
     ''' <summary>
     ''' Returns a new instance bound to the same DataTable, so later lookups on the copy read
-    ''' the same metadata rows. TooltipText is not copied; the copy keeps the empty value its
-    ''' constructor set.
+    ''' the same metadata rows. TooltipText is copied along with the other values.
     ''' </summary>
     Public Function DeepCopy() As ScheduleFieldMetaData
         Dim copy As New ScheduleFieldMetaData(_DT)
@@ -284,6 +283,7 @@ Public Class ScheduleFieldMetaData
         copy.ImperialToMetricFormula = ImperialToMetricFormula.Substring(0)
         copy.DashThreshold = DashThreshold
         copy.DashOutput = DashOutput.Substring(0)
+        copy.TooltipText = TooltipText.Substring(0)
         Return copy
     End Function
 End Class

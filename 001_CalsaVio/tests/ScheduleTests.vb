@@ -84,6 +84,13 @@ Public Class ScheduleTests
 
         meta.GetMetaData("MaxAirflow", "GRD")
         Assert.Equal("", meta.FieldLabel)
+
+        ' The type's own row wins over the row for every type, whichever the table holds first.
+        Dim dt As DataTable = MetaDataTable()
+        dt.Rows.Add("Tag", "TU Tag", "Tag name", "STRING", "", "", "", "", "", "", "", 0, "", "", "TU", 1)
+        meta = New ScheduleFieldMetaData(dt)
+        meta.GetMetaData("Tag", "TU")
+        Assert.Equal("TU Tag", meta.FieldLabel)
     End Sub
 
     ' Manage Views lists descriptions and stores field names.
