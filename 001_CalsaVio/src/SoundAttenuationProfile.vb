@@ -141,7 +141,7 @@ Public Class SoundAttenuationProfile
     Public Shared Function ColumnsMatchDataType(col1 As DataColumn, col2 As DataColumn) As Boolean
         If (col1 Is Nothing) OrElse col2 Is Nothing Then
             ColumnsMatchDataType = False
-        ElseIf (col1.GetType Is col2.GetType) Then
+        ElseIf (col1.DataType Is col2.DataType) Then
             ColumnsMatchDataType = True
         Else
             ColumnsMatchDataType = False
