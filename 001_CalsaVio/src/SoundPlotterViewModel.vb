@@ -183,6 +183,7 @@ Public Class SoundPlotterViewModel
                 NCPlotVisibility = Visibility.Collapsed
                 NCCompareVisibility = Visibility.Collapsed
                 RCPlotVisibility = Visibility.Visible
+                PlotInstructions = "Input values are decibels, dB."
         End Select
 
         ' A type change always rebuilds the profiles and the chart with defaults, so entered
@@ -417,8 +418,8 @@ Public Class SoundPlotterViewModel
             ' This search relies on the ascending sort. It finds the first level at or above the
             ' lookup; an exact match keeps that level, and a miss steps back to the next lower
             ' one. With levels 30, 35 and 40, a lookup of 37 gives 35 and 40 gives 40. A lookup
-            ' below the lowest level takes the lowest, and one above the highest leaves
-            ' nCriteriaLevel at 0.
+            ' below the lowest level takes the lowest, and one above the highest takes the
+            ' highest.
             For nIdx As Integer = 0 To rowCriteria.Rows.Count - 1
                 nValue = SafeGetInt(rowCriteria.Rows(nIdx)("CriteriaLevel"), 0)
                 If nValue >= nLookupValue Then
@@ -434,6 +435,9 @@ Public Class SoundPlotterViewModel
                     Exit For
                 End If
             Next
+            If nCriteriaLevel = 0 AndAlso nValue < nLookupValue Then
+                nCriteriaLevel = CType(nValue, Integer)
+            End If
         End If
 
         'Convert to points based on criteria level picked. These will be used to draw the overlay.
