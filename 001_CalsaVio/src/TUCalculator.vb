@@ -618,8 +618,8 @@ Public Class TUCalculator
         Dim dcECapacity As Decimal = 0
         Dim dblAmpDraw As Double = 0
 
-        ' Any exception inside leaves the draw at 0. A volt/phase string that yields no voltage
-        ' without throwing still returns the fan FLA alone.
+        ' Any exception inside is traced and returns the fan FLA alone. A volt/phase string that
+        ' yields no voltage without throwing still returns the fan FLA alone.
         Try
             If IsKW Then
                 dcECapacity = Convert.ToDecimal(dblECapacity)
@@ -630,7 +630,8 @@ Public Class TUCalculator
             dblAmpDraw = Calculate_ElecCoil_Amps(sECVoltPhase, dcECapacity) + dblFanMotorFLA
 
         Catch ex As Exception
-
+            dblAmpDraw = dblFanMotorFLA
+            ProgramTracer.TraceOut("CALCULATING [TotalAmpDraw], ERROR (VoltPhase=" + Globals.SafeGet(sECVoltPhase, "") + "): " + ex.Message)
         End Try
 
         Return dblAmpDraw
