@@ -484,6 +484,7 @@ Partial Public Class TUCalculatorEx
                ' The LAT computed by either method is in °F. Metric callers get it converted back
                ' to °C just below.
                If Settings.ECMethod.ToUpper = "SPACE HTG LOAD" Then
+                  SpaceHeatingLoad = Settings.SpaceHeatingLoadMBH
                   CoilLAT = CDec(TUCalculator.CalculateLAT_FromSpaceHeatingLoad(SpaceHeatingLoad, dDefaultAirflow, dCaclDefaultAirDensity, CDec(Settings.DefaultSSPW)))
                End If
                ' Convert LAT to C if we're dealing with Metric values
@@ -496,6 +497,8 @@ Partial Public Class TUCalculatorEx
                'Method LAT determines a Heating Capacity
                ECoilCapacityMBH = CDec(TUCalculator.CalculateCapacityFromLAT(dDefaultAirflow, dCaclDefaultAirDensity, CoilLAT, CalcCoilEAT))
                ECoilCapacityKW = Calculators.Convert_MBHtoKW(ECoilCapacityMBH)
+               ' Convert LAT back to C if we're dealing with Metric values
+               CoilLAT = CDec(Calculators.SafeConvertIfNeeded(CDbl(CoilLAT), "FarenheitToCelsius", Settings.IsMetric))
 
                If Settings.IsECapacityKW = True Then
                   newResults.ECoilCapacity = ECoilCapacityKW
@@ -787,11 +790,14 @@ Partial Public Class TUCalculatorEx
             dcECoilCapacityKW = Calculators.Convert_MBHtoKW(Convert.ToDecimal(dblECapacity))
          End If
 
-         ' Example: 10 kW at 208/3 plus 4.0 A FLA gives 31.76. If this line throws, ret stays 0,
-         ' so the fan FLA is dropped too.
+         ' Example: 10 kW at 208/3 plus 4.0 A FLA gives 31.76. If this line throws, the fan FLA
+         ' alone is returned.
          ret = Calculate_ElecCoil_Amps(sECVoltPhase, dcECoilCapacityKW) + dblFanMotorFLA
 
       Catch ex As Exception
+         ret = dblFanMotorFLA
+         ProgramTracer.TraceOut("Error in Calculate_TotalAmpDraw:  " & ex.Message)
+         Globals.HandleException(ex, False, True, "Calculate_TotalAmpDraw")
       End Try
       Return ret
    End Function

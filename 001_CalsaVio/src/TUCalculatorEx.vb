@@ -187,6 +187,8 @@ Partial Public Class TUCalculatorEx
         NewSettings.ECSteps = vm.SelectedSteps
         NewSettings.ECoilCapacity = vm.ECapacity
         NewSettings.IsECapacityKW = vm.IsECapacityKW
+        NewSettings.SpaceHeatingLoadMBH = CDec(SafeGetDbl(vm.SpaceHeatingLoad, 0))
+        If vm.IsSpaceHeatingLoadKW Then NewSettings.SpaceHeatingLoadMBH = Calculators.Convert_KWtoMBH(NewSettings.SpaceHeatingLoadMBH)
         NewSettings.FanAirflow = SafeGetInt(vm.FanFlow, 0)
         NewSettings.FanFilter = vm.SelectedFanFilter
 

@@ -44,7 +44,7 @@ Public Class TULineItemSettings
     Public HWCapacity As Double, IsHWCapacityKW As Boolean
     Public FluidType As String, PctGlycol As Double, HWC_ConnSide As String
     Public ECMethod As String, ECVoltPhase As String, ECSteps As String
-    Public ECoilCapacity As Double, IsECapacityKW As Boolean
+    Public ECoilCapacity As Double, IsECapacityKW As Boolean, SpaceHeatingLoadMBH As Decimal
     Public FanAirflow As Integer, FanFilter As String
     Public FanMotorFLA As Double, FanMotorHP As String, FanMotorVolts As String
 
