@@ -78,7 +78,7 @@ Partial Public Class TUCalculatorEx
 
             ' An empty area makes DoSelectedHWMethod return immediately, so no coil calculation
             ' runs.
-            CalculateHWCPanelUsingTimeLimit(strArea, Settings.RowCalcTimeLimit)
+            success = DoSelectedHWMethod(strArea, New TimeSpan(0, 0, Settings.RowCalcTimeLimit))
         End If
 
         Return success
