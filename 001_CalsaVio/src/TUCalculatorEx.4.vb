@@ -329,6 +329,7 @@ Partial Public Class TUCalculatorEx
         Catch ex As Exception
             ' The exception goes to Globals.HandleException and is not rethrown here. The caller
             ' still receives soundData with whatever fields were set before the failure.
+            soundData.Valid = False
             Globals.HandleException(ex, False, True, "TUPerformanceViewModel GetSingleDuctSoundData")
         End Try
 
@@ -596,6 +597,7 @@ Partial Public Class TUCalculatorEx
                 soundData.SpaceFanPRIDominantOB = spaceSoundCriteria.OctaveBand
             End If
         Catch ex As Exception
+            soundData.Valid = False
             Globals.HandleException(ex, False, True, "TUPerformanceViewModel GetSeriesSoundData")
         End Try
 
