@@ -325,6 +325,7 @@ Partial Public Class TUCalculatorEx
             ' Any exception is handled here without rethrowing. The values filled so far are still
             ' returned, and the Valid check below still runs.
             Globals.HandleException(ex, False, True, "TUPerformanceViewModel GetParallelSoundData")
+            Return_Data_Values.Valid = False
         End Try
 
         ' Every cause of invalid data is reported with this one generic message.
