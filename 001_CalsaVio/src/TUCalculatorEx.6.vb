@@ -261,6 +261,7 @@ Partial Public Class TUCalculatorEx
             End If
         Catch ex As Exception
             Globals.HandleException(ex, False, True, "TUPerformanceViewModel GetSingleDuctSoundData")
+            SoundValues.Valid = False
         End Try
 
         ' Every invalid path, including one reached after a caught exception, records the same
