@@ -540,7 +540,11 @@ Partial Public Class TUCalculatorEx
         worker = New BackgroundWorker()
 
         AddHandler worker.DoWork, Sub(x, y) DirectCast(Me, TUCalculatorEx).Worker_DoWork(Me.worker, win)
-        AddHandler worker.RunWorkerCompleted, Sub(x, y) DirectCast(Me, TUCalculatorEx).Worker_Completed(Me.worker, win)
+        AddHandler worker.RunWorkerCompleted, Sub(x, y)
+                                                  If y.Error IsNot Nothing Then EventLogger.Add(y.Error.Message)
+                                                  DirectCast(Me, TUCalculatorEx).Worker_Completed(Me.worker, win)
+                                                  If y.Error IsNot Nothing Then FinishedSuccessfully = False
+                                              End Sub
         AddHandler worker.ProgressChanged, Sub(x, y) DirectCast(Me, TUCalculatorEx).Worker_ProgressChanged(win, y)
 
         worker.WorkerReportsProgress = True
