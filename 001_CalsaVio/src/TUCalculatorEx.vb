@@ -152,8 +152,8 @@ Partial Public Class TUCalculatorEx
         Dim dblPrimary As Double = 0
         Dim dblReturn As Double = 0
         dblPrimary = SafeGetDbl(vm.PrimaryAirTemp, CDbl(vm.GetDefaultColdPrimaryTemp()))
-        ' The return air fallback reads the calculator's current Settings, not NewSettings.
-        dblReturn = SafeGetDbl(vm.ReturnAirTemp, Settings.DefaultReturnAirTemp)
+        ' The return air fallback reads the new project default held in NewSettings.
+        dblReturn = SafeGetDbl(vm.ReturnAirTemp, NewSettings.DefaultReturnAirTemp)
         NewSettings.PrimaryAirTemp = dblPrimary
         NewSettings.PrimaryAirTempHot = SafeGetDbl(vm.PrimaryAirTempHot, 0)
         NewSettings.ReturnAirTemp = dblReturn
