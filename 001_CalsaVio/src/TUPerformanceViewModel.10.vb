@@ -457,6 +457,7 @@ Partial Public Class TUPerformanceViewModel
     ''' </summary>
     Private Sub ResizeChartToFitPlots()
         Dim fArrX(0 To 1) As Double, fArrY(0 To 1) As Double
+        Dim bYMinSet As Boolean = False
         For Each s As Series In Me.FanCurveChart.Series
             If s.Name.Contains("CURVE") OrElse s.Name.Contains("OPERATING") Then
                 For i As Integer = 0 To s.Points.Count - 1
@@ -474,9 +475,10 @@ Partial Public Class TUPerformanceViewModel
                     fArrX(1) = Math.Max(fArrX(1), s.Points(i).XValue)
                     'Get Min/Max YValues for all series points and put in to fArrY
                     For Each yy As Double In s.Points(i).YValues
-                        If fArrY(0) = 0 Then
+                        If Not bYMinSet Then
                             'put first value in both
                             fArrY(0) = yy
+                            bYMinSet = True
                         End If
                         If fArrY(1) = 0 Then
                             'put first value in both
