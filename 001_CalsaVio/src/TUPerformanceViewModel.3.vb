@@ -70,7 +70,7 @@ Partial Public Class TUPerformanceViewModel : Inherits ViewModelBase : Implement
             If _SoundCriteriaDataTable Is Nothing Then
                 _SoundCriteriaDataTable = New DataTable
             End If
-            _SoundCriteriaDataTable.Clear()
+            If _SoundCriteriaDataTable IsNot value Then _SoundCriteriaDataTable.Clear()
             _SoundCriteriaDataTable = value
             RaisePropertyChanged("SoundCriteriaDataTable")
         End Set
