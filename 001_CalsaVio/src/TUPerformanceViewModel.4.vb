@@ -162,8 +162,8 @@ Partial Public Class TUPerformanceViewModel
         Dim val As Decimal = CDec(SafeGetDbl(Dewpoint, 0.0))
         If CC_EFT < minVal OrElse CC_EFT > maxVal Then
             Return "Cooling Coil EFT must be between " & ConvertIfNeeded(minVal, "FarenheitToCelsius") & " and " & ConvertIfNeeded(maxVal, "FarenheitToCelsius")
-        ElseIf (CC_CoolMode AndAlso CC_EFT < val) _
-            OrElse Math.Abs(CC_EFT - val) < 0.1 Then
+        ElseIf CC_CoolMode AndAlso (CC_EFT < val _
+            OrElse Math.Abs(CC_EFT - val) < 0.1) Then
             Return "Cooling Coil EFT must be higher than Dew Point"
         End If
         Return String.Empty
