@@ -87,6 +87,7 @@ Partial Public Class TUPerformanceViewModel
             ElseIf inputParam = "DRYBULB" AndAlso DryBulb > 0 Then
                 ' With only the dry bulb changed, the other values are rebuilt from the first one
                 ' available, in this order: dewpoint, then relative humidity, then wet bulb.
+                Me.CanCalculateHumidity = False
                 If Dewpoint > 0 Then
                     'use dewpoint
                     psyVal = ds.CalcPsychrometricsFromTDewPoint(DryBulb, Dewpoint, Pressure)
@@ -103,6 +104,7 @@ Partial Public Class TUPerformanceViewModel
                     Me.Dewpoint = Math.Round(psyVal.TDewPoint, 1, MidpointRounding.AwayFromZero).ToString
                     Me.RelHumidity = Math.Round(psyVal.RelHum * 100, 1, MidpointRounding.AwayFromZero).ToString
                 End If
+                Me.CanCalculateHumidity = True
             End If
         Catch ex As Exception
             'just need to catch exception, if any.  Dont want it to get to the user because these displayed values will validated in RunValidations() before calculations
@@ -231,6 +233,7 @@ Partial Public Class TUPerformanceViewModel
 
         sCoilSize = GetHWCoilSize()
         CalculateCCoilPanelUsingTimeLimit(sCoilSize, timeout)
+        bResult = CCalcResults IsNot Nothing AndAlso CCalcResults.Count > 0
 
         Mouse.OverrideCursor = wait
         Return bResult
@@ -302,7 +305,7 @@ Partial Public Class TUPerformanceViewModel
         ' to the nth property named in sFLOConfigDefinition.
         Dim sOptions() As String = sGenOptions.Split("/"c)
         Dim sProperties() As String = sFLOConfigDefinition.Split("/"c)
-        For iOption = 0 To sOptions.Length - 1 'or properties.length
+        For iOption = 0 To Math.Min(sOptions.Length, sProperties.Length) - 1 'or properties.length
             Me.SetProperty(sProperties(iOption), sOptions(iOption))
         Next
     End Sub
