@@ -164,6 +164,7 @@ Public Class UpdateManager
             End If
             Process.Start(sURL)
         Catch ex As Exception
+            MsgBox("The update could not be started: " & ex.Message, MsgBoxStyle.OkOnly)
         End Try
     End Sub
 
@@ -183,9 +184,7 @@ Public Class UpdateManager
             End Using
             Dim dvUpdates As New DataView(dsUpdates.Tables(0), "ProgCode='" & Replace(sProgCode, "'", "''") & "'", "", DataViewRowState.CurrentRows)
             If Globals.SafeGetDbl(dvUpdates(0)("Version"), 0) > dCurrentVersion Then
-                If dsDownloaded IsNot Nothing Then
-                    dsDownloaded = dsUpdates
-                End If
+                dsDownloaded = dsUpdates
                 Return True
             End If
         Catch webEx As System.Net.WebException
