@@ -441,16 +441,16 @@ Public Class UserDataImporter
     End If
 
     If bHasQueries Then
-      Try
-
-        ' The loop is inside the Try, so the first failing query skips the rest. Errors are not
-        ' reported.
-        For Each sSQL As String In lstQueries
+      ' Each query has its own Try, so a failing one does not skip the rest. Errors are logged and
+      ' shown with the import result.
+      For Each sSQL As String In lstQueries
+        Try
           Dim cmdDestination = New OleDb.OleDbCommand(sSQL, cnDestination)
           cmdDestination.ExecuteNonQuery()
-        Next
-      Catch ex As Exception
-      End Try
+        Catch ex As Exception
+          ErrorLogger.Add(ex.Message)
+        End Try
+      Next
     End If
 
   End Sub
