@@ -8,8 +8,8 @@ Public Class WebRetrieve
         ' The whole response is held in memory before writing, so the local file is created only
         ' after the download ends. An existing file at sLocalFileLoc is overwritten.
         Dim request As HttpWebRequest = CType(WebRequest.Create(sRemoteURL), HttpWebRequest)
-        Dim response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
-        Dim dataStream As Stream = response.GetResponseStream()
+        Using response As HttpWebResponse = CType(request.GetResponse(), HttpWebResponse)
+        Using dataStream As Stream = response.GetResponseStream()
 
         ' from MSDN
         Dim bytesBuffer As Byte()
@@ -32,7 +32,7 @@ Public Class WebRetrieve
         End While
 
         'Create a file stream with the filemode to create a new file or overwrite an existing file
-        Dim fileStream As New FileStream(sLocalFileLoc, FileMode.Create, FileAccess.Write)
+        Using fileStream As New FileStream(sLocalFileLoc, FileMode.Create, FileAccess.Write)
 
         'Write the contents of the bytes array into the file
         fileStream.Write(bytesBuffer, 0, offset)
@@ -40,6 +40,9 @@ Public Class WebRetrieve
         dataStream.Close()
         ' Close the file strean:
         fileStream.Close()
+        End Using
+        End Using
+        End Using
         GC.Collect()
     End Sub
 End Class
