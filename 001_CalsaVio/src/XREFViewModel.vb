@@ -315,7 +315,7 @@ Public Class XREFViewModel
     '************************************************
     '* HANDLE MODELS SELECTION
     Public Sub ModelRowDoubleClicked(sender As Object, e As System.Windows.RoutedEventArgs)
-        If Me.DravatraModelsViewSource.View Is Nothing = False AndAlso Me.DravatraModelsViewSource.View.CurrentItem Is Nothing = False Then
+        If Me.DravatraModelsViewSource Is Nothing = False AndAlso Me.DravatraModelsViewSource.View Is Nothing = False AndAlso Me.DravatraModelsViewSource.View.CurrentItem Is Nothing = False Then
             Dim dr As DataRow = CType(Me.DravatraModelsViewSource.View.CurrentItem.Row, DataRow)
             LoadZenrodorModelByConfigCode(dr)
         End If
