@@ -367,9 +367,9 @@ Public Class ucSchedule
     ''' <remarks></remarks>
     Private Sub chkSelectGRD_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
         Dim chk As CheckBox = CType(sender, CheckBox)
-        ' The row comes from SelectedItem, not from the clicked checkbox, so this relies on the
+        ' The row comes from the clicked checkbox's own data context, so it does not rely on the
         ' click having selected that row first.
-        Dim drv As DataRowView = TryCast(CType(GRDMasterScheduleDataGrid.SelectedItem, DataRowView), DataRowView)
+        Dim drv As DataRowView = TryCast(chk.DataContext, DataRowView)
         If drv IsNot Nothing Then
             'First Update underlying data object
             drv.Row(DeleteFlagColumn) = chk.IsChecked
@@ -409,7 +409,7 @@ Public Class ucSchedule
 
     Private Sub chkSelectTU_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
         Dim chk As CheckBox = CType(sender, CheckBox)
-        Dim drv As DataRowView = TryCast(CType(TUMasterScheduleDataGrid.SelectedItem, DataRowView), DataRowView)
+        Dim drv As DataRowView = TryCast(chk.DataContext, DataRowView)
         If drv IsNot Nothing Then
             'First Update underlying data object
             drv.Row(DeleteFlagColumn) = chk.IsChecked
@@ -445,7 +445,7 @@ Public Class ucSchedule
 
     Private Sub chkSelectSL_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
         Dim chk As CheckBox = CType(sender, CheckBox)
-        Dim drv As DataRowView = TryCast(CType(SLMasterScheduleDataGrid.SelectedItem, DataRowView), DataRowView)
+        Dim drv As DataRowView = TryCast(chk.DataContext, DataRowView)
         If drv IsNot Nothing Then
             'First Update underlying data object
             drv.Row(DeleteFlagColumn) = chk.IsChecked
@@ -482,7 +482,7 @@ Public Class ucSchedule
 
     Private Sub chkSelectResult_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
         Dim chk As CheckBox = CType(sender, CheckBox)
-        Dim drv As DataRowView = TryCast(CType(CalcResultsDataGrid.SelectedItem, DataRowView), DataRowView)
+        Dim drv As DataRowView = TryCast(chk.DataContext, DataRowView)
         If drv IsNot Nothing Then
             'First Update underlying data object
             drv.Row(DeleteFlagColumn) = chk.IsChecked
@@ -679,7 +679,8 @@ Public Class ucSchedule
                 oleDelete.Connection.Open()
                 oleDelete.ExecuteNonQuery()
             Catch ex As Exception
-                'do not need stand alone handler handled in command executed handler also
+                'tell the user the delete did not complete
+                MessageBox.Show(ex.Message)
                 Err.Number = 0
                 Err.Clear()
             Finally
