@@ -180,9 +180,12 @@ Public Class ElbowViewModel : Inherits AttenuationElementBase
             commSave1.Parameters.Add(New OleDbParameter("ElbowTypeID", Me.ElbowTypeID))
             commSave1.Parameters.Add(New OleDbParameter("Width", Me.Width))
             commSave1.Parameters.Add(New OleDbParameter("ID", Me.ElementID))
-            commSave1.Connection.Open()
-            commSave1.ExecuteNonQuery()
-            conn.Close()
+            Try
+                commSave1.Connection.Open()
+                commSave1.ExecuteNonQuery()
+            Finally
+                conn.Close()
+            End Try
         Else
             Dim sSQL As String
             sSQL = "Insert INTO AttenuationProfileDetail( Sequence, AttenuationProfileID, DischargeElementType, ElbowTypeID, Width ) VALUES(?,?,?,?,?)"
@@ -194,12 +197,15 @@ Public Class ElbowViewModel : Inherits AttenuationElementBase
             commSave1.Parameters.Add(New OleDbParameter("DischargeElementType", Me.AttenuationElementType))
             commSave1.Parameters.Add(New OleDbParameter("ElbowTypeID", Me.ElbowTypeID))
             commSave1.Parameters.Add(New OleDbParameter("Width", Me.Width))
-            commSave1.Connection.Open()
-            commSave1.ExecuteNonQuery()
-            'Get the primary key that was just created and assign it to the ID field in this class
-            Dim commGetID As New OleDbCommand("SELECT @@IDENTITY", conn)
-            Me.ElementID = CInt(commGetID.ExecuteScalar)
-            conn.Close()
+            Try
+                commSave1.Connection.Open()
+                commSave1.ExecuteNonQuery()
+                'Get the primary key that was just created and assign it to the ID field in this class
+                Dim commGetID As New OleDbCommand("SELECT @@IDENTITY", conn)
+                Me.ElementID = CInt(commGetID.ExecuteScalar)
+            Finally
+                conn.Close()
+            End Try
         End If
     End Sub
 

@@ -163,9 +163,12 @@ Public Class TeeViewModel : Inherits AttenuationElementBase
             ' Width is stored in imperial units, not in the display units.
             cmd.Parameters.Add(New OleDbParameter("Width", Me.Width))
             cmd.Parameters.Add(New OleDbParameter("ID", Me.ElementID))
-            cmd.Connection.Open()
-            cmd.ExecuteNonQuery()
-            cn.Close()
+            Try
+                cmd.Connection.Open()
+                cmd.ExecuteNonQuery()
+            Finally
+                cn.Close()
+            End Try
 
         Else
             Dim sSql As String = "Insert INTO AttenuationProfileDetail("
@@ -183,14 +186,17 @@ Public Class TeeViewModel : Inherits AttenuationElementBase
             cmd.Parameters.Add(New OleDbParameter("DischargeElementType", Me.AttenuationElementType))
             cmd.Parameters.Add(New OleDbParameter("TeeTypeID", Me.TeeTypeID))
             cmd.Parameters.Add(New OleDbParameter("Width", Me.Width))
-            cmd.Connection.Open()
+            Try
+                cmd.Connection.Open()
 
-            cmd.ExecuteNonQuery()
-            ' @@IDENTITY returns the ID of the row just inserted only on the same open connection,
-            ' so this must run before the connection is closed.
-            Dim idCommand As New OleDbCommand("SELECT @@IDENTITY", cn)
-            Me.ElementID = idCommand.ExecuteScalar
-            cn.Close()
+                cmd.ExecuteNonQuery()
+                ' @@IDENTITY returns the ID of the row just inserted only on the same open connection,
+                ' so this must run before the connection is closed.
+                Dim idCommand As New OleDbCommand("SELECT @@IDENTITY", cn)
+                Me.ElementID = idCommand.ExecuteScalar
+            Finally
+                cn.Close()
+            End Try
         End If
     End Sub
     Public Function GetLabel(sLabel As String) As String
