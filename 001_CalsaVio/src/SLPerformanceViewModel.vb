@@ -650,6 +650,7 @@ Public Class SLPerformanceViewModel
             ' Refresh the schedule view
             Messenger.Default.Send(Of SLScheduleUpdateMessage)(New SLScheduleUpdateMessage)
         Catch ex As Exception
+            oConnection.Close()
             ShowTimedMsgBox("Failed to save item to schedule!", 1)
         End Try
     End Sub
@@ -707,6 +708,7 @@ Public Class SLPerformanceViewModel
                 ' Refresh the schedule view
                 Messenger.Default.Send(Of SLScheduleUpdateMessage)(New SLScheduleUpdateMessage)
             Catch ex As Exception
+                conMain.Close()
                 ShowTimedMsgBox("Failed to update item in schedule!", 1)
             End Try
         Else
@@ -2078,7 +2080,8 @@ Public Class SLPerformanceViewModel
     ''' Pairs the codes and names by position: the nth "/" segment of the config goes to the nth
     ''' name of the definition. With definition "FloModel/Length1/Width" and config "SR/36/24",
     ''' FloModel becomes "SR", Length1 "36" and Width "24". The config may have fewer segments than
-    ''' the definition, leaving the trailing properties untouched, but never more.
+    ''' the definition, leaving the trailing properties untouched; segments past the definition's
+    ''' names are ignored.
     ''' </summary>
     Public Sub SetPropertiesFromFLOConfig(sFLOConfigDefinition As String, sFLOConfig As String, dr As DataRow)
 
@@ -2087,7 +2090,7 @@ Public Class SLPerformanceViewModel
 
         ' Loop through all options
         Dim nIndex As Integer
-        For nIndex = 0 To aOptionCodes.Length - 1
+        For nIndex = 0 To Math.Min(aOptionCodes.Length, asModelOptions.Length) - 1
             SetProperty(asModelOptions(nIndex), aOptionCodes(nIndex))
         Next
 
