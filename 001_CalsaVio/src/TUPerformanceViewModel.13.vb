@@ -795,6 +795,7 @@ Partial Public Class TUPerformanceViewModel
             WasModified = False
             Messenger.Default.Send(Of TUScheduleUpdateMessage)(New TUScheduleUpdateMessage)
         Catch ex As Exception
+            oConnection.Close()
             ShowTimedMsgBox("Failed to save item to schedule!", 1)
         End Try
     End Sub
@@ -823,6 +824,7 @@ Partial Public Class TUPerformanceViewModel
             WasModified = False
             Messenger.Default.Send(Of TUScheduleUpdateMessage)(New TUScheduleUpdateMessage)
         Catch ex As Exception
+            conMain.Close()
             ShowTimedMsgBox("Failed to update item in schedule!", 1)
         End Try
     End Sub
