@@ -558,7 +558,7 @@ Partial Public Class TUCalculatorEx
     ''' <param name="newWorker"></param>
     ''' <remarks></remarks>
     Public Sub Worker_DoWork(ByVal newWorker As BackgroundWorker, ByVal win As Window)
-        If worker IsNot Nothing AndAlso worker.CancellationPending Then
+        If newWorker IsNot Nothing AndAlso newWorker.CancellationPending Then
             Return
         Else
             ' The counter is raised before the calculation, so a calculation that throws still
