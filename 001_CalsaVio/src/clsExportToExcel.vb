@@ -116,9 +116,13 @@ Public Class clsExportToExcel
         Catch ex As Exception
             ProgramTracer.TraceOut("clsExportToExcel:  " + ex.Message)
             Globals.HandleException(ex, False, True, "clsExportToExcel")
+            If Not _excel.Visible Then
+                _excel.DisplayAlerts = False
+                _excel.Quit()
+            End If
         End Try
 
-        ' Releases the references innermost first. Excel stays open for the user.
+        ' Releases the references innermost first. Excel stays open for the user once shown.
         ReleaseObject(wSheet)
         ReleaseObject(wBook)
         ReleaseObject(_excel)

@@ -151,14 +151,24 @@ Public Class ExportTests
         Dim ds As New DataSet()
         ds.Tables.Add("GRD").Columns.Add("Tag")
         ds.Tables("GRD").Rows.Add("D-1")
+        Dim oldProject As Project = Globals.gCurrentProject
+        Try
+            Globals.gCurrentProject = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(Project)), Project)
+            Call New clsExportToExcel().DatasetToExcel(ds)
 
-        Call New clsExportToExcel().DatasetToExcel(ds)
+            Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = Microsoft.Office.Interop.Excel.Application.Running.Workbooks.Single().ActiveSheet
+            Assert.Equal("GRD", sheet.Name)
+            Dim logo As Microsoft.Office.Interop.Excel.Picture = sheet.Pictures.Single()
+            Assert.Equal(sPrefix & "\DravatraAirLogo.jpg", logo.Filename)
+            Assert.Equal(22.5F, logo.Height)
 
-        Dim sheet As Microsoft.Office.Interop.Excel.Worksheet = Microsoft.Office.Interop.Excel.Application.Running.Workbooks.Single().ActiveSheet
-        Assert.Equal("GRD", sheet.Name)
-        Dim logo As Microsoft.Office.Interop.Excel.Picture = sheet.Pictures.Single()
-        Assert.Equal(sPrefix & "\DravatraAirLogo.jpg", logo.Filename)
-        Assert.Equal(22.5F, logo.Height)
+            ' Failing on the first sheet (no project header) closes the Excel it never showed.
+            Globals.gCurrentProject = Nothing
+            Call New clsExportToExcel().DatasetToExcel(ds)
+            Assert.Null(Microsoft.Office.Interop.Excel.Application.Running)
+        Finally
+            Globals.gCurrentProject = oldProject
+        End Try
     End Sub
 
     ' An older order file is upgraded even though it has no detail rows (version 1 never has any).
