@@ -455,7 +455,7 @@ Partial Public Class TUCalculatorEx
                 ' and the "not supported" error.
                 If Not Settings.IsMetric Then
                     'Cast for moment - check data type of sqlDB
-                    taMinDPS.FillBySeriesParameters(objDS.TUMinDPS, CStr(Settings.ModelType), CType(iteration.UnitSizeCode, Short), CType(iteration.InletSizeCode, Short))
+                    taMinDPS.FillBySeriesParameters(objDS.TUMinDPS, Settings.ModelType, CType(iteration.UnitSizeCode, Short), CType(iteration.InletSizeCode, Short))
                 End If
             ElseIf Settings.ModelType.Contains("PARALLEL") Then
                 If Settings.IsMetric = False Then

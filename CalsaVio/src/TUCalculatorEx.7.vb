@@ -313,11 +313,11 @@ Partial Public Class TUCalculatorEx
             ' When IsECapacityKW is false the capacity is treated as MBH and converted to kW
             ' first.
             If Not Settings.IsECapacityKW Then 'is in MBH
-                dblWattCapacity = Calculators.Convert_MBHtoKW(CDec(CDbl(Settings.ECoilCapacity)))
+                dblWattCapacity = Calculators.Convert_MBHtoKW(CDec(Settings.ECoilCapacity))
                 dbl70x = 70 * dblWattCapacity
 
             Else 'is in Watts
-                dbl70x = 70 * CDbl(Settings.ECoilCapacity)
+                dbl70x = 70 * Settings.ECoilCapacity
             End If
 
             dbl70x = Math.Round(dbl70x, 0)
