@@ -78,7 +78,7 @@ Partial Public Class TUCalculatorEx
 
             ' An empty area makes DoSelectedHWMethod return immediately, so no coil calculation
             ' runs.
-            success = DoSelectedHWMethod(strArea, New TimeSpan(0, 0, Settings.RowCalcTimeLimit))
+            success = CalculateHWCPanelUsingTimeLimit(strArea, Settings.RowCalcTimeLimit)
         End If
 
         Return success
@@ -140,12 +140,12 @@ Partial Public Class TUCalculatorEx
         Return strArea
     End Function
 
-    Private Sub CalculateHWCPanelUsingTimeLimit(ByVal strSize As String, ByVal iTimeLimitSec As Integer)
+    Private Function CalculateHWCPanelUsingTimeLimit(ByVal strSize As String, ByVal iTimeLimitSec As Integer) As Boolean
         ' Construct a span for the amount of seconds specified
         Dim span As New TimeSpan(0, 0, iTimeLimitSec)
-        DoSelectedHWMethod(strSize, span)
+        Return DoSelectedHWMethod(strSize, span)
 
-    End Sub
+    End Function
 
 #Region " Coil Calculations "
 
