@@ -290,23 +290,18 @@ Module Globals
     ''' </summary>
     Public Sub ShowTimedMsgBox(ByVal strMsg As String, Optional ByVal iNbrSeconds As Integer = 1)
         Dim oDone As New System.Threading.ManualResetEvent(False)
-        Dim oThread As New System.Threading.Thread(Sub() CloseTimedMsgboxUnlessDone(iNbrSeconds, oDone))
+        Dim oThread As New System.Threading.Thread(Sub() CloseTimedMsgbox(iNbrSeconds, oDone))
         oThread.Start()
         MsgBox(strMsg)
         oDone.Set()
     End Sub
 
-    Private Sub CloseTimedMsgboxUnlessDone(ByVal iNbrSeconds As Integer, ByVal oDone As System.Threading.ManualResetEvent)
-        If oDone.WaitOne(iNbrSeconds * 1000) Then Exit Sub
-        keybd_event(VK_RETURN, 0, KEYEVENTF_KEYDOWN, 0)
-        keybd_event(VK_RETURN, 0, KEYEVENTF_KEYUP, 0)
-    End Sub
-
     ''' <summary>
-    ''' The Enter keystroke goes to whichever window has focus when the delay ends.
+    ''' The Enter keystroke goes to whichever window has focus when the delay ends, unless the box
+    ''' was closed first (oDone set).
     ''' </summary>
-    Public Sub CloseTimedMsgbox(ByVal delay As Object)
-        System.Threading.Thread.Sleep(CInt(delay) * 1000)
+    Public Sub CloseTimedMsgbox(ByVal delay As Object, ByVal oDone As System.Threading.ManualResetEvent)
+        If oDone.WaitOne(CInt(delay) * 1000) Then Exit Sub
         'This keybd_event method (keybd in winUser.h) synthesizes a keystroke.
         'More information can be found at: http://msdn2.microsoft.com/en-us/library/ms646304(VS.85).aspx
         keybd_event(VK_RETURN, 0, KEYEVENTF_KEYDOWN, 0)
