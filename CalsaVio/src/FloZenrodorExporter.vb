@@ -517,17 +517,12 @@ Public Class FloZenrodorExporter
         Return dsOrderOut
     End Function
     Private Function WriteOrderToFile(ByVal ds As FloExportSet, ByVal sFilePath As String)
-        Try
-            ' Any existing file is removed first. Failures are rethrown, so the caller removes a
-            ' partial file and reports the error.
-            UtilityFunctions.DeleteFile(sFilePath)
-            ds.AcceptChanges()
-            ds.WriteXml(sFilePath)
-            Return True
-
-        Catch ex As Exception
-            Throw
-        End Try
+        ' Any existing file is removed first. Failures reach the caller, which removes a partial
+        ' file and reports the error.
+        UtilityFunctions.DeleteFile(sFilePath)
+        ds.AcceptChanges()
+        ds.WriteXml(sFilePath)
+        Return True
     End Function
     Private Sub SaveOrderToFile(ByVal dsOrder As FloExportSet)
         ' Saving needs a successful, uncancelled run and a live worker.
