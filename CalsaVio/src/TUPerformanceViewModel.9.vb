@@ -305,7 +305,7 @@ Partial Public Class TUPerformanceViewModel
         ' to the nth property named in sFLOConfigDefinition.
         Dim sOptions() As String = sGenOptions.Split("/"c)
         Dim sProperties() As String = sFLOConfigDefinition.Split("/"c)
-        For iOption = 0 To Math.Min(sOptions.Length, sProperties.Length) - 1 'or properties.length
+        For iOption = 0 To Math.Min(sOptions.Length, sProperties.Length) - 1
             Me.SetProperty(sProperties(iOption), sOptions(iOption))
         Next
     End Sub
