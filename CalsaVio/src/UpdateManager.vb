@@ -16,7 +16,8 @@ Public Class UpdateManager
                 Dim dvUpdates As New DataView(dsUpdates.Tables(0), "ProgCode='" & Replace(sProgCode, "'", "''") & "'", "", DataViewRowState.CurrentRows)
                 dNewVersion = Globals.SafeGetDbl(dvUpdates(0)("Version"), 0)
                 sPatchFile = Globals.SafeGet(dvUpdates(0)("PatchFile"), "")
-                sPatchFilePath = Globals.UpdateDownloadPath & sPatchFile
+                ' Only the file name of the entry is taken, so the patch comes from the update folder.
+                sPatchFilePath = Globals.UpdateDownloadPath & Path.GetFileName(sPatchFile)
                 If dNewVersion > dCurrentUpdateVersion Then
                     Dim iDaysLeft As Integer
                     If RegistryFunctions.GetValueString("ForceUpdateDate", SpecifierRegKey, Registry.CurrentUser, "") = "" Then
