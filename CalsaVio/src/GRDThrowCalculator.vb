@@ -431,14 +431,14 @@ Public Class GRDThrowCalculator
                 Throw1_50 = FormatThrow(CalcThrowGRD(50, CFM1, dAK1, K2(0), K3(0), K4(0), dFinalThrowMx))
                 Throw1All = String.Format("{0}-{1}-{2}", Throw1H, Throw1M, Throw1L)
             End If
-            ' dCfmRatio is not reset here. When RatioCFM2 is empty, CFM2 uses the ratio from the
-            ' first block, or 1 if RatioAK1Core was empty.
+            ' When RatioCFM2 is empty, CFM2 takes the full airflow, as CFM1 does without RatioCFM1.
             If (RatioAK2Core <> "") Then
                 Dim e As New Expression(RatioAK2Core, EvaluateOptions.IgnoreCase)
                 e.Parameters.Add("x", dWidth) '--Width
                 e.Parameters.Add("y", dHeight) '--Height
                 dRgr = e.Evaluate()
                 AK2 = dRgr * dCoreArea
+                dCfmRatio = 1
                 If (RatioCFM2 <> "") Then
                     Dim e2 As New Expression(RatioCFM2, EvaluateOptions.IgnoreCase)
                     e2.Parameters.Add("x", dRgr) '----RgrRatio
