@@ -335,7 +335,7 @@ Public Class DistributionDuctViewModel
             If _LiningThicknessDataTable Is Nothing Then
                 _LiningThicknessDataTable = New DataTable
             End If
-            _LiningThicknessDataTable.Clear()
+            If value IsNot _LiningThicknessDataTable Then _LiningThicknessDataTable.Clear()
             _LiningThicknessDataTable = value
             RaisePropertyChanged("LiningThicknessDataTable")
         End Set

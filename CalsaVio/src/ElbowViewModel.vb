@@ -308,7 +308,7 @@ Public Class ElbowViewModel : Inherits AttenuationElementBase
         End Get
         Set(value As datatable)
             If _ElbowTypeID_DataTable Is Nothing Then _ElbowTypeID_DataTable = New DataTable
-            _ElbowTypeID_DataTable.Clear()
+            If value IsNot _ElbowTypeID_DataTable Then _ElbowTypeID_DataTable.Clear()
             _ElbowTypeID_DataTable = value
         End Set
     End Property
@@ -323,8 +323,9 @@ Public Class ElbowViewModel : Inherits AttenuationElementBase
                 RaisePropertyChanged("ElbowTypeID")
 
 
-                ' Called with no ID, so the selected position in the type view is kept.
-                GetInsertionLossLevels()
+                ' The ID is passed because the combo box sets it before it moves the current
+                ' elbow type of the view.
+                GetInsertionLossLevels(value)
 
                 beenModified = True
             End If

@@ -82,7 +82,7 @@ Partial Public Class TUPerformanceViewModel
             If _VoltPhaseDataTable Is Nothing Then
                 _VoltPhaseDataTable = New DataTable
             End If
-            _VoltPhaseDataTable.Clear()
+            If value IsNot _VoltPhaseDataTable Then _VoltPhaseDataTable.Clear()
             _VoltPhaseDataTable = value
             RaisePropertyChanged("VoltPhaseDataTable")
         End Set

@@ -294,7 +294,7 @@ Public Class TeeViewModel : Inherits AttenuationElementBase
                 _TeeTypeID_DataTable = New DataTable
             End If
 
-            _TeeTypeID_DataTable.Clear()
+            If value IsNot _TeeTypeID_DataTable Then _TeeTypeID_DataTable.Clear()
 
             _TeeTypeID_DataTable = value
         End Set
@@ -310,7 +310,9 @@ Public Class TeeViewModel : Inherits AttenuationElementBase
                 _TeeTypeID = value
                 RaisePropertyChanged("TeeTypeID")
                 beenModified = True
-                GetInsertionLossLevels()
+                ' The ID is passed because the combo box sets it before it moves the current
+                ' tee type of the view.
+                GetInsertionLossLevels(value)
                 beenModified = True
             End If
         End Set
