@@ -157,8 +157,8 @@ Public Class AttenuationCalculatorViewModel
             RefreshProfileFlags()
             Messenger.Default.Send(Of UpdateAttenuationProfiles)(New UpdateAttenuationProfiles())
         Catch ex As Exception
-            ' Any failure while saving is reported only as False, and SaveAttElements then skips
-            ' writing the elements.
+            ' The user is told of the failure, and SaveAttElements then skips writing the elements.
+            HandleException(ex, True, True, "AttCalcWindowVM SaveProfileRecord")
             Err.Clear()
             Err.Number = 0
             Return False
