@@ -382,9 +382,9 @@ Public Class ManageViewsViewModel
     ''' <remarks></remarks>
     Private Function GetModelFilteredFields(ByVal scheduleType As String) As String()
         Dim listoffields As New List(Of String)
-        ' Returns an empty array when model filtering is off or no model is selected
-        ' (SelectedModelID of 0 or less).
-        If ShowModelSpecificFields AndAlso SelectedModelID > 0 Then
+        ' Returns an empty array when no model is selected (SelectedModelID of 0 or less). The
+        ' lists are built whether model filtering is on or off, so turning it on uses them.
+        If SelectedModelID > 0 Then
             ' The three tables are loaded once, the first time they are needed, and reused for the
             ' life of this object.
             If UtilityFunctions.IsDatasetEmpty(ModelFieldsSet) Then
